@@ -1,0 +1,102 @@
+''' <summary>
+''' Holds the feed sources for the current chamber. It loads their items on a thread-pool thread and
+''' merges them into one list.
+''' </summary>
+Public Class clsRssZrodla
+    Inherits CollectionBase
+    Friend Const aapIDRenneNex As Integer = 0
+
+
+    ''' <summary>
+    ''' This is raised on a thread-pool thread. Windows Forms handlers must marshal to the UI thread
+    ''' before touching controls.
+    ''' </summary>
+    Friend Event aaeReadWiadomosciFromUrlComplete()
+
+    Friend Sub New()
+        ' Each known value adds exactly one source, always with ID 1. Any other value adds none,
+        ' so loading and merging then produce nothing.
+        Select Case aapAplikacja.IDRin
+            Case 15
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Warszawa", "", "http://warszawa.notariat.info.pl/rss/2"))
+            Case 17
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Wrocław", "", "http://warszawa.notariat.info.pl/rss/3"))
+            Case 9
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Katowice", "", "http://warszawa.notariat.info.pl/rss/4"))
+            Case 10
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Białystok", "", "http://warszawa.notariat.info.pl/rss/5"))
+            Case 11
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Kraków", "", "http://warszawa.notariat.info.pl/rss/6"))
+            Case 12
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Rzeszów", "", "http://warszawa.notariat.info.pl/rss/7"))
+            Case 13
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Łódź", "", "http://warszawa.notariat.info.pl/rss/8"))
+            Case 14
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Szczecin", "", "http://warszawa.notariat.info.pl/rss/9"))
+            Case 16
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Lublin", "", "http://warszawa.notariat.info.pl/rss/10"))
+            Case 18
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Poznań", "", "http://warszawa.notariat.info.pl/rss/11"))
+            Case 19
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Gdańsk", "", "http://warszawa.notariat.info.pl/rss/12"))
+
+        End Select
+    End Sub
+    Friend Function aafAdd(ByVal objZrodlo As clsRssZrodlo) As Integer
+        aafAdd = List.Add(objZrodlo)
+    End Function
+    Default Friend ReadOnly Property aapItem(ByVal index As Integer) As clsRssZrodlo
+        Get
+            aapItem = MyBase.List.Item(index)
+        End Get
+    End Property
+    ''' <summary>
+    ''' uzupełnia wszystkie wiadomości ze wszystkich źródeł, w jednym zbiorze clsRssWiadomosci, które jest zwracane, wiadomości są posortowane od najnowszhe do najstarszych
+    ''' </summary>
+    ''' <returns></returns>
+    Friend Function aafGetWiadomosciZeWszystkichZrodel() As clsRssWiadomosci
+        Dim objWiadomosci As New clsRssWiadomosci
+        Dim objZrodlo As clsRssZrodlo
+        Dim objWiadomosc As clsRssWiadomosc
+
+        Dim intIndex1 As Integer = 0
+        Dim intIndex2 As Integer = 0
+        ' The outer loop walks the sources and the inner loop their items. The merged list holds
+        ' the same message objects, not copies.
+        For intIndex2 = 0 To Me.List.Count - 1
+            objZrodlo = Me.aapItem(intIndex2)
+            For intIndex1 = 0 To objZrodlo.aapWiadomosci.Count - 1
+                objWiadomosc = objZrodlo.aapWiadomosci.aapWiadomosc(intIndex1)
+                objWiadomosci.aafAdd(objWiadomosc)
+            Next
+        Next
+        ' Items from all sources end up interleaved by date after this sort.
+        objWiadomosci.aafSortByDate()
+
+        Return objWiadomosci
+    End Function
+
+    Friend Sub aafReadWiadomosciFromUrl()
+        ' This returns at once. Callers learn about progress only through
+        ' aaeReadWiadomosciFromUrlComplete.
+        System.Threading.ThreadPool.QueueUserWorkItem(AddressOf aafReadWiadomosciFromUrlCallback, Nothing)
+    End Sub
+    Private Sub aafReadWiadomosciFromUrlCallback()
+        Dim intIndex As Integer = 0
+        Dim objRssZrodlo As clsRssZrodlo
+
+        ' Sources load one after another. A failing source does not stop the rest, because its own
+        ' load swallows the error.
+        For intIndex = 0 To Me.List.Count - 1
+            objRssZrodlo = Me.aapItem(intIndex)
+            objRssZrodlo.aafReadWiadomosciFromUrl()
+
+            ' With at least one source the event fires twice: here after the first source, then
+            ' after the last. With no sources it fires once.
+            If intIndex = 0 Then RaiseEvent aaeReadWiadomosciFromUrlComplete()
+        Next
+
+        RaiseEvent aaeReadWiadomosciFromUrlComplete()
+    End Sub
+
+End Class

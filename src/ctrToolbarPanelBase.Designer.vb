@@ -1,0 +1,44 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class ctrToolbarPanelBase
+    Inherits System.Windows.Forms.UserControl
+
+    'UserControl overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Required by the Control Designer
+    Private components As System.ComponentModel.IContainer
+
+    ' NOTE: The following procedure is required by the Windows Form Designer
+    ' It can be modified using the Windows Form Designer.  
+    ' Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Me.ctrToolTipNew = New PelbeTor.ctrToolTipNew(Me.components)
+        Me.SuspendLayout()
+        '
+        'ctrToolbarPanelBase
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.AutoValidate = System.Windows.Forms.AutoValidate.Disable
+        Me.BackgroundImageLayout = System.Windows.Forms.ImageLayout.None
+        Me.DoubleBuffered = True
+        Me.Margin = New System.Windows.Forms.Padding(0)
+        Me.Name = "ctrToolbarPanelBase"
+        Me.Size = New System.Drawing.Size(322, 60)
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents ctrToolTipNew As PelbeTor.ctrToolTipNew
+
+End Class

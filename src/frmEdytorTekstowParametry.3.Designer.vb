@@ -1,0 +1,4 @@
+Partial Class frmEdytorTekstowParametry
+    Inherits System.Windows.Forms.Form
+
+End Class
