@@ -49,6 +49,14 @@ Friend Class clsAtrybutDateTime
 
 #End Region
 
+#Region "Metody konstruktora"
+    Public Sub New(ByVal intSqlLevel As enuSqlLevel, ByVal strPoleNazwa As String, ByVal dtWartoscDomyslna As Date, ByVal blnWymagane As Boolean, ByVal strRegex As String, ByVal intKlucz As enuKlucz)
+        MyBase.New(intSqlLevel, strPoleNazwa, 0, blnWymagane, strRegex, intKlucz, False)
+        atrWartoscDomyslna = dtWartoscDomyslna
+        atrWartosc = _atrWarttoscDomyslna
+    End Sub
+#End Region
+
 #Region "Metody publiczne"
     Public Sub aafClear()
         Me._atrWartosc = atrWartoscDomyslna

@@ -64,7 +64,7 @@ Friend Class clsAtrybutInt16
 
 #Region "Metody konstruktora"
     Public Sub New(ByVal intSqlLevel As enuSqlLevel, ByVal strPoleNazwa As String, ByVal intWartoscDomyslna As Int16, ByVal intDlugosc As Integer, ByVal blnWymagane As Boolean, ByVal strRegex As String, ByVal intKlucz As enuKlucz, _
-                   ByVal objRelacja As clsAtrybutRelacja)
+                   Optional ByVal objRelacja As clsAtrybutRelacja = Nothing)
         MyBase.New(intSqlLevel, strPoleNazwa, intDlugosc, blnWymagane, strRegex, intKlucz, False)
         atrWartoscDomyslna = intWartoscDomyslna
         ' Runs the setter with no handler attached yet, so it always succeeds and sets

@@ -4,6 +4,13 @@
 Friend Class clsDiagnostyka
 
   ''' <summary>
+  '''   Poziom zgłaszanego błędu (numer błędu w aafBlad)
+  ''' </summary>
+  Friend Enum enuPoziom As Integer
+    Blad = 3
+  End Enum
+
+  ''' <summary>
   '''   Konstruktor klasy
   ''' </summary>
   Friend Sub New()
@@ -43,7 +50,7 @@ Friend Class clsDiagnostyka
   ''' <history>
   ''' 	 17.02.2004	Created
   ''' </history>
-  Friend Sub aafBlad(ByVal exBlad As Exception, ByVal intNumer As Integer, ByVal strModule As String, ByVal strProc As String)
+  Friend Sub aafBlad(ByVal exBlad As Exception, Optional ByVal intNumer As Integer = 0, Optional ByVal strModule As String = "", Optional ByVal strProc As String = "")
 
     '---------- Opis błędu ----------
     Beep()
@@ -54,3 +61,17 @@ Friend Class clsDiagnostyka
   End Sub
 
 End Class
+
+''' <summary>
+'''   Typ błędu (numer błędu w aafBlad)
+''' </summary>
+Friend Enum enuDiagnostykaBladTyp As Integer
+  Undefined = 0
+End Enum
+
+''' <summary>
+'''   Poziom błędu (numer błędu w aafBlad)
+''' </summary>
+Friend Enum enuBladPoziom As Integer
+  Bd_Aplikacji = 3
+End Enum

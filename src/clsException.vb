@@ -21,6 +21,10 @@ Public Class clsException
     ''' Błąd
     ''' </summary>
     EXCEPTION = 3
+    ''' <summary>
+    ''' Diagnostyka
+    ''' </summary>
+    DEBUG = 4
   End Enum
 #End Region
 

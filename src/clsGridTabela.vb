@@ -60,7 +60,7 @@ Friend Class clsGridTabelaWiersze
   End Property
   Friend ReadOnly aapFontStyl As ctrGridTabela.enuFontStyl = ctrGridTabela.enuFontStyl.BRAK
 
-  Friend ReadOnly Property aapCountPerPage(ByVal intTryb As clsPdfFromNetGraphics.enuPaintUrzadzenie, ByVal rParent As Rectangle) As Integer
+  Friend ReadOnly Property aapScrollValue(ByVal intTryb As clsPdfFromNetGraphics.enuPaintUrzadzenie, ByVal rParent As Rectangle) As Integer
     Get
       ' Takes the parent height, subtracts each visible band and the horizontal scrollbar, then
       ' floors by the row height. For example, 400 - 30 header - (20 + 20) column header - 24
@@ -175,7 +175,7 @@ Friend Class clsGridTabelaWiersze
     ' not raised here. Calls through a CollectionBase reference skip this Shadows method.
     _aapSelectedIndex.Clear()
   End Sub
-  Friend Shadows Sub RemoveAt(ByVal index As Integer, ByVal strKomunikat As String)
+  Friend Shadows Sub RemoveAt(ByVal index As Integer, Optional ByVal strKomunikat As String = "")
     Dim blnHandled As Boolean = False
     ' A handler can set blnHandled to True to stop the removal.
     RaiseEvent aaeBeforeWierszRemove(index, strKomunikat, blnHandled)

@@ -411,7 +411,7 @@ Friend Class clsONP
 
             decGrupaIIIWartoscNadwyzki = decPodstawa - oGrupyPodatkowe.aapItemByGrupa(intGrupaPodatkowa).aapKwotaWolna
             ' The bracket is looked up by the excess, not by the whole base.
-            oGrupaPodatkowa = oGrupyPodatkowe.aapItemByGrupa(intGrupaPodatkowa).aapItem(decGrupaIIIWartoscNadwyzki)
+            oGrupaPodatkowa = oGrupyPodatkowe.aapItemByGrupa(intGrupaPodatkowa).aapStawkaByKwotaNadwyzki(decGrupaIIIWartoscNadwyzki)
             ' The tax is the bracket's fixed tax plus (excess − bracket lower bound) × rate, where
             ' the rate is a fraction. dec9p is then deducted and the result scaled back by donors
             ' × recipients. Example: an excess of 20000 in a bracket with lower bound 10000, fixed

@@ -61,7 +61,7 @@ Friend Class clsRejentRozwiniecieSlowne
     '**************************************************************************************
     ' Konstruktory
     '**************************************************************************************
-    Friend Sub New(ByVal objWartosc As Object, ByVal Typ As modEdytorTekstow.enuUslugaEdytorTyp, ByVal Przypadek As modEdytorTekstow.enuPrzypadek, ByVal strFormatLiczby As String, ByVal strJezyk As String)
+    Friend Sub New(ByVal objWartosc As Object, ByVal Typ As modEdytorTekstow.enuUslugaEdytorTyp, ByVal Przypadek As modEdytorTekstow.enuPrzypadek, Optional ByVal strFormatLiczby As String = "", Optional ByVal strJezyk As String = "PL")
 
         ' Stores the value and settings. Typ Brak means the type is detected from the value,
         ' FormatLiczby "" means the stored default mask, and a language of "GB" or "DE" switches

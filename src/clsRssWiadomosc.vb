@@ -40,6 +40,18 @@ Public Class clsRssWiadomosc
         Wysoki = 1
     End Enum
 
+    Friend Sub New(ByVal lngID As Long, ByVal objRssZrodlo As clsRssZrodlo, ByVal dtData As Date, ByVal strTytul As String, _
+                   ByVal strOpis As String, ByVal strUrl As String, ByVal strDzial As String, ByVal intPriorytet As enuPriorytet)
+        _ID = lngID
+        _aapRssZrodlo = objRssZrodlo
+        _aapData = dtData
+        _aapTytul = strTytul
+        _aapOpis = strOpis
+        _aapUrl = strUrl
+        _aapDzial = strDzial
+        _aapPriorytet = intPriorytet
+    End Sub
+
     Friend ReadOnly Property ID() As Long
         Get
             ID = _ID

@@ -100,3 +100,10 @@ Public Class clsRssZrodla
     End Sub
 
 End Class
+
+''' <summary>
+''' Identyfikatory źródeł RSS (clsRssZrodlo.ID); źródła izb mają ID 1.
+''' </summary>
+Friend Enum enuRssZrodla As Integer
+    Omnis_Studio = 2
+End Enum

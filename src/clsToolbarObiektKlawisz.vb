@@ -44,4 +44,24 @@ Partial Friend Class clsToolbarObiektKlawisz
     ''' <summary>Domyslnie false</summary>
     Friend aapWcisniety As Boolean
 
+    Friend Sub New(ByVal intID As Integer, ByVal strTekst As String, ByVal strToolTip As String, _
+                   ByVal imgObrazekUp As Image, ByVal imgObrazekDown As Image, ByVal intKlawiszTyp As enuKlawiszTyp, _
+                   ByVal blnEnabled As Boolean, ByVal blnVisible As Boolean, _
+                   ByVal objPanel As ctrToolbarPanelBase, ByVal intPanelTyp As enuPanelTyp, ByVal intWidth As Integer)
+        MyBase.New(intID, enuObiektTyp.Klawisz, strToolTip, blnEnabled, blnVisible, intWidth)
+        aapTekst = strTekst
+        aapTekstBrush = Brushes.Black
+        aapObrazekUp = imgObrazekUp
+        aapObrazekDown = IIf(IsNothing(imgObrazekDown), imgObrazekUp, imgObrazekDown)
+        aapObrazekMargines = New System.Windows.Forms.Padding(2)
+        aapKlawiszTyp = intKlawiszTyp
+        If intKlawiszTyp = enuKlawiszTyp.Panel OrElse intKlawiszTyp = enuKlawiszTyp.ZwyklyPlusPanel Then
+            aapStrzalkaWidth = 10
+            aapStrzalkaHeight = 5
+            aapStrzalkaMargines = New System.Windows.Forms.Padding(3)
+        End If
+        aapPanel = objPanel
+        aapPanelTyp = intPanelTyp
+    End Sub
+
 End Class

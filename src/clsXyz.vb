@@ -19,6 +19,8 @@ Friend Class clsXyz
         Ksiegowosc = 1024
         Poczta = 2048
         Terminarz = 4096
+        EdytorTeksow = 8192
+        Kalkulator_Rejenta = Kalkulatory
     End Enum
 
 #Region "Zmienne prywatne"

@@ -1497,7 +1497,7 @@ Partial Public Class ctrGridTabela
                 Case Keys.Add
                     If aapReadOnly = False AndAlso _
                        _aapWiersze.aapAllowAddNew = True Then
-                        Call _aapWiersze.aafInsert(Nothing)
+                        Call _aapWiersze.aafInsert()
                         blnResult = True
                         Call Me.Refresh()
                         ' After the insert, scrolls down one row if the selection has moved past
@@ -1730,7 +1730,7 @@ Partial Public Class ctrGridTabela
                         ' called. It is put back when aafInsert returns Nothing.
                         Call _aapWiersze.aapSelectedIndex.aafSet(Math.Max(-1, _aapWiersze.aapSelectedIndex.aafGetFirstSelection - 1))
                         Dim objWierszWYK As clsGridTabelaWiersz
-                        objWierszWYK = _aapWiersze.aafInsert(Nothing)
+                        objWierszWYK = _aapWiersze.aafInsert()
                         If IsNothing(objWierszWYK) = True Then
                             _aapWiersze.aapSelectedIndex.aafSet(intWierszWYK)
                         End If

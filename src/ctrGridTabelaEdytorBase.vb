@@ -87,6 +87,15 @@ Public Class ctrGridTabelaEdytorBase
 
     End Sub
 
+    Sub New(ByVal rParent As Rectangle, ByRef dg As ctrGridTabela, ByVal sListaSize As Size, ByVal objInit As clsWynik, ByVal blnSelect As Boolean)
+        Me.New()
+        _aapParentRect = rParent
+        _aapDatagridLista = dg
+        _aapListaSize = sListaSize
+        _aapWynik = objInit
+        _aapSelect = blnSelect
+    End Sub
+
 #End Region
 
 #Region " PROPERTIES "

@@ -89,8 +89,8 @@ Partial Public Class ctrKalkulatorRejentaSiD
             ' for both.
             With New clsKalkulatorSiDSwiadczeniaGrupy
                 For i = 0 To .Count - 1
-                    cmbWiek.Items.Add(New clsComboBoxItem(CheckState.Unchecked, .aapItem(i).ID, .aapItem(i).Nazwa.Trim, Nothing, Nothing, Nothing))
-                    cmbWiek2.Items.Add(New clsComboBoxItem(CheckState.Unchecked, .aapItem(i).ID, .aapItem(i).Nazwa.Trim, Nothing, Nothing, Nothing))
+                    cmbWiek.Items.Add(New clsComboBoxItem(CheckState.Unchecked, .Items(i).ID, .Items(i).Nazwa.Trim, Nothing, Nothing, Nothing))
+                    cmbWiek2.Items.Add(New clsComboBoxItem(CheckState.Unchecked, .Items(i).ID, .Items(i).Nazwa.Trim, Nothing, Nothing, Nothing))
                 Next
             End With
             

@@ -466,7 +466,7 @@ Public Class ctrRss
         Dim result As Integer = 0
         Dim i As Integer = 0
         For i = 0 To _aapRssZrodla.Count - 1
-            Dim ii As clsRssZrodlo = _aapRssZrodla.Item(i)
+            Dim ii As clsRssZrodlo = _aapRssZrodla.aapItem(i)
             result += ii.aapWiadomosci.Count
         Next
         Return result
@@ -491,7 +491,7 @@ Public Class ctrRss
         Dim tmpDzialy As New ArrayList
         Dim i As Integer = 0
         For i = 0 To _aapRssZrodla.Count - 1
-            Dim zrodlo As clsRssZrodlo = _aapRssZrodla.Item(i)
+            Dim zrodlo As clsRssZrodlo = _aapRssZrodla.aapItem(i)
             Dim ii As Integer = 0
             For ii = 0 To zrodlo.aapWiadomosci.Count - 1
                 If tmpDzialy.Contains(zrodlo.aapWiadomosci(ii).aapDzial.Trim) = False Then

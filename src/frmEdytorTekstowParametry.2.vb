@@ -33,8 +33,8 @@ Handles cmbRozwiniecieTyp.SelectedValueChanged
         ' Each format becomes an unchecked item holding its ID. The name is trimmed so padded
         ' names show and compare without spaces.
         cmbFormat.Items.Add(New clsComboBoxItem(CheckState.Unchecked, _
-                                            objFormatyLista.Item(i).ID, _
-                                            objFormatyLista.Item(i).Nazwa.Trim))
+                                            objFormatyLista.aapItem(i).ID, _
+                                            objFormatyLista.aapItem(i).Nazwa.Trim))
       Next i
       ' The combo items already hold each format's ID and name, so the list object is not needed
       ' after this loop.
@@ -45,7 +45,7 @@ Handles cmbRozwiniecieTyp.SelectedValueChanged
         ' Every Case follows the same pattern. It shows the Przypadek and Format controls, enables
         ' each parameter control, and loads it from the kind's group through atrWartosc. No Case
         ' disables a control, so Enabled is only ever switched on here.
-        Case modEdytorTekstow.enuUslugaEdytorTyp.KwotaPLN
+        Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_zl
           ' Visible is set to True explicitly because the KodyPocztowe Case hides these four
           ' controls. Without this, switching from KodyPocztowe to another kind would leave them
           ' hidden.
@@ -82,7 +82,7 @@ Handles cmbRozwiniecieTyp.SelectedValueChanged
           cmbSuffix.Enabled = True
           cmbSuffix.aapSelectedItemID = _aapEdytorTekstowParametry.aapRozwiniecieKwotaPLN.aapSuffix2.atrWartosc
         ' Same control mapping as KwotaPLN, read from the KwotaUSD group.
-        Case modEdytorTekstow.enuUslugaEdytorTyp.KwotaUSD
+        Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_usd
           cmbPrzypadek.Visible = True
           lblPrzypadek.Visible = True
           lblFormat.Visible = True
@@ -108,7 +108,7 @@ Handles cmbRozwiniecieTyp.SelectedValueChanged
           cmbSuffix.Enabled = True
           cmbSuffix.aapSelectedItemID = _aapEdytorTekstowParametry.aapRozwiniecieKwotaUSD.aapSuffix2.atrWartosc
         ' Same control mapping as KwotaPLN, read from the KwotaEUR group.
-        Case modEdytorTekstow.enuUslugaEdytorTyp.KwotaEUR
+        Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_euro
           cmbPrzypadek.Visible = True
           lblPrzypadek.Visible = True
           lblFormat.Visible = True
@@ -134,7 +134,7 @@ Handles cmbRozwiniecieTyp.SelectedValueChanged
           cmbSuffix.Enabled = True
           cmbSuffix.aapSelectedItemID = _aapEdytorTekstowParametry.aapRozwiniecieKwotaEUR.aapSuffix2.atrWartosc
         ' Same control mapping as KwotaPLN, read from the KwotaCHF group.
-        Case modEdytorTekstow.enuUslugaEdytorTyp.KwotaCHF
+        Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_chf
           cmbPrzypadek.Visible = True
           lblPrzypadek.Visible = True
           lblFormat.Visible = True
@@ -264,7 +264,7 @@ Handles cmbRozwiniecieTyp.SelectedValueChanged
           cmbSuffix.Enabled = True
           cmbSuffix.aapSelectedItemID = _aapEdytorTekstowParametry.aapRozwiniecieKubatura.aapSuffix2.atrWartosc
         ' Same control mapping as KwotaPLN, read from the NrDzialki group.
-        Case modEdytorTekstow.enuUslugaEdytorTyp.NrDzialki
+        Case modEdytorTekstow.enuUslugaEdytorTyp.Nr_dzialki
           cmbPrzypadek.Visible = True
           lblPrzypadek.Visible = True
           lblFormat.Visible = True
@@ -316,7 +316,7 @@ Handles cmbRozwiniecieTyp.SelectedValueChanged
           cmbSuffix.Enabled = True
           cmbSuffix.aapSelectedItemID = _aapEdytorTekstowParametry.aapRozwiniecieUlamek.aapSuffix2.atrWartosc
         ' Same control mapping as KwotaPLN, read from the Procent group.
-        Case modEdytorTekstow.enuUslugaEdytorTyp.Procent
+        Case modEdytorTekstow.enuUslugaEdytorTyp.Procenty
           cmbPrzypadek.Visible = True
           lblPrzypadek.Visible = True
           lblFormat.Visible = True
@@ -368,7 +368,7 @@ Handles cmbRozwiniecieTyp.SelectedValueChanged
           cmbSuffix.Enabled = True
           cmbSuffix.aapSelectedItemID = _aapEdytorTekstowParametry.aapRozwinieciePKD.aapSuffix2.atrWartosc
         ' This is the only kind that hides the Przypadek and Format controls.
-        Case modEdytorTekstow.enuUslugaEdytorTyp.KodyPocztowe
+        Case modEdytorTekstow.enuUslugaEdytorTyp.KodPocztowy
           cmbPrzypadek.Visible = False
           lblPrzypadek.Visible = False
           lblFormat.Visible = False

@@ -265,24 +265,24 @@ Partial Public Class frmEdytorTekstowParametry
                         ' is stored. The value is compared as a number via CDbl.
                         For lnIndex As Integer = 0 To _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.Count - 1
                             If lnIndex <> cmbKlawiszeFunkcja.SelectedIndex Then
-                                If _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.Item(lnIndex).aapSkrot.atrWartosc = CDbl(lsSkrot) Then _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.Item(lnIndex).aapSkrot.atrWartosc = 0
+                                If _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.aapItem(lnIndex).aapSkrot.atrWartosc = CDbl(lsSkrot) Then _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.aapItem(lnIndex).aapSkrot.atrWartosc = 0
                             End If
                         Next
                         ' The combo's SelectedIndex is used as the index into
                         ' aapSkrotyKlawiaturowe, so the order of functions in cmbKlawiszeFunkcja
                         ' must match the order of the collection. CShort is enough because the
                         ' largest code built here is 2135.
-                        _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.Item(cmbKlawiszeFunkcja.SelectedIndex).aapSkrot.atrWartosc = CShort(lsSkrot)
+                        _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.aapItem(cmbKlawiszeFunkcja.SelectedIndex).aapSkrot.atrWartosc = CShort(lsSkrot)
                         Try
                             ' The stored number is read back as text to rebuild the label. If it
                             ' cannot be split into one modifier digit and three key digits, the
                             ' catch leaves the box empty while the stored value stays as it is.
-                            Select Case _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.Item(cmbKlawiszeFunkcja.SelectedIndex).aapSkrot.atrWartosc.ToString.Substring(0, 1)
+                            Select Case _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.aapItem(cmbKlawiszeFunkcja.SelectedIndex).aapSkrot.atrWartosc.ToString.Substring(0, 1)
                                 Case "0" : lsSkrot = ""
                                 Case "1" : lsSkrot = "ALT+"
                                 Case "2" : lsSkrot = "CTR+"
                             End Select
-                            Dim lbvKlawisz As Keys = CInt(_aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.Item(cmbKlawiszeFunkcja.SelectedIndex).aapSkrot.atrWartosc.ToString.Substring(1, 3))
+                            Dim lbvKlawisz As Keys = CInt(_aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.aapItem(cmbKlawiszeFunkcja.SelectedIndex).aapSkrot.atrWartosc.ToString.Substring(1, 3))
                             lsSkrot &= lbvKlawisz.ToString
                         Catch ex As Exception
                             lsSkrot = ""

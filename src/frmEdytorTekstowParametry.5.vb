@@ -52,14 +52,7 @@ Partial Public Class frmEdytorTekstowParametry
                                 _strPrzyklady(3) = _sztabl(3)
                                 _rejrozs = Nothing
 
-                            Case modEdytorTekstow.enuUslugaEdytorTyp.Nr_ksiegi_wieczystej _
-                               , modEdytorTekstow.enuUslugaEdytorTyp.Obreb_geodezyjny _
-                               , modEdytorTekstow.enuUslugaEdytorTyp.Arkusz_mapy _
-                               , modEdytorTekstow.enuUslugaEdytorTyp.Numery_dzialki_w_miejscowosci _
-                               , modEdytorTekstow.enuUslugaEdytorTyp.Numery_dzialek_poza_miejscowoscia _
-                               , modEdytorTekstow.enuUslugaEdytorTyp.Nr_mieszkania_w_lokalu_uzytkowym _
-                               , modEdytorTekstow.enuUslugaEdytorTyp.Numery_budynkow _
-                               , modEdytorTekstow.enuUslugaEdytorTyp.Numery_segmentow _
+                            Case modEdytorTekstow.enuUslugaEdytorTyp.KsiegaWieczysta _
                                , modEdytorTekstow.enuUslugaEdytorTyp.Nr_dzialki
                                 '------------ przykładowe cyfry z przełomami
                                 _numtmp = "1122,34"
@@ -82,30 +75,6 @@ Partial Public Class frmEdytorTekstowParametry
                                 _rejrozs = Nothing
 
 
-                            ' This type sets no element 3, so only a space follows the suffix.
-                            Case modEdytorTekstow.enuUslugaEdytorTyp.Numer_lokalu_mieszkalnego
-                                _numtmp = "123/2345"
-                                _rejrozs = New clsRejentRozwiniecieSlowne(
-                                    _numtmp,
-                                    cmbRozwiniecieTyp.aapSelectedItemID,
-                                    cmbPrzypadek.aapSelectedItemID,
-                                    cmbFormat.aapSelectedItemID,
-                                    "PL")
-                                _sztabl = _rejrozs.aafSlownie
-                                _strPrzyklady(1) = (_sztabl(0) & " " & _sztabl(2)).Trim
-                                _strPrzyklady(2) = _sztabl(1)
-                                ' Formats 0 and 1 add a note on how fractions are displayed. Any
-                                ' other format adds nothing.
-                                Select Case cmbFormat.SelectedIndex
-                                    Case 0
-                                        _strPrzyklady(2) &= "  -  ułamki zwykłe i dziesiętne wyświetlane są jako ułamki zwykłe ..."
-                                    Case 1
-                                        _strPrzyklady(2) &= "  -  ułamki zwykłe wyświetlane są jako ułamki zwykłe, a ułamki dziesiętne - jako dziesiętne ..."
-                                    Case Else
-                                End Select
-
-                                _rejrozs = Nothing
-
                             Case modEdytorTekstow.enuUslugaEdytorTyp.Powierzchnia
                                 _numtmp = "12,3     "
                                 _rejrozs = New clsRejentRozwiniecieSlowne(
@@ -120,14 +89,9 @@ Partial Public Class frmEdytorTekstowParametry
                                 _strPrzyklady(3) = _sztabl(3)
                                 _rejrozs = Nothing
 
-                            ' Land class and postal code are shown as fixed sample pairs without a
+                            ' The postal code is shown as a fixed sample pair without a
                             ' clsRejentRozwiniecieSlowne conversion.
-                            Case modEdytorTekstow.enuUslugaEdytorTyp.Klasa_gruntu
-                                '------------ przykładowa klasa gruntu
-                                _strPrzyklady(1) = "01.11.a"
-                                _strPrzyklady(2) = "uprawa zbóż"
-
-                            Case modEdytorTekstow.enuUslugaEdytorTyp.Kod_pocztowy
+                            Case modEdytorTekstow.enuUslugaEdytorTyp.KodPocztowy
                                 '------------ przykładowa miejscowość
                                 _strPrzyklady(1) = "00-001"
                                 _strPrzyklady(2) = "Warszawa"

@@ -210,13 +210,7 @@ Friend Class frmEdytorTekstowRozwiniecia
             ' txtLiczba. Acceptance is decided later by counting those tooltips, so one branch can
             ' add several without harm.
             Select Case CType(cmbTyp.aapSelectedItemID, modEdytorTekstow.enuUslugaEdytorTyp)
-                Case modEdytorTekstow.enuUslugaEdytorTyp.Liczba_Typ_Pits
-                    ' This type accepts plain integers only. Any comma, dot or slash is an error
-                    ' even when the rest is numeric.
-                    If Not IsNumeric(txtLiczba.Text.Trim) OrElse txtLiczba.Text.IndexOf(",") <> -1 OrElse txtLiczba.Text.IndexOf(".") <> -1 OrElse txtLiczba.Text.IndexOf("/") <> -1 Then
-                        Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
-                    End If
-                Case modEdytorTekstow.enuUslugaEdytorTyp.Liczba, modEdytorTekstow.enuUslugaEdytorTyp.Liczba_Typ_Pism, modEdytorTekstow.enuUslugaEdytorTyp.Liczba_Typ_Oswiadczen, modEdytorTekstow.enuUslugaEdytorTyp.Liczba_Typ_Postanowien, modEdytorTekstow.enuUslugaEdytorTyp.Liczba_Zastepcza_MT, modEdytorTekstow.enuUslugaEdytorTyp.Liczba_Typ_Podan
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Liczba
                     If Not IsNumeric(txtLiczba.Text) OrElse txtLiczba.Text.IndexOf(",") <> -1 OrElse txtLiczba.Text.IndexOf(".") <> -1 OrElse txtLiczba.Text.IndexOf("/") <> -1 Then
                         If txtLiczba.Text.IndexOf(",") <> -1 Then
                             'Sprawdzenie czy liczba
@@ -244,7 +238,7 @@ Friend Class frmEdytorTekstowRozwiniecia
                             End If
                         End If
                     End If
-                Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_zl, modEdytorTekstow.enuUslugaEdytorTyp.Kwota_usd, modEdytorTekstow.enuUslugaEdytorTyp.Kwota_euro, modEdytorTekstow.enuUslugaEdytorTyp.Kwota_chf
                     If Not IsNumeric(txtLiczba.Text) OrElse txtLiczba.Text.IndexOf(",") <> -1 OrElse txtLiczba.Text.IndexOf(".") <> -1 OrElse txtLiczba.Text.IndexOf("/") <> -1 Then
                         If txtLiczba.Text.IndexOf(",") <> -1 Then
                             'Sprawdzenie czy liczba
@@ -262,26 +256,6 @@ Friend Class frmEdytorTekstowRozwiniecia
                             ElseIf Not IsNumeric(strTablica(0)) Or Not IsNumeric(strTablica(1)) OrElse strTablica(1).Length > 2 Then
                                 Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
                             End If
-                        ElseIf txtLiczba.Text.IndexOf("/") <> -1 Then
-                            Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
-                        Else
-                            If Not IsNumeric(txtLiczba.Text) Then
-                                Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
-                            End If
-                        End If
-                    End If
-                Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_Slownie
-                    If Not IsNumeric(txtLiczba.Text) OrElse txtLiczba.Text.IndexOf(",") <> -1 OrElse txtLiczba.Text.IndexOf(".") <> -1 Then
-                        If txtLiczba.Text.IndexOf(",") <> -1 Then
-                            'Sprawdzenie czy liczba
-                            Dim strTablica() As String = txtLiczba.Text.Split(",")
-                            If Not strTablica.Length >= 2 OrElse Not strTablica.Length <= 2 Then
-                                Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
-                            ElseIf Not IsNumeric(strTablica(0)) Or Not IsNumeric(strTablica(1)) OrElse strTablica(1).Length > 6 Then
-                                Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
-                            End If
-                        ElseIf txtLiczba.Text.IndexOf(".") <> -1 Then
-                            Dim strTablica() As String = txtLiczba.Text.Split(".")
                         ElseIf txtLiczba.Text.IndexOf("/") <> -1 Then
                             Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
                         Else
@@ -308,39 +282,6 @@ Friend Class frmEdytorTekstowRozwiniecia
                             If Not strTablica.Length >= 2 OrElse Not strTablica.Length <= 2 Then
                                 Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
                             ElseIf Not IsNumeric(strTablica(0)) Or Not IsNumeric(strTablica(1)) OrElse strTablica(1).Length > 2 Then
-                                Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
-                            End If
-                        ElseIf txtLiczba.Text.IndexOf("/") <> -1 Then
-                            'Sprawdzenie czy liczba
-                            Dim strTablica() As String = txtLiczba.Text.Split("/")
-                            If Not strTablica.Length >= 2 OrElse Not strTablica.Length <= 2 Then
-                                Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
-                            ElseIf Not IsNumeric(strTablica(0)) Or Not IsNumeric(strTablica(1)) Then
-                                Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
-                            End If
-                        Else
-                            Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
-                        End If
-                    End If
-                Case modEdytorTekstow.enuUslugaEdytorTyp.Liczba_OS
-                    ' Only a slash in the first position triggers this branch on its own. A value
-                    ' such as "12/3" still enters because IsNumeric fails, and is then checked as
-                    ' two numeric parts; "/3" fails because its first part is empty.
-                    If Not IsNumeric(txtLiczba.Text) OrElse txtLiczba.Text.IndexOf(",") <> -1 OrElse txtLiczba.Text.IndexOf(".") <> -1 OrElse txtLiczba.Text.IndexOf("/") = 0 Then
-                        If txtLiczba.Text.IndexOf(",") <> -1 Then
-                            'Sprawdzenie czy liczba
-                            Dim strTablica() As String = txtLiczba.Text.Split(",")
-                            If Not strTablica.Length >= 2 OrElse Not strTablica.Length <= 2 Then
-                                Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
-                            ElseIf Not IsNumeric(strTablica(0)) Or Not IsNumeric(strTablica(1)) Then
-                                Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
-                            End If
-                        ElseIf txtLiczba.Text.IndexOf(".") <> -1 Then
-                            'Sprawdzenie czy liczba
-                            Dim strTablica() As String = txtLiczba.Text.Split(".")
-                            If Not strTablica.Length >= 2 OrElse Not strTablica.Length <= 2 Then
-                                Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
-                            ElseIf Not IsNumeric(strTablica(0)) Or Not IsNumeric(strTablica(1)) Then
                                 Me.ctrToolTipNew.aapItems.aafChangeTooltip(Me.txtLiczba, Nothing, clsTooltipItem.enuTyp.Blad, "BŁĄD", "Niepoprawna wartość!")
                             End If
                         ElseIf txtLiczba.Text.IndexOf("/") <> -1 Then
@@ -438,19 +379,7 @@ Friend Class frmEdytorTekstowRozwiniecia
             shtAsciiKod = Asc(e.KeyChar)
 
             Select Case CType(cmbTyp.aapSelectedItemID, modEdytorTekstow.enuUslugaEdytorTyp)
-                Case modEdytorTekstow.enuUslugaEdytorTyp.Liczba_Typ_Pits
-                    Select Case shtAsciiKod
-                        Case vbKeyBack   'BACKSPACE
-                        Case vbKeyReturn 'ENTER
-                            e.Handled = True
-                            shtAsciiKod = 0
-                        Case 0 To 32
-                            shtAsciiKod = 0
-                        Case 48 To 57  'Znaki od '0' do '9'
-                        Case Else
-                            e.Handled = True
-                    End Select
-                Case modEdytorTekstow.enuUslugaEdytorTyp.Liczba, modEdytorTekstow.enuUslugaEdytorTyp.Liczba_Typ_Pism, modEdytorTekstow.enuUslugaEdytorTyp.Liczba_Typ_Oswiadczen, modEdytorTekstow.enuUslugaEdytorTyp.Liczba_Typ_Postanowien, modEdytorTekstow.enuUslugaEdytorTyp.Liczba_Zastepcza_MT, modEdytorTekstow.enuUslugaEdytorTyp.Liczba_Typ_Podan
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Liczba
                     Select Case shtAsciiKod
                         Case vbKeyBack   'BACKSPACE
                         Case vbKeyReturn 'ENTER
@@ -473,7 +402,7 @@ Friend Class frmEdytorTekstowRozwiniecia
                         Case Else
                             e.Handled = True
                     End Select
-                Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_zl, modEdytorTekstow.enuUslugaEdytorTyp.Kwota_usd, modEdytorTekstow.enuUslugaEdytorTyp.Kwota_euro, modEdytorTekstow.enuUslugaEdytorTyp.Kwota_chf
                     Select Case shtAsciiKod
                         Case vbKeyBack   'BACKSPACE
                         Case vbKeyReturn 'ENTER
@@ -484,21 +413,6 @@ Friend Class frmEdytorTekstowRozwiniecia
                         Case 48 To 57  'Znaki od '0' do '9'
                         ' Separators are always let through here, so "1.2.3" can be typed; the
                         ' check on OK rejects it.
-                        Case 46, 44
-                            Exit Sub
-                        Case Else
-                            e.Handled = True
-                    End Select
-                Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_Slownie
-                    Select Case shtAsciiKod
-                        Case vbKeyBack   'BACKSPACE
-                        Case vbKeyReturn 'ENTER
-                            e.Handled = True
-                            shtAsciiKod = 0
-                        Case 0 To 32
-                            shtAsciiKod = 0
-                        Case 48 To 57  'Znaki od '0' do '9'
-                            Exit Sub
                         Case 46, 44
                             Exit Sub
                         Case Else
@@ -557,28 +471,6 @@ Friend Class frmEdytorTekstowRozwiniecia
                             Else
                                 Exit Sub
                             End If
-                    End Select
-                Case modEdytorTekstow.enuUslugaEdytorTyp.Liczba_OS
-                    Select Case shtAsciiKod
-                        Case vbKeyBack   'BACKSPACE
-                        Case vbKeyReturn 'ENTER
-                            e.Handled = True
-                            shtAsciiKod = 0
-                        Case 0 To 32
-                            shtAsciiKod = 0
-                        Case 48 To 57  'Znaki od '0' do '9'
-                            Exit Sub
-                        ' Only one slash is accepted; a second one moves the caret after the
-                        ' first. Dots and commas are dropped for this type.
-                        Case 47
-                            If txtLiczba.Text.IndexOf("/") <> -1 Then
-                                txtLiczba.SelectionStart = txtLiczba.Text.IndexOf("/") + 1
-                                e.Handled = True
-                            Else
-                                Exit Sub
-                            End If
-                        Case Else
-                            e.Handled = True
                     End Select
             End Select
 

@@ -248,7 +248,7 @@ Public Class frmKalkulatorRejenta
             Dim oDokumenty As New clsKalkulatorRejentaDokumenty
             For intRow = 0 To dgDokumenty.aapWiersze.count(clsGridTabelaWiersze.enuCountParam.All) - 1
                 If dgDokumenty.aapWiersze.Item(intRow).aapIsEmpty = False Then
-                    oDokumenty.aafAdd(New clsKalkulatorRejentaDokument(dgDokumenty.aapWiersze.Item(intRow).aapKomorki.Item(0).aapValue))
+                    oDokumenty.aafAdd(New clsKalkulatorRejentaDokument(dgDokumenty.aapWiersze.Item(intRow).aapKomorki(0).aapValue))
                 End If
             Next
 
@@ -324,7 +324,7 @@ Public Class frmKalkulatorRejenta
             ' same rows.
             For intRow = 0 To dgDokumenty.aapWiersze.count(clsGridTabelaWiersze.enuCountParam.All) - 1
                 If dgDokumenty.aapWiersze.Item(intRow).aapIsEmpty = False Then
-                    strDokumenty = strDokumenty & "<p>" & dgDokumenty.aapWiersze.Item(intRow).aapKomorki.Item(0).aapValue & "</p>" & vbCrLf
+                    strDokumenty = strDokumenty & "<p>" & dgDokumenty.aapWiersze.Item(intRow).aapKomorki(0).aapValue & "</p>" & vbCrLf
                 End If
             Next
             strSzablon = strSzablon.Replace("{{DOKUMENTY}}", strDokumenty)

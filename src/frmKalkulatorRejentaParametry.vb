@@ -23,11 +23,11 @@ Public Class frmKalkulatorRejentaParametry
             ' All five combos get the same list in the same order, and an item's ID is the value
             ' that is saved.
             For intI = 0 To aapZaokrTypy.Count - 1
-                Me.cmbOplSadowa.Items.Add(New clsComboBoxItem(CheckState.Unchecked, aapZaokrTypy.Item(intI).ID, aapZaokrTypy.Item(intI).Nazwa.Trim, Nothing, Nothing, Nothing))
-                Me.cmbPodatekPCC.Items.Add(New clsComboBoxItem(CheckState.Unchecked, aapZaokrTypy.Item(intI).ID, aapZaokrTypy.Item(intI).Nazwa.Trim, Nothing, Nothing, Nothing))
-                Me.cmbPodatekSiD.Items.Add(New clsComboBoxItem(CheckState.Unchecked, aapZaokrTypy.Item(intI).ID, aapZaokrTypy.Item(intI).Nazwa.Trim, Nothing, Nothing, Nothing))
-                Me.cmbSluzebnoscUzytkowanie.Items.Add(New clsComboBoxItem(CheckState.Unchecked, aapZaokrTypy.Item(intI).ID, aapZaokrTypy.Item(intI).Nazwa.Trim, Nothing, Nothing, Nothing))
-                Me.cmbTaksa.Items.Add(New clsComboBoxItem(CheckState.Unchecked, aapZaokrTypy.Item(intI).ID, aapZaokrTypy.Item(intI).Nazwa.Trim, Nothing, Nothing, Nothing))
+                Me.cmbOplSadowa.Items.Add(New clsComboBoxItem(CheckState.Unchecked, aapZaokrTypy.Items(intI).ID, aapZaokrTypy.Items(intI).Nazwa.Trim, Nothing, Nothing, Nothing))
+                Me.cmbPodatekPCC.Items.Add(New clsComboBoxItem(CheckState.Unchecked, aapZaokrTypy.Items(intI).ID, aapZaokrTypy.Items(intI).Nazwa.Trim, Nothing, Nothing, Nothing))
+                Me.cmbPodatekSiD.Items.Add(New clsComboBoxItem(CheckState.Unchecked, aapZaokrTypy.Items(intI).ID, aapZaokrTypy.Items(intI).Nazwa.Trim, Nothing, Nothing, Nothing))
+                Me.cmbSluzebnoscUzytkowanie.Items.Add(New clsComboBoxItem(CheckState.Unchecked, aapZaokrTypy.Items(intI).ID, aapZaokrTypy.Items(intI).Nazwa.Trim, Nothing, Nothing, Nothing))
+                Me.cmbTaksa.Items.Add(New clsComboBoxItem(CheckState.Unchecked, aapZaokrTypy.Items(intI).ID, aapZaokrTypy.Items(intI).Nazwa.Trim, Nothing, Nothing, Nothing))
             Next
             aapZaokrTypy = Nothing
 

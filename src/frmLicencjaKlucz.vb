@@ -53,7 +53,7 @@ Public Class frmLicencjaKlucz
                 Case PelbeTor.clsToolbarObiektBase.enuID.Edycja
                     Dim objKlawisz As PelbeTor.clsToolbarObiektKlawisz
                     objKlawisz = Me.ctrToolbar.aapObiekty.aapItemById(PelbeTor.clsToolbarObiektBase.enuID.Ok)
-                    objKlawisz.aapEnabled = Me.ctrToolbar.aapObiekty.aapItemById(PelbeTor.clsToolbarObiektBase.enuID.Edycja).aapWcisniety
+                    objKlawisz.aapEnabled = CType(Me.ctrToolbar.aapObiekty.aapItemById(PelbeTor.clsToolbarObiektBase.enuID.Edycja), PelbeTor.clsToolbarObiektKlawisz).aapWcisniety
 
             End Select
         Catch ex As Exception

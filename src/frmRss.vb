@@ -188,7 +188,7 @@ Public Class frmRss
                     If MessageBox.Show("Dostępna jest nowa aktualizacja programu QuaviRel (" + objAktualizacjaInfo.aapWersja.ToString + ")." + vbNewLine + vbNewLine +
                                        objAktualizacjaInfo.aapOpis.Trim + vbNewLine + vbNewLine +
                                        "Czy chcesz zainstalować najnowszą wersję programu?", "QuaviRel", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
-                        aafShell(objAktualizacjaInfo.aapPlikSciezka.Trim, "", "")
+                        aafShell(objAktualizacjaInfo.aapPlikSciezka.Trim, "", "", False, ProcessWindowStyle.Normal)
                     End If
                 End If
             End If
