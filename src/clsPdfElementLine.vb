@@ -19,6 +19,22 @@ Public Class clsPdfElementLine
 #End Region
 
     ''' <summary>
+    ''' Konstruktor parametryczny
+    ''' </summary>
+    ''' <param name="objPdfDok">Dokument główny do którego należy obiekt</param>
+    ''' <param name="rObszar">Linia biegnie od lewego górnego do prawego dolnego rogu obszaru</param>
+    ''' <param name="intPenWidth">Szerokość linii</param>
+    ''' <param name="clrForeColor">Kolor linii</param>
+    Friend Sub New(ByRef objPdfDok As clsPdfDokument, ByVal rObszar As RectangleF, ByVal intPenWidth As Integer, _
+                   ByVal clrForeColor As Color)
+
+        Me._pdfDok = objPdfDok
+        Me._Obszar = rObszar
+        Me._PenWidth = intPenWidth
+        Me._ForeColor = clrForeColor
+    End Sub
+
+    ''' <summary>
     ''' Zapis danych do strumienia
     ''' </summary>
     Friend Overrides Function aafSave() As String

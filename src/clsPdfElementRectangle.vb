@@ -18,6 +18,24 @@ Public Class clsPdfElementRectangle
     Private ReadOnly _BackKolor As Color
 #End Region
 
+    ''' <summary>
+    ''' Konstruktor parametryczny
+    ''' </summary>
+    ''' <param name="objPdfDok">Dokument główny do którego należy obiekt</param>
+    ''' <param name="rObszar">Obszar na którym zostanie narysowany prostokąt</param>
+    ''' <param name="intPenWidth">Szerokość linii</param>
+    ''' <param name="clrForeColor">Kolor obramowania</param>
+    ''' <param name="clrBackColor">Kolor tła</param>
+    Friend Sub New(ByRef objPdfDok As clsPdfDokument, ByVal rObszar As RectangleF, ByVal intPenWidth As Integer, _
+                   ByVal clrForeColor As Color, ByVal clrBackColor As Color)
+
+        Me._pdfDok = objPdfDok
+        Me._Obszar = rObszar
+        Me._PenWidth = intPenWidth
+        Me._ForeColor = clrForeColor
+        Me._BackKolor = clrBackColor
+    End Sub
+
 
 #Region "Metody prywatne"
     ''' <summary>

@@ -18,6 +18,45 @@ Partial Public Class clsPdfElementText
     Private ReadOnly _ToolTip As String
 
     ''' <summary>
+    ''' Konstruktor parametryczny
+    ''' </summary>
+    ''' <param name="objPdfDok">Dokument główny do którego należy obiekt</param>
+    ''' <param name="strTekst">Tekst elementu</param>
+    ''' <param name="intFontTyp">Czcionka (z puli zasobów czcionek)</param>
+    ''' <param name="decFontSize">Rozmiar czcionki</param>
+    ''' <param name="rObszar">Obszar tekstu (mm, od lewego górnego)</param>
+    ''' <param name="intAlignment">Wyrównanie tekstu w obszarze</param>
+    ''' <param name="sngRotacja">Obrót tekstu (0 - bez obrotu)</param>
+    ''' <param name="clrForeColor">Kolor tekstu</param>
+    ''' <param name="intInteraktywny">Rodzaj pola formularza (Brak - zwykły tekst)</param>
+    ''' <param name="strNazwa">Nazwa pola formularza</param>
+    ''' <param name="strJavaScript">JavaScript pola formularza</param>
+    ''' <param name="strToolTip">Podpowiedź pola formularza</param>
+    ''' <param name="blnNieUzywany">Nie jest odczytywany przez tę klasę</param>
+    Friend Sub New(ByRef objPdfDok As clsPdfDokument, ByVal strTekst As String, _
+                   ByVal intFontTyp As clsPdfZasobyCzcionki.enuTyp, ByVal decFontSize As Decimal, _
+                   ByVal rObszar As RectangleF, ByVal intAlignment As ContentAlignment, _
+                   ByVal sngRotacja As Single, ByVal clrForeColor As Color, _
+                   ByVal intInteraktywny As clsPdfElementBase.enuInteraktywny, _
+                   ByVal strNazwa As String, ByVal strJavaScript As String, ByVal strToolTip As String, _
+                   ByVal blnNieUzywany As Boolean)
+
+        Me._pdfDok = objPdfDok
+        Me._Tekst = strTekst
+        Me._FontTyp = intFontTyp
+        Me._FontSize = decFontSize
+        Me._Obszar = rObszar
+        Me._Alignment = intAlignment
+        Me._Rotacja = sngRotacja
+        Me._ForeColor = clrForeColor
+        Me.aapInteraktywny = intInteraktywny
+        Me._Nazwa = strNazwa
+        Me._JavaScript = strJavaScript
+        Me._ToolTip = strToolTip
+
+    End Sub
+
+    ''' <summary>
     ''' Zwraca szerokoœæ ci¹gu tekstowego dla bie¿¹cego elementu tekstowego
     ''' (z uwzglêdnieniem klasy czcionki oraz jej rozmiaru)
     ''' </summary>
@@ -217,7 +256,7 @@ Partial Public Class clsPdfElementText
             Dim strDefinicjaTekstu As String = ""
             For intJ As Integer = 0 To _pdfDok.aapPdfZasoby.aapPdfCzcionki.Count - 1
                 strDefinicjaTekstu &= "/F" & (intJ + 1).ToString & " " & _
-                    _pdfDok.aapPdfZasoby.aapPdfCzcionki.Item(intJ).aapID.ToString & " 0 R "
+                    _pdfDok.aapPdfZasoby.aapPdfCzcionki.aapItem(intJ).aapID.ToString & " 0 R "
 
             Next
 
