@@ -98,13 +98,13 @@ Friend Class clsAplikacja
     End Property
     ''' <summary>
     ''' Program Files drive plus a fixed folder. With _ID 1001 this is e.g.
-    ''' "C:\RenneNex\KONFIGURACJA\1001.xml". A Program Files path shorter than two characters makes
-    ''' Substring throw.
+    ''' "C:\RenneNex\KONFIGURACJA\1001.xml"; with no Program Files folder (Mono) it is
+    ''' "\RenneNex\KONFIGURACJA\1001.xml".
     ''' </summary>
     Friend ReadOnly Property aapKonfiguracjaPath() As String
         Get
             Dim strSubPath As String = "KONFIGURACJA\" & _ID.ToString & ".xml"
-            Dim strPath As String = Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles).ToString.Trim.Substring(0, 2) & "\RenneNex\" & strSubPath
+            Dim strPath As String = Left(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles).ToString.Trim, 2) & "\RenneNex\" & strSubPath
             Return strPath
         End Get
     End Property
@@ -244,13 +244,12 @@ Friend Class clsAplikacja
     Friend Function aafSaveKonfiuracja(ByVal IDRin As Integer) As Boolean
         Dim blnReturn As Boolean = False
         Dim sWriter As System.IO.StreamWriter
-        ' Substring(0, 3) keeps the drive's backslash, while aapKonfiguracjaPath uses Substring(0,
-        ' 2).
-        If Not System.IO.Directory.Exists(Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles).Substring(0, 3) & "\RenneNex\") Then
-            System.IO.Directory.CreateDirectory(Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles).Substring(0, 3) & "\RenneNex")
+        ' Left(3) keeps the drive's backslash, while aapKonfiguracjaPath uses Left(2).
+        If Not System.IO.Directory.Exists(Left(Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles), 3) & "\RenneNex\") Then
+            System.IO.Directory.CreateDirectory(Left(Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles), 3) & "\RenneNex")
         End If
-        If Not System.IO.Directory.Exists(Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles).Substring(0, 3) & "\RenneNex\KONFIGURACJA") Then
-            System.IO.Directory.CreateDirectory(Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles).Substring(0, 3) & "\RenneNex\KONFIGURACJA")
+        If Not System.IO.Directory.Exists(Left(Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles), 3) & "\RenneNex\KONFIGURACJA") Then
+            System.IO.Directory.CreateDirectory(Left(Environment.GetFolderPath(System.Environment.SpecialFolder.ProgramFiles), 3) & "\RenneNex\KONFIGURACJA")
         End If
         If System.IO.File.Exists(aapKonfiguracjaPath) Then System.IO.File.Delete(aapKonfiguracjaPath)
         Dim objXml As New clsXml(aapAplikacja.aapNazwa, "KONFIGURACJA", "LOKALNA", "200801")

@@ -48,8 +48,9 @@ Friend Class clsMessagebox
                     MessageBoxButtons = MessageBoxButtons.YesNoCancel
             End Select
 
-            ' strTresc is the message body and strNaglowek the window title.
-            dtrResult = System.Windows.Forms.MessageBox.Show(strTresc, strNaglowek, MessageBoxButtons, Icon)
+            ' The header, the body and the remarks that are given are shown one under another.
+            Dim strKomunikat As String = String.Join(vbNewLine & vbNewLine, New String() {strNaglowek, strTresc, strUwagi}.Where(Function(s) s <> ""))
+            dtrResult = System.Windows.Forms.MessageBox.Show(strKomunikat, "QuaviRel", MessageBoxButtons, Icon)
 
             Return dtrResult
 

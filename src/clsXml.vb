@@ -223,7 +223,7 @@ Public Class clsXml
             .OmitXmlDeclaration = Not blnAddHeader
             .ConformanceLevel = ConformanceLevel.Document
             .Indent = True
-            .Encoding = System.Text.Encoding.UTF8
+            .Encoding = New System.Text.UTF8Encoding(False)
         End With
 
         Dim xmlNewWriter As Xml.XmlWriter
@@ -392,9 +392,9 @@ Public Class clsXml
             ndElement = Me.aafGetElement(xmlParent, index, strElementNazwa)
             If IsNothing(ndElement) = False Then
                 If blnUseBase64 Then
-                    functionReturnValue = System.Text.UTF8Encoding.UTF8.GetString(System.Convert.FromBase64String(ndElement.Attributes.Item(strAtrybutNazwa.Trim.ToUpper).Value))
+                    functionReturnValue = System.Text.UTF8Encoding.UTF8.GetString(System.Convert.FromBase64String(ndElement.Attributes(strAtrybutNazwa.Trim.ToUpper).Value))
                 Else
-                    functionReturnValue = ndElement.Attributes.Item(strAtrybutNazwa.Trim.ToUpper).Value
+                    functionReturnValue = ndElement.Attributes(strAtrybutNazwa.Trim.ToUpper).Value
                 End If
             End If
         Catch e As Exception
@@ -470,7 +470,7 @@ Public Class clsXml
             Dim blnOK As Boolean = False
             Dim ndElement As XmlNode = Me.GetElementsByTagName(strElementNazwa.Trim.ToUpper).Item(index)
             If IsNothing(ndElement) = False Then
-                ndElement.Attributes.Item(strAtrybutNazwa.Trim.ToUpper).Value = strWartosc
+                ndElement.Attributes(strAtrybutNazwa.Trim.ToUpper).Value = strWartosc
                 blnOK = True
             End If
             functionReturnValue = blnOK

@@ -122,7 +122,8 @@ Partial Public Class ctrToolbar
         ' &H100 is WM_KEYDOWN, posted rather than sent, so it is handled only after Load returns
         ' and the parent has laid out the toolbar. The message loop turns it into a character
         ' message, which raises KeyPress on the hidden button and runs aafCalculateScrollbar.
-        PostMessage(_cbtCalculateScrolbar.Handle, &H100, 65, 0)
+        ' Where user32 is missing (not Windows) the scroll arrows wait for the next resize.
+        Try : PostMessage(_cbtCalculateScrolbar.Handle, &H100, 65, 0) : Catch : End Try
 
     End Sub
     Private Sub aafResize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize

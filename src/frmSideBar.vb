@@ -96,7 +96,8 @@ Public Class frmSideBar
     ''' ABM_REMOVE, and the strip reserved at the screen edge is given back.
     ''' </summary>
     Private Sub aafFrmClose(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        RegisterBar()
+        ' The app bar is a Windows shell feature; where shell32 is missing the form just closes.
+        Try : RegisterBar() : Catch : End Try
     End Sub
 
     ''' <summary>
@@ -111,7 +112,8 @@ Public Class frmSideBar
             ' approves.
             Me.ClientSize = New System.Drawing.Size(27, Screen.PrimaryScreen.WorkingArea.Height)
             Me.FormBorderStyle = FormBorderStyle.FixedToolWindow
-            RegisterBar()
+            ' Where shell32 is missing (not Windows) the bar is not docked, and the icons still load.
+            Try : RegisterBar() : Catch : End Try
 
             Me.Invalidate()
 
@@ -296,7 +298,7 @@ Public Class frmSideBar
     Private Sub picRinWarszawa_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles picRinWarszawa.Click
         Try
 
-            aafShell("iexplore.exe", "BŁĄD", "http://notariusze.pl/", False, ProcessWindowStyle.Maximized)
+            aafShell("iexplore.exe", "", "http://notariusze.pl/", False, ProcessWindowStyle.Maximized)
 
         Catch ex As Exception
             modStart.aapAplikacja.aapDiagnostyka.aafBlad(ex.Message, 0, Me.GetType.Name, "picRinWarszawa_Click")
