@@ -310,9 +310,10 @@ Partial Public Class ctrToolbar
                         ' The Y coordinate uses Me.Top because panels are positioned in Parent's
                         ' coordinates.
                         Dim pt As New Point(intStartLeft, Me.Top)
-                        ' An inline (Widoczny) panel sits in the row itself and takes its own
-                        ' width plus the button's width.
-                        If objKlawisz.aapPanelTyp = clsToolbarObiektKlawisz.enuPanelTyp.Widoczny Then
+                        ' An inline (Widoczny) panel, like any panel in Toolbar mode (a strip of
+                        ' toolbar height), sits in the row itself and takes its own width plus the
+                        ' button's width.
+                        If objKlawisz.aapPanelTyp = clsToolbarObiektKlawisz.enuPanelTyp.Widoczny OrElse objPanel.aapTryb = ctrToolbarPanelBase.enuTryb.Toolbar Then
                             CType(objObiekt, clsToolbarObiektKlawisz).aapPanel.Left = pt.X
                             CType(objObiekt, clsToolbarObiektKlawisz).aapPanel.Top = pt.Y
                             CType(objObiekt, clsToolbarObiektKlawisz).aapPanel.aapHeightToolbar = _aapHeight - 2
