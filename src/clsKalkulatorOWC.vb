@@ -144,7 +144,7 @@ Friend Class clsSidGrupaPodatkowaDane
             While intIndex < Me._Stawki.Count AndAlso intFoundIndex = -1
                 If decKwotaNadwyzki > _
                     Me._Stawki.aapItem(intIndex).aapDolnaGranica AndAlso _
-                   decKwotaNadwyzki < Me._Stawki.aapItem(intIndex).aapGornaGranica Then
+                   decKwotaNadwyzki <= Me._Stawki.aapItem(intIndex).aapGornaGranica Then
                     intFoundIndex = intIndex
                 End If
                 intIndex += 1

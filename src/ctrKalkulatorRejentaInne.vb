@@ -108,7 +108,7 @@ Public Class ctrKalkulatorRejentaInne
 
     End Sub
 
-    Private Sub txtKwota_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtKwota_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtKwota.KeyPress
         Try
             Dim aaintKlawisz As Short = Asc(e.KeyChar)
 

@@ -186,8 +186,8 @@ Partial Public Class ctrKalkulatorRejentaSiD
                         End If
                     End If
                     If chkUzytkowanie.Checked Then
-                        If clsMath.aafIsDecimal(txtWartSwiad.Text.Trim) AndAlso clsMath.aafIsDecimal(txtMaxWartosc2.Text.Trim) Then
-                            decWartUzytk = _aapONP.aafUzytkowanie(CDec(txtWartSwiad.Text.Trim), CInt(Me.cmbWiek2.aapSelectedItemID), CDec(txtMaxWartosc2.Text.Trim))
+                        If clsMath.aafIsDecimal(txtWartoscRzeczy.Text.Trim) AndAlso clsMath.aafIsDecimal(txtMaxWartosc2.Text.Trim) Then
+                            decWartUzytk = _aapONP.aafUzytkowanie(CDec(txtWartoscRzeczy.Text.Trim), CInt(Me.cmbWiek2.aapSelectedItemID), CDec(txtMaxWartosc2.Text.Trim))
                         End If
                     End If
 
@@ -272,7 +272,7 @@ Partial Public Class ctrKalkulatorRejentaSiD
             modStart.aapAplikacja.aapDiagnostyka.aafBlad(ex, , Me.Name, "aafTextboxLostfocus")
         End Try
     End Sub
-    Private Sub aafCtrValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbKwota.CheckedChanged, rbGrupa3.CheckedChanged, rbGrupa2.CheckedChanged, rbGrupa1.CheckedChanged, numObdarowani.ValueChanged, numDarujacy.ValueChanged, txtPodstawa.TextChanged, txtNetto.TextChanged, txtMaxWartosc2.TextChanged, txtMaxWartosc.TextChanged, txtArt92PodatekZapl.TextChanged, txtArt92Wartosc.TextChanged, txtArt16WartoscBud.TextChanged, txtArt16PowUzytk.TextChanged, txtArt16PowDarow.TextChanged, txtWartSwiad.TextChanged, txtWartoscRzeczy.TextChanged, cmbWiek2.SelectedValueChanged, cmbWiek.SelectedValueChanged
+    Private Sub aafCtrValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbKwota.CheckedChanged, rbGrupa3.CheckedChanged, rbGrupa2.CheckedChanged, rbGrupa1.CheckedChanged, numObdarowani.ValueChanged, numDarujacy.ValueChanged, txtPodstawa.TextChanged, txtNetto.TextChanged, txtMaxWartosc2.TextChanged, txtMaxWartosc.TextChanged, txtArt92PodatekZapl.TextChanged, txtArt92Wartosc.TextChanged, txtArt16WartoscBud.TextChanged, txtArt16PowUzytk.TextChanged, txtArt16PowDarow.TextChanged, txtWartSwiad.TextChanged, txtWartoscRzeczy.TextChanged, cmbWiek2.SelectedValueChanged, cmbWiek.SelectedValueChanged, chkArt16.CheckedChanged, chkArt92.CheckedChanged, chkSluzebnosc.CheckedChanged, chkUzytkowanie.CheckedChanged
         Try
             If _aapInitOK Then
                 If TypeOf (sender) Is TextBox Then
@@ -301,8 +301,7 @@ Partial Public Class ctrKalkulatorRejentaSiD
     End Sub
 
     ''' <summary>
-    ''' Toggling a box only enables its fields. The amount changes on the next value change, when
-    ''' aafPrzelicz reads the box.
+    ''' Toggling a box enables its fields; aafCtrValueChanged recalculates the amount.
     ''' </summary>
     Private Sub aafCheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkArt16.CheckedChanged, chkArt92.CheckedChanged, chkSluzebnosc.CheckedChanged, chkUzytkowanie.CheckedChanged
         Try

@@ -152,7 +152,7 @@ Public Class ctrKalkulatorRejentaTaksa
     ''' Typed keys are filtered, but pasted text still reaches here, so both fields are checked
     ''' before recalculating.
     ''' </summary>
-    Private Sub aafValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles num1000zl.ValueChanged, num600zl.ValueChanged, num300zl.ValueChanged, num300zl.ValueChanged, num200zl.ValueChanged, num150zl.ValueChanged, num100zl.ValueChanged, num80zl.ValueChanged, num60zl.ValueChanged, num50zl.ValueChanged, num40zl.ValueChanged, num30zl.ValueChanged, num20zl.ValueChanged, rbUlamekCalosc.CheckedChanged, rbUlamekDziesietna.CheckedChanged, rbUlamekPolowa.CheckedChanged, rbUlamekCwierc.CheckedChanged, rbUlamekKwota.CheckedChanged, txtKwotaProtestu.TextChanged, txtPodstawa.TextChanged
+    Private Sub aafValueChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles num1000zl.ValueChanged, num600zl.ValueChanged, num300zl.ValueChanged, num300zl.ValueChanged, num200zl.ValueChanged, num150zl.ValueChanged, num100zl.ValueChanged, num80zl.ValueChanged, num60zl.ValueChanged, num50zl.ValueChanged, num40zl.ValueChanged, num30zl.ValueChanged, num20zl.ValueChanged, rbUlamekCalosc.CheckedChanged, rbUlamekDziesietna.CheckedChanged, rbUlamekPolowa.CheckedChanged, rbUlamekCwierc.CheckedChanged, rbUlamekKwota.CheckedChanged, txtKwotaProtestu.TextChanged, txtPodstawa.TextChanged, chk1GrPodatkowa.CheckedChanged
         Try
             If Not _aapInitOK Then
                 Exit Sub
