@@ -82,7 +82,7 @@ Friend Class clsGridTabelaWiersze
   Friend Sub New(ByRef objCtrDatagrid As ctrGridTabela)
     _mctrDataGrid = objCtrDatagrid
   End Sub
-  Friend ReadOnly Property Item(ByVal index As Integer) As clsGridTabelaWiersz
+  Default Friend ReadOnly Property Item(ByVal index As Integer) As clsGridTabelaWiersz
     Get
       Return DirectCast(List.Item(index), clsGridTabelaWiersz)
     End Get
