@@ -330,12 +330,7 @@ Public Class frmKalkulatorRejenta
             strSzablon = strSzablon.Replace("{{DOKUMENTY}}", strDokumenty)
 
             'Odnajdź katalog %temp%
-            HTMLTemp = System.Environment.GetEnvironmentVariable("Temp")
-            ' The temp directory value may or may not end with a backslash, so one is added when
-            ' missing.
-            If Not HTMLTemp.EndsWith("\") Then
-                HTMLTemp = HTMLTemp & "\"
-            End If
+            HTMLTemp = Path.GetTempPath
             ' The file name is fixed, so each print replaces the previous file. If that file is
             ' locked, Delete throws and the print is aborted with a logged error.
             HTMLTemp = HTMLTemp & "RenneNex-wyrdruk.html"
