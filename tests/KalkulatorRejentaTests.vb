@@ -212,17 +212,13 @@ Public Class KalkulatorRejentaTests
         frm.dgDokumenty.aapWiersze(0).aapKomorki(0).aapValue = "Odpis z księgi wieczystej"
         Dim strPlik As String = IO.Path.Combine(IO.Path.GetTempPath, "RenneNex-wyrdruk.html")
         IO.File.Delete(strPlik)
-        ' Przeglądarkę (xdg-open) zastępuje na czas wydruku skrypt, który niczego nie otwiera.
-        Dim strBin As String = IO.Directory.CreateDirectory(IO.Path.Combine(IO.Path.GetTempPath, "pelbetor-testy-bin")).FullName
-        IO.File.WriteAllText(IO.Path.Combine(strBin, "xdg-open"), "#!/bin/sh" & vbLf)
-        Process.Start("chmod", "+x " & IO.Path.Combine(strBin, "xdg-open")).WaitForExit()
-        Dim strPath As String = Environment.GetEnvironmentVariable("PATH")
-        Environment.SetEnvironmentVariable("PATH", strBin & IO.Path.PathSeparator & strPath)
-        Try
-            Klik(clsToolbarObiektBase.enuID.Drukuj)
-        Finally
-            Environment.SetEnvironmentVariable("PATH", strPath)
-        End Try
+        Dim strDziennik As String = Environment.GetEnvironmentVariable("PELBETOR_BROWSER_LOG")
+        IO.File.Delete(strDziennik)
+        Klik(clsToolbarObiektBase.enuID.Drukuj)
+        ' Przeglądarka (stubs/bin) zapisuje, co kazano jej otworzyć.
+        Dim dtKoniec As Date = Date.Now.AddSeconds(10)
+        While Not IO.File.Exists(strDziennik) AndAlso Date.Now < dtKoniec : Threading.Thread.Sleep(100) : End While
+        Assert.Equal(strPlik, IO.File.ReadAllText(strDziennik).Trim)
 
         Dim strWydruk As String = IO.File.ReadAllText(strPlik)
         Assert.Contains("Umowa sprzedaży", strWydruk)
