@@ -295,9 +295,8 @@ Friend Class clsEdytorTekstowParametry
 			' aafToXmlString when the text is produced.
 			blnXmlInit = False
 		Else
-			' The new document is created with the same last argument as the documents built
-			' in aafXMLSaveParams.
-			xmlDoc = New clsXml(aapAplikacja.aapNazwa, "", "KONFIGURACJA", "200801")
+			' The new document gets the header the licences write to the same file (clsXyz).
+			xmlDoc = New clsXml(aapAplikacja.aapNazwa, "SIECIOWA", "KONFIGURACJA", "200801")
 		End If
 
 		xmlDocPar = aafXMLSaveParams()
