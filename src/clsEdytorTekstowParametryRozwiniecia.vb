@@ -286,6 +286,19 @@ Friend Class clsEdytorTekstowParametryRozwiniecia
 
         End Select
 
+        ' The values set for the type are its defaults: aafClear restores them and
+        ' aafGetParametr returns them for blnDomyslne.
+        Me.aapPrzypadek.atrWartoscDomyslna = Me.aapPrzypadek.atrWartosc
+        Me.aapFormat.atrWartoscDomyslna = Me.aapFormat.atrWartosc
+        Me.aapPrefix1.atrWartoscDomyslna = Me.aapPrefix1.atrWartosc
+        Me.aapPrefix2.atrWartoscDomyslna = Me.aapPrefix2.atrWartosc
+        Me.aapSeparator1.atrWartoscDomyslna = Me.aapSeparator1.atrWartosc
+        Me.aapPar1.atrWartoscDomyslna = Me.aapPar1.atrWartosc
+        Me.aapSeparator2.atrWartoscDomyslna = Me.aapSeparator2.atrWartosc
+        Me.aapPar2.atrWartoscDomyslna = Me.aapPar2.atrWartosc
+        Me.aapSuffix1.atrWartoscDomyslna = Me.aapSuffix1.atrWartosc
+        Me.aapSuffix2.atrWartoscDomyslna = Me.aapSuffix2.atrWartosc
+
     End Sub
     ''' <summary>
     ''' Reads the element at the given index under xmlParent into this object's attributes, using

@@ -335,8 +335,8 @@ Partial Public Class frmEdytorTekstowParametry
     End Sub
     Private Sub cbtRozwinieciaPrzywrocDomyslne_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cbtRozwinieciaPrzywrocDomyslne.Click
         Try
-            ' The item ID picks which collection to reset. An ID not listed here, 9 for example,
-            ' resets nothing, but the controls are still reloaded below.
+            ' The item ID picks which collection to reset. An ID not listed here resets nothing,
+            ' but the controls are still reloaded below.
             Select Case CInt(cmbRozwiniecieTyp.aapSelectedItemID)
                 Case 11
                     _aapEdytorTekstowParametry.aapRozwiniecieData.aafClear()
@@ -358,6 +358,8 @@ Partial Public Class frmEdytorTekstowParametry
                     _aapEdytorTekstowParametry.aapRozwiniecieLiczba.aafClear()
                 Case 8
                     _aapEdytorTekstowParametry.aapRozwiniecieNrDzialki.aafClear()
+                Case 9
+                    _aapEdytorTekstowParametry.aapRozwiniecieUlamek.aafClear()
                 Case 6
                     _aapEdytorTekstowParametry.aapRozwiniecieObszar.aafClear()
                 Case 5
