@@ -52,12 +52,10 @@ Partial Public Class frmEdytorTekstowParametry
                                 _strPrzyklady(3) = _sztabl(3)
                                 _rejrozs = Nothing
 
-                            Case modEdytorTekstow.enuUslugaEdytorTyp.KsiegaWieczysta _
-                               , modEdytorTekstow.enuUslugaEdytorTyp.Nr_dzialki
+                            Case modEdytorTekstow.enuUslugaEdytorTyp.Nr_dzialki
                                 '------------ przykładowe cyfry z przełomami
                                 _numtmp = "1122,34"
-                                ' A plot number gets a slash sample instead of the comma sample
-                                ' shared by the other types in this group.
+                                ' A plot number gets a slash sample instead of the comma sample.
                                 If cmbRozwiniecieTyp.aapSelectedItemID = modEdytorTekstow.enuUslugaEdytorTyp.Nr_dzialki Then
                                     _numtmp = "1234/98"
                                 End If
@@ -410,15 +408,16 @@ Partial Public Class frmEdytorTekstowParametry
                 If tabWidok.SelectedIndex = 0 And cmbRozwiniecieTyp.SelectedIndex = -1 Then
                     txtPrzyklad.Text = ""
                 Else
-                    ' The header declares code page 1250 and East European charset fonts, so
-                    ' Polish letters and the Chr(160) hard spaces are read in that code page.
+                    ' The header declares code page 1250 and East European charset fonts. Polish
+                    ' letters and the Chr(160) hard spaces go in as \u escapes, so they do not
+                    ' depend on the code page the text reaches the control in (Mono: ASCII).
                     ' _sttmp goes before the body as its opening formatting.
                     txtPrzyklad.Rtf = "{\rtf1\ansi\ansicpg1250\deff0\deflang1045" & _
                         "{\fonttbl" & _
                             "{\f0\froman\fprq2\fcharset238{\*\fname Times New Roman;}Times New Roman CE;}" & _
                             "{\f1\fswiss\fcharset238{\*\fname Arial;}Arial CE;}" & _
                             "{\f2\fmodern\fprq1\fcharset238{\*\fname Courier New;}Courier New CE;}" & _
-                        "}" & _sttmp & _strPrzyklady(0) & "\par}"
+                        "}" & _sttmp & String.Concat(_strPrzyklady(0).Select(Function(c) If(AscW(c) > 127, "\u" & AscW(c) & "?", c))) & "\par}"
                 End If
                 skipit = True
             End If
