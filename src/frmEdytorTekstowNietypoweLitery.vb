@@ -45,9 +45,9 @@ Public Class frmEdytorTekstowNietypoweLitery
             Dim intZnak As Integer = 0
             For intZnak = 0 To UBound(aapWspLiters)
                 ' Each item reads as space, letter, spaces, then the code padded to four digits,
-                ' e.g. 167 gives "ALT+0167". Chr maps codes above 127 through the current ANSI
-                ' code page.
-                cmbLitery.Items.Add(" " + Chr(aapWspLiters(intZnak)) + "        ALT+" + Format(aapWspLiters(intZnak), "0000"))
+                ' e.g. 167 gives "ALT+0167". The codes are those of code page 1250 (165 is Ą),
+                ' whatever the current culture's ANSI code page.
+                cmbLitery.Items.Add(" " + System.Text.Encoding.GetEncoding(1250).GetString(New Byte() {aapWspLiters(intZnak)}) + "        ALT+" + Format(aapWspLiters(intZnak), "0000"))
             Next
             ' Starting with no selection makes confirming without a choice fail the check.
             cmbLitery.SelectedIndex = -1
