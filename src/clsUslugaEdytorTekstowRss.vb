@@ -1000,10 +1000,10 @@ Public Class clsUslugaEdytorTekstowRss
 
                             '1 - DATA TYP LICZBY - SZEROKIE ------------------------'
                         ElseIf strParser(4).Length = 10 AndAlso _
-                            clsMath.aafIsInteger(strParser(4).Substring(0, 2)) And _
-                            clsMath.aafIsInteger(strParser(4).Substring(3, 2)) And _
-                            clsMath.aafIsInteger(strParser(4).Substring(6, 4)) And _
-                            Not clsMath.aafIsInteger(strParser(4).Substring(2, 1)) And _
+                            clsMath.aafIsInteger(strParser(4).Substring(0, 2)) AndAlso _
+                            clsMath.aafIsInteger(strParser(4).Substring(3, 2)) AndAlso _
+                            clsMath.aafIsInteger(strParser(4).Substring(6, 4)) AndAlso _
+                            Not clsMath.aafIsInteger(strParser(4).Substring(2, 1)) AndAlso _
                             Not clsMath.aafIsInteger(strParser(4).Substring(5, 1)) Then
                             ' Two digits, separator, two digits, separator, four digits. Any
                             ' non-digit character is accepted as a separator.
@@ -1011,10 +1011,10 @@ Public Class clsUslugaEdytorTekstowRss
 
                             '2 - DATA TYP LICZBY - WĄSKIE------------------------'
                         ElseIf strParser(4).Length = 10 AndAlso _
-                            clsMath.aafIsInteger(strParser(4).Substring(0, 4)) And _
-                            clsMath.aafIsInteger(strParser(4).Substring(5, 2)) And _
-                            clsMath.aafIsInteger(strParser(4).Substring(8, 2)) And _
-                            Not clsMath.aafIsInteger(strParser(4).Substring(4, 1)) And _
+                            clsMath.aafIsInteger(strParser(4).Substring(0, 4)) AndAlso _
+                            clsMath.aafIsInteger(strParser(4).Substring(5, 2)) AndAlso _
+                            clsMath.aafIsInteger(strParser(4).Substring(8, 2)) AndAlso _
+                            Not clsMath.aafIsInteger(strParser(4).Substring(4, 1)) AndAlso _
                             Not clsMath.aafIsInteger(strParser(4).Substring(7, 1)) Then
 
                             ' Four digits first, then two-digit groups, each separated by a
@@ -1023,27 +1023,27 @@ Public Class clsUslugaEdytorTekstowRss
 
                             '1 - DATA TYP LICZBY - WĄSKIE ------------------------------
                         ElseIf strParser(4).Length = 9 AndAlso _
-                            clsMath.aafIsInteger(strParser(4).Substring(0, 4)) And _
-                            clsMath.aafIsInteger(strParser(4).Substring(5, 2)) And _
-                            clsMath.aafIsInteger(strParser(4).Substring(8, 1)) And _
-                            Not clsMath.aafIsInteger(strParser(4).Substring(4, 1)) And _
+                            clsMath.aafIsInteger(strParser(4).Substring(0, 4)) AndAlso _
+                            clsMath.aafIsInteger(strParser(4).Substring(5, 2)) AndAlso _
+                            clsMath.aafIsInteger(strParser(4).Substring(8, 1)) AndAlso _
+                            Not clsMath.aafIsInteger(strParser(4).Substring(4, 1)) AndAlso _
                             Not clsMath.aafIsInteger(strParser(4).Substring(7, 1)) Then
                             ' Four digits, two digits, then a single final digit.
                             enuTypLiczby = enuUslugaEdytorTyp.Data
 
                             '2 - DATA TYP LICZBY - WĄSKIE ------------------------'
                         ElseIf strParser(4).Length = 9 AndAlso _
-                            clsMath.aafIsInteger(strParser(4).Substring(0, 4)) And _
-                            clsMath.aafIsInteger(strParser(4).Substring(5, 1)) And _
-                            clsMath.aafIsInteger(strParser(4).Substring(7, 2)) And _
-                            Not clsMath.aafIsInteger(strParser(4).Substring(4, 1)) And _
+                            clsMath.aafIsInteger(strParser(4).Substring(0, 4)) AndAlso _
+                            clsMath.aafIsInteger(strParser(4).Substring(5, 1)) AndAlso _
+                            clsMath.aafIsInteger(strParser(4).Substring(7, 2)) AndAlso _
+                            Not clsMath.aafIsInteger(strParser(4).Substring(4, 1)) AndAlso _
                             Not clsMath.aafIsInteger(strParser(4).Substring(6, 1)) Then
                             ' Four digits, a single digit, then two digits.
                             enuTypLiczby = enuUslugaEdytorTyp.Data
 
                             '1 - OBSZAR TYP LICZBY ------------------------------------'
                         ElseIf strParser(4).Length >= 7 AndAlso _
-                            strParser(4).Substring(strParser(4).Length - 3, 1) = "." And _
+                            strParser(4).Substring(strParser(4).Length - 3, 1) = "." AndAlso _
                             strParser(4).Substring(strParser(4).Length - 6, 1) = "." Then
                             ' Dots three and six characters from the end, for example "12.34.56".
                             ' This is reached only when no date shape matched.

@@ -179,7 +179,7 @@ Public Class ctrKalkulatorPeselNipRegonIban
         Catch ex As Exception : aapAplikacja.aapDiagnostyka.aafBlad(ex, 0, Me.Name, "txtNumer_TextChanged")
         End Try
     End Sub
-    Private Sub rb_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbIBAN.CheckedChanged, rbPESEL.CheckedChanged, rbPESEL.CheckedChanged, rbNIP.CheckedChanged
+    Private Sub rb_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbIBAN.CheckedChanged, rbPESEL.CheckedChanged, rbREGON.CheckedChanged, rbNIP.CheckedChanged
         Try
             ' Rerunning the TextChanged logic revalidates the number and updates MaxLength and the
             ' key filter for the newly chosen type.
