@@ -91,7 +91,7 @@ Friend Class clsAktualizacje
         strDane &= ",""intTryb"":""" & enuAktualizacjaTryb.AUTOMATYCZNY & """"
         strDane &= "}"
         objWebSerwisAaktualizuj = New clsWebSerwis
-        Dim strResponse As String = objWebSerwisAaktualizuj.aafPobierzDane("https://u1.example/webserwis", "appRenneNexAplikacje_sysAktualizacje.aafWebserwis", strDane)
+        Dim strResponse As String = objWebSerwisAaktualizuj.aafPobierzDane(My.Settings.WebSerwisAktualizacjeUrl, "appRenneNexAplikacje_sysAktualizacje.aafWebserwis", strDane)
         ' Handled by aafGotResponse in this class, on the same pool thread.
         RaiseEvent aaeResponse(strResponse)
     End Sub

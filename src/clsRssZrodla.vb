@@ -18,27 +18,27 @@ Public Class clsRssZrodla
         ' so loading and merging then produce nothing.
         Select Case aapAplikacja.IDRin
             Case 15
-                Me.aafAdd(New clsRssZrodlo(1, "RIN Warszawa", "", "http://warszawa.notariat.info.pl/rss/2"))
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Warszawa", "", My.Settings.RssUrl & "2"))
             Case 17
-                Me.aafAdd(New clsRssZrodlo(1, "RIN Wrocław", "", "http://warszawa.notariat.info.pl/rss/3"))
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Wrocław", "", My.Settings.RssUrl & "3"))
             Case 9
-                Me.aafAdd(New clsRssZrodlo(1, "RIN Katowice", "", "http://warszawa.notariat.info.pl/rss/4"))
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Katowice", "", My.Settings.RssUrl & "4"))
             Case 10
-                Me.aafAdd(New clsRssZrodlo(1, "RIN Białystok", "", "http://warszawa.notariat.info.pl/rss/5"))
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Białystok", "", My.Settings.RssUrl & "5"))
             Case 11
-                Me.aafAdd(New clsRssZrodlo(1, "RIN Kraków", "", "http://warszawa.notariat.info.pl/rss/6"))
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Kraków", "", My.Settings.RssUrl & "6"))
             Case 12
-                Me.aafAdd(New clsRssZrodlo(1, "RIN Rzeszów", "", "http://warszawa.notariat.info.pl/rss/7"))
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Rzeszów", "", My.Settings.RssUrl & "7"))
             Case 13
-                Me.aafAdd(New clsRssZrodlo(1, "RIN Łódź", "", "http://warszawa.notariat.info.pl/rss/8"))
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Łódź", "", My.Settings.RssUrl & "8"))
             Case 14
-                Me.aafAdd(New clsRssZrodlo(1, "RIN Szczecin", "", "http://warszawa.notariat.info.pl/rss/9"))
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Szczecin", "", My.Settings.RssUrl & "9"))
             Case 16
-                Me.aafAdd(New clsRssZrodlo(1, "RIN Lublin", "", "http://warszawa.notariat.info.pl/rss/10"))
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Lublin", "", My.Settings.RssUrl & "10"))
             Case 18
-                Me.aafAdd(New clsRssZrodlo(1, "RIN Poznań", "", "http://warszawa.notariat.info.pl/rss/11"))
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Poznań", "", My.Settings.RssUrl & "11"))
             Case 19
-                Me.aafAdd(New clsRssZrodlo(1, "RIN Gdańsk", "", "http://warszawa.notariat.info.pl/rss/12"))
+                Me.aafAdd(New clsRssZrodlo(1, "RIN Gdańsk", "", My.Settings.RssUrl & "12"))
 
         End Select
     End Sub

@@ -176,7 +176,7 @@ Friend Class clsXyz
             strMessage &= "}"
 
             aeaClient = New clsWebSerwis
-            strResponse = aeaClient.aafPobierzDane("https://licencje.example/webserwis", "appRenneNexAplikacje_sysLicencje.aafWebserwis", strMessage)
+            strResponse = aeaClient.aafPobierzDane(My.Settings.WebSerwisLicencjeUrl, "appRenneNexAplikacje_sysLicencje.aafWebserwis", strMessage)
 
             objJson = New clsJson
             objXMLDoc = objJson.aafParse(strResponse)
@@ -710,6 +710,9 @@ Friend Class clsXyz
 
     Friend Function aafGetVolumeSNRemote() As String
         Dim strVolumeSN As String
+
+        'Wolumen systemowy tego komputera (ten sam, który aafGetVolumeSNLocal zapisuje jako KPar2)
+        strVolumeSN = aafGetVolumeSNLocal()
 
         Return (strVolumeSN)
     End Function

@@ -17,6 +17,33 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("http://warszawa.notariat.info.pl/rss/")>  _
+        Public ReadOnly Property RssUrl() As String
+            Get
+                Return CType(Me("RssUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://licencje.example/webserwis")>  _
+        Public ReadOnly Property WebSerwisLicencjeUrl() As String
+            Get
+                Return CType(Me("WebSerwisLicencjeUrl"),String)
+            End Get
+        End Property
+        
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),  _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
+         Global.System.Configuration.DefaultSettingValueAttribute("https://u1.example/webserwis")>  _
+        Public ReadOnly Property WebSerwisAktualizacjeUrl() As String
+            Get
+                Return CType(Me("WebSerwisAktualizacjeUrl"),String)
+            End Get
+        End Property
     End Class
 End Namespace
 
