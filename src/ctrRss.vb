@@ -447,6 +447,15 @@ Public Class ctrRss
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Po zmianie izby źródła są tworzone od nowa (clsRssZrodla czyta IDRin) i wczytywane.
+    ''' </summary>
+    Friend Sub aafZrodlaZmien()
+        _aapRssZrodla = New clsRssZrodla
+        _aapRssZrodla.aafReadWiadomosciFromUrl()
+        Me.Refresh()
+    End Sub
+
     Private Sub _aapTimerRefresh_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles _aapTimerRefresh.Tick
         Try
             Dim i As Integer = 0

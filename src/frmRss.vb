@@ -50,6 +50,7 @@ Public Class frmRss
 
 
     Private _aapLicznik As Integer = 0
+    Private Delegate Sub aafGotWebserwisResponseCallback(blnResponse As Boolean, colAktualizacje As clsAktualizacje)
     Private _aapKategorieTmp As New ArrayList
     Public Const WM_NCHITTEST As Integer = &H84
 
@@ -175,6 +176,11 @@ Public Class frmRss
     'POWROT OD WEBSERWISU
     Private Sub aafGotWebserwisResponse(blnResponse As Boolean, colAktualizacje As clsAktualizacje) Handles _aapAktualizacje.aaeGotResponse
         Try
+            'odpowiedź przychodzi z wątku puli - obsługa w wątku okna
+            If Me.InvokeRequired Then
+                Me.Invoke(New aafGotWebserwisResponseCallback(AddressOf aafGotWebserwisResponse), blnResponse, colAktualizacje)
+                Exit Sub
+            End If
             Dim objAktualizacjaInfo As clsAktualizacjaInfo
             If _aapLicznik > 3 AndAlso blnResponse = False Then
                 _aapTimerPolaczenie.Stop()
@@ -202,7 +208,7 @@ Public Class frmRss
 
     Private Sub ctrRss_aaeKategorieChanged(arKategorie As ArrayList) Handles ctrRss.aaeKategorieChanged
         Try
-            If aafCompareArraylist(arKategorie, _aapKategorieTmp) = True Then
+            If aafCompareArraylist(arKategorie, _aapKategorieTmp) = False Then
                 Dim i As Integer = 0
                 cmbDzial.Items.Clear()
                 cmbDzial.Items.Add(New clsComboBoxItem(False, 0, "WSZYSTKIE"))
@@ -249,7 +255,7 @@ Public Class frmRss
             Dim objFrmKonfiguracja As New frmKonfiguracja
             Dim objResult As DialogResult = objFrmKonfiguracja.ShowDialog()
             If objResult = Windows.Forms.DialogResult.OK Then
-
+                Me.ctrRss.aafZrodlaZmien()
             End If
             objFrmKonfiguracja = Nothing
         Catch ex As Exception
@@ -277,7 +283,7 @@ Public Class frmRss
 
     Private Sub cmbDzial_SelectedValueChanged(sender As System.Object, e As System.EventArgs) Handles cmbDzial.SelectedValueChanged
         Try
-            Me.ctrRss.aapSelectedKategoria = CType(Me.cmbDzial.SelectedItem, clsComboBoxItem).Nazwa.Trim
+            Me.ctrRss.aapSelectedKategoria = CType(Me.cmbDzial.SelectedItem, clsComboBoxItem).Nazwa.Trim.ToUpper
             Me.ctrRss.Focus()
         Catch ex As Exception
             MessageBox.Show(ex.Message, "", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -67,7 +67,7 @@ Friend Module modNarzedzia
     p = New Process()
 
     ' Outside Windows (Mono) the shell opens no addresses or documents: xdg-open does.
-    If Environment.OSVersion.Platform = PlatformID.Unix AndAlso Not strFileName.EndsWith(".exe") Then strArguments = """" & strFileName & """" : strFileName = "xdg-open"
+    If Environment.OSVersion.Platform = PlatformID.Unix AndAlso (Not strFileName.EndsWith(".exe") OrElse strFileName.Contains("://")) Then strArguments = """" & strFileName & """" : strFileName = "xdg-open"
     p.StartInfo.FileName = strFileName
     If strWorkingDirectory.Length > 0 Then
       p.StartInfo.WorkingDirectory = strWorkingDirectory
