@@ -448,7 +448,7 @@ Public Class ctrRss
     End Sub
 
     ''' <summary>
-    ''' Po zmianie izby źródła są tworzone od nowa (clsRssZrodla czyta IDRin) i wczytywane.
+    ''' After a change of chamber the sources are built anew (clsRssZrodla reads IDRin) and loaded.
     ''' </summary>
     Friend Sub aafZrodlaZmien()
         _aapRssZrodla = New clsRssZrodla
