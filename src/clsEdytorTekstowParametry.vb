@@ -240,7 +240,7 @@ Friend Class clsEdytorTekstowParametry
 			' must stay identical.
 			strDysk = .GetDriveName(.GetAbsolutePathName(System.Environment.SystemDirectory))
 		End With
-		strKonfiguracja = strDysk & "\rennenex\KONFIGURACJA"
+		strKonfiguracja = strDysk & "\RenneNex\KONFIGURACJA"
 		strPlik = "1001.S.xml"
 
 		'--| Wczytaj
@@ -278,7 +278,7 @@ Friend Class clsEdytorTekstowParametry
 			'--| Sciezki
 			strDysk = .GetDriveName(.GetAbsolutePathName(System.Environment.SystemDirectory))
 		End With
-		strKonfiguracja = strDysk & "\rennenex\KONFIGURACJA"
+		strKonfiguracja = strDysk & "\RenneNex\KONFIGURACJA"
 		strPlik = "1001.S.xml"
 		strPlikKon = strKonfiguracja & "\" & strPlik
 		'--| Stworz

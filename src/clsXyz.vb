@@ -330,10 +330,10 @@ Friend Class clsXyz
         Dim fs As Object
         fs = CreateObject("Scripting.FileSystemObject")
 
-        'np. ...\rennenex\KONFIGURACJA
+        'np. ...\RenneNex\KONFIGURACJA
         '1001.S.xml
         strDysk = fs.GetDriveName(fs.GetAbsolutePathName(System.Environment.SystemDirectory))
-        strKatalog = strDysk & "\rennenex\KONFIGURACJA"
+        strKatalog = strDysk & "\RenneNex\KONFIGURACJA"
         strPlik = "1001.S.xml"
         strFullFileName = strKatalog & "\" & strPlik
 
@@ -371,10 +371,10 @@ Friend Class clsXyz
         Dim fs As Object
         fs = CreateObject("Scripting.FileSystemObject")
 
-        'np. ...\rennenex\KONFIGURACJA
+        'np. ...\RenneNex\KONFIGURACJA
         '1001.S.xml
         strDysk = fs.GetDriveName(fs.GetAbsolutePathName(System.Environment.SystemDirectory))
-        strKatalog = strDysk & "\rennenex\KONFIGURACJA"
+        strKatalog = strDysk & "\RenneNex\KONFIGURACJA"
         strPlik = "1001.S.xml"
         strFullFileName = strKatalog & "\" & strPlik
 
@@ -435,10 +435,10 @@ Friend Class clsXyz
             Dim fs As Object
             fs = CreateObject("Scripting.FileSystemObject")
 
-            'np. ...\rennenex\KONFIGURACJA
+            'np. ...\RenneNex\KONFIGURACJA
             '1001.S.xml
             strDysk = fs.GetDriveName(fs.GetAbsolutePathName(System.Environment.SystemDirectory))
-            strKatalog = strDysk & "\rennenex\KONFIGURACJA"
+            strKatalog = strDysk & "\RenneNex\KONFIGURACJA"
             strPlik = "1001.S.xml"
             strFullFileName = strKatalog & "\" & strPlik
 
@@ -515,10 +515,10 @@ Friend Class clsXyz
         Dim fs As Object
         fs = CreateObject("Scripting.FileSystemObject")
 
-        'np. ...\rennenex\KONFIGURACJA
+        'np. ...\RenneNex\KONFIGURACJA
         '1001.S.xml
         strDysk = fs.GetDriveName(fs.GetAbsolutePathName(System.Environment.SystemDirectory))
-        strKatalog = strDysk & "\rennenex\KONFIGURACJA"
+        strKatalog = strDysk & "\RenneNex\KONFIGURACJA"
         strPlik = "1001.S.xml"
         strFullFileName = strKatalog & "\" & strPlik
 
@@ -579,10 +579,10 @@ Friend Class clsXyz
         Dim fs As Object
         fs = CreateObject("Scripting.FileSystemObject")
 
-        'np. ...\rennenex\KONFIGURACJA
+        'np. ...\RenneNex\KONFIGURACJA
         '1001.S.xml
         strDysk = fs.GetDriveName(fs.GetAbsolutePathName(System.Environment.SystemDirectory))
-        strKatalog = strDysk & "\rennenex\KONFIGURACJA"
+        strKatalog = strDysk & "\RenneNex\KONFIGURACJA"
         strPlik = "1001.S.xml"
         strFullFileName = strKatalog & "\" & strPlik
 

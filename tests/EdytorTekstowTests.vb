@@ -5,7 +5,7 @@
 Public Class EdytorTekstowTests
 
     ' The settings file under the same name the program gives it (MONO_IOMAP maps it).
-    Private Const PLIK_USTAWIEN As String = "\rennenex\KONFIGURACJA\1001.S.xml"
+    Private Const PLIK_USTAWIEN As String = "\RenneNex\KONFIGURACJA\1001.S.xml"
 
     Public Sub New()
         ' The chamber chosen on the first run (job 1), so the service starts without asking.

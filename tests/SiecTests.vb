@@ -8,7 +8,7 @@ Imports System.Reflection
 Public Class SerwerFixture
     Implements IDisposable
 
-    Friend Const PlikLicencji As String = "\rennenex\KONFIGURACJA\1001.S.xml"
+    Friend Const PlikLicencji As String = "\RenneNex\KONFIGURACJA\1001.S.xml"
     Friend ReadOnly aapSerwer As Serwer.clsSerwer
     Private ReadOnly _aapPliki As New Dictionary(Of String, Byte())
 
