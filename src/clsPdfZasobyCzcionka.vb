@@ -8,7 +8,6 @@ Option Explicit On
 Friend Class clsPdfZasobyCzcionka
 
 #Region "zmienne lokalne"
-    Dim _pdfDok As clsPdfDokument = Nothing
     Dim _ID As Integer = 0
     ''' <summary>Szerokości już zmierzonych znaków</summary>
     Dim _Szerokosci As New Dictionary(Of Char, Integer)
@@ -26,7 +25,6 @@ Friend Class clsPdfZasobyCzcionka
 
     Friend Sub New(ByRef objPdfDok As clsPdfDokument, ByVal intTyp As clsPdfZasobyCzcionki.enuTyp)
 
-        _pdfDok = objPdfDok
         Typ = intTyp
 
     End Sub
