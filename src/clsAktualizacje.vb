@@ -97,11 +97,12 @@ Friend Class clsAktualizacje
     End Sub
     ''' <summary>
     ''' An empty or blank response still gets parsed, with blnResponse False. If anything throws
-    ''' (including a null response at Trim), the exception is swallowed and aaeGotResponse is not
-    ''' raised at all.
+    ''' (including a null response at Trim), the exception is swallowed and, unless it was already
+    ''' raised, aaeGotResponse is raised with False and an empty collection.
     ''' </summary>
     Private Sub aafGotResponse(ByVal strResponse As String) Handles Me.aaeResponse
         Dim blnResponse As Boolean
+        Dim blnWyslano As Boolean = False
         Try
             If strResponse.Trim.Length > 0 Then
                 blnResponse = True
@@ -114,8 +115,12 @@ Friend Class clsAktualizacje
             Dim intStatus As Integer = 0
             Dim strStatusOpis As String = ""
             aafParseOdpowiedzXML(colAktualizacje, intStatus, strStatusOpis, xmlDocument.ChildNodes)
+            blnWyslano = True
             RaiseEvent aaeGotResponse(blnResponse, colAktualizacje)
         Catch ex As Exception
+            If Not blnWyslano Then
+                RaiseEvent aaeGotResponse(False, New clsAktualizacje)
+            End If
         End Try
     End Sub
     ''' <summary>
