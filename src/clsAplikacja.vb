@@ -140,7 +140,9 @@ Friend Class clsAplikacja
                         ' aafReadKonfiguracja throws and the Catch shows the message.
                         If Not System.IO.File.Exists(aapKonfiguracjaPath) Then
                             frmKonfiguracja = New frmKonfiguracja
-                            If frmKonfiguracja.ShowDialog = Windows.Forms.DialogResult.OK Then
+                            Dim dlgWynik As Windows.Forms.DialogResult = frmKonfiguracja.ShowDialog
+                            frmKonfiguracja.Dispose()
+                            If dlgWynik = Windows.Forms.DialogResult.OK Then
                                 ' aafReadKonfiguracja returns True or throws; it has no False
                                 ' path.
                                 If aafReadKonfiguracja() Then
