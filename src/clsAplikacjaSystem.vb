@@ -23,7 +23,7 @@ Public Class clsAplikacjaSystem
                     Case 0
                         strWersjaOSKlienta = "Windows 95"
                     Case 10
-                        If objOSVersion.Version.Revision.ToString = "2222A" Then
+                        If objOSVersion.Version.Build = 2222 Then
                             strWersjaOSKlienta = "Windows 98 Second Edition"
                         Else
                             strWersjaOSKlienta = "Windows 98"
@@ -47,7 +47,9 @@ Public Class clsAplikacjaSystem
                                 strWersjaOSKlienta = "Windows Server 2003"
                         End Select
                     Case 6
-                        strWersjaOSKlienta = "Windows Vista"
+                        If objOSVersion.Version.Minor = 0 Then
+                            strWersjaOSKlienta = "Windows Vista"
+                        End If
                 End Select
         End Select
         ' A blank name means no case matched, so the default text is kept.
