@@ -32,7 +32,7 @@ Friend Class clsBankKonta
       If Not (IsNumeric(strNumerZmiana.Substring(0, 2))) Then strNumerZmiana = strNumerZmiana.Substring(2)
 
       '---------- Czy długość numeru się zgadza? ----------
-      If strNumerZmiana.Trim.Length = 26 Then
+      If strNumerZmiana.Trim.Length = 26 AndAlso System.Text.RegularExpressions.Regex.IsMatch(strNumerZmiana.Trim, "\A[0-9]{26}\z") Then
 
         '---------- Tabela wag do kontroli liczby ----------
         Dim intWagi() As Integer
