@@ -112,6 +112,7 @@ Friend Class clsEdytorTekstowParametryParagrafy
 
     Friend Function aafXMLLoad(ByVal x As clsXml, ByVal xmlParent As Xml.XmlNode, ByVal index As Integer) As Boolean
         x.aafXmlRead(xmlParent, Me, _mIDS_XMLElement, index)
+        aafXMLLoad = True
     End Function
 
     Friend Function aafXMLSave(ByRef x As clsXml, ByRef xmlParent As Xml.XmlNode) As Boolean
@@ -214,6 +215,7 @@ Friend Class clsEdytorTekstowParametryInne
 
     Friend Function aafXMLLoad(ByVal x As clsXml, ByVal xmlParent As Xml.XmlNode, ByVal index As Integer) As Boolean
         x.aafXmlRead(xmlParent, Me, _mIDS_XMLElement, index)
+        aafXMLLoad = True
     End Function
 
     Friend Function aafXMLSave(ByRef x As clsXml, ByRef xmlParent As Xml.XmlNode) As Boolean
@@ -273,6 +275,7 @@ Friend Class clsEdytorTekstowParametryRepertorium
 
     Friend Function aafXMLLoad(ByVal x As clsXml, ByVal xmlParent As Xml.XmlNode, ByVal index As Integer) As Boolean
         x.aafXmlRead(xmlParent, Me, _mIDS_XMLElement, index)
+        aafXMLLoad = True
     End Function
 
     Friend Function aafXMLSave(ByRef x As clsXml, ByRef xmlParent As Xml.XmlNode) As Boolean
@@ -461,6 +464,7 @@ Friend Class clsEdytorTekstowParametrySkrotKlaw
 
     Friend Function aafXMLLoad(ByVal x As clsXml, ByVal xmlParent As Xml.XmlNode, ByVal index As Integer) As Boolean
         x.aafXmlRead(xmlParent, Me, _mIDS_XMLElement, index)
+        aafXMLLoad = True
     End Function
 
     Friend Function aafXMLSave(ByRef x As clsXml, ByRef xmlParent As Xml.XmlNode) As Boolean

@@ -307,6 +307,7 @@ Friend Class clsEdytorTekstowParametryRozwiniecia
     Friend Function aafXMLLoad(ByVal x As clsXml, ByVal xmlParent As System.Xml.XmlNode, _
                                 ByVal index As Integer) As Boolean
         x.aafXmlRead(xmlParent, Me, Me._mstrXMLElement, index)
+        aafXMLLoad = True
     End Function
     ''' <summary>
     ''' Whenever this returns, the result is True. An exception from aafXmlWrite leaves the function
@@ -371,6 +372,8 @@ Friend Class clsEdytorTekstowParametryRozwiniecia
         Me.aapPar2.aafClear()
         Me.aapSuffix1.aafClear()
         Me.aapSuffix2.aafClear()
+
+        aafClear = True
     End Function
 
 

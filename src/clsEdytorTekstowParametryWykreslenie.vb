@@ -63,6 +63,7 @@ Friend Class clsEdytorTekstowParametryWykreslenie
     Friend Function aafXMLLoad(ByVal x As clsXml, ByVal xmlParent As System.Xml.XmlNode, _
                                 ByVal index As Integer) As Boolean
         x.aafXmlRead(xmlParent, Me, Me._mstrXMLElement, index)
+        aafXMLLoad = True
     End Function
     ''' <summary>
     ''' Returns True whenever aafXmlWrite completes. Exceptions from it propagate to the caller.
