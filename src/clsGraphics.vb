@@ -41,7 +41,7 @@ Public Class clsGraphics
         DrawString = New System.Drawing.SizeF(0, 0)
 
         Dim sf As System.Drawing.StringFormat
-        sf = StringFormat.GenericTypographic
+        sf = CType(StringFormat.GenericTypographic.Clone(), System.Drawing.StringFormat)
         ' Trailing spaces count in the measured width, so "ab " measures wider than "ab".
         sf.FormatFlags = sf.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces
 
@@ -59,6 +59,7 @@ Public Class clsGraphics
             DrawString = g.MeasureString(s, f, New System.Drawing.SizeF(r.Width, r.Height), sf)
         End If
 
+        sf.Dispose()
         sf = Nothing
     End Function
     ''' <summary>
