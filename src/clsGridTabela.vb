@@ -348,7 +348,8 @@ Friend Class clsGridTabelaStronnicowanie
     Set(ByVal value As Integer)
       If _mblnEnabled = False Then value = _intMin
       If value <> _intMax Then
-        If _intMax < _intMin Then Throw New Exception("clsDatagridStrony: Wartość maksymalna nie może być mniejsza niż wartość minimalna !!!")
+        If value < _intMin Then Throw New Exception("clsDatagridStrony: Wartość maksymalna nie może być mniejsza niż wartość minimalna !!!")
+        _intMax = value
         If _intBiezacaNumer > _intMax Then _intBiezacaNumer = _intMax
         RaiseEvent aaeDataChanged()
       End If
@@ -481,7 +482,7 @@ Friend Class clsGridTabelaSelection
       Dim blnIns As Boolean = False
       Dim intI As Integer = 0
       For intI = 0 To List.Count - 1
-        If Me.aapItem(intI) > intIndex AndAlso intI < List.Count - 1 Then
+        If Me.aapItem(intI) > intIndex Then
           List.Insert(intI, intIndex)
           aafAdd = intI
           blnIns = True
