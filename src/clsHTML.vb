@@ -320,10 +320,10 @@ Class clsHtml
 									Akapit.WypunktowaniePoziom = dblPointPoziom
 									Akapit.fntSize = dblFontSize
 								Case "LI"
-									' The paragraph is split only when it has more than one
-									' word. A paragraph holding just the single space word
-									' left after a tag is reused for this item.
-									If Akapit.Wyrazy.Count > 1 Then
+									' The paragraph is split when it holds any word other
+									' than the single space word left after a tag. A paragraph
+									' holding just that word is reused for this item.
+									If Akapit.Wyrazy.Count > 1 OrElse (Akapit.Wyrazy.Count = 1 AndAlso Akapit.Wyrazy(0).Tekst <> " ") Then
 										DokumentWydruk.Akapity.Add(Akapit.Clone)
 										Akapit = Nothing
 										Akapit = New clsDokumentWydruk.clsAkapity.clsAkapit
@@ -427,17 +427,18 @@ Class clsHtml
 									If Regex.Match(strBuffer, patternBold, RegexOptions.IgnoreCase).Success Then
 										' The style is added to the paragraph itself, so it
 										' applies under every word of the paragraph.
-										Akapit.fntStyle += FontStyle.Bold
+										Akapit.fntStyle = Akapit.fntStyle Or FontStyle.Bold
 									End If
 									'Czy italic
 									If Regex.Match(strBuffer, patternItalic, RegexOptions.IgnoreCase).Success Then
-										Akapit.fntStyle += FontStyle.Italic
+										Akapit.fntStyle = Akapit.fntStyle Or FontStyle.Italic
 									End If
 									'Czy underline
 									If Regex.Match(strBuffer, patternUnderline, RegexOptions.IgnoreCase).Success Then
-										Akapit.fntStyle += FontStyle.Underline
+										Akapit.fntStyle = Akapit.fntStyle Or FontStyle.Underline
 									End If
 									'Ustawienie wyrównania HPos 
+									iAlignment = enuAlignment.DoLewejGornej
 									Dim regularMatchHPos As Match = Regex.Match(strBuffer, patternHAlign, RegexOptions.IgnoreCase)
 									If regularMatchHPos.Success Then
 										If regularMatchHPos.Value.ToLower.IndexOf("right") <> -1 Then
@@ -448,7 +449,9 @@ Class clsHtml
 									End If
 									' A div does not start a new paragraph. Its alignment
 									' applies to the paragraph currently being built.
-									Akapit.HorizontalAlign = iAlignment
+									If Not blnZamknietyTag Then
+										Akapit.HorizontalAlign = iAlignment
+									End If
 							End Select
 							strBuffer = ""
 							enuStan = enuParserStan.Tresc
@@ -481,6 +484,8 @@ Class clsHtml
 										' like a space.
 										fAddWyraz(Akapit, strBuffer & strLetter, kolor, fsStyl)
 										strBuffer = ""
+									Else
+										fAddWyraz(Akapit, strLetter, kolor, fsStyl)
 									End If
 
 								Case Else
@@ -574,6 +579,7 @@ Class clsHtml
 			Dim sngIncY As Single = 0.0F
 			Dim blnKoniecObszaru As Boolean = False
 			Dim fntWyraz As Font = Nothing
+			Dim HAlignObszar As StringAlignment = HAlign
 
 			sizTresc.Width = 0
 			sizTresc.Height = 0
@@ -614,6 +620,7 @@ Class clsHtml
 						sngPointOffsetX = .fntSize / 10
 					End If
 					If IsNothing(fntWyraz) OrElse (fntWyraz.Style <> .fntStyle OrElse fntWyraz.Size <> .fntSize / 3) Then
+						If Not IsNothing(fntWyraz) Then fntWyraz.Dispose()
 						fntWyraz = Nothing
 						' Fonts are Arial in millimetres at a third of the size, so 12 gives 4
 						' mm and 10 gives about 3.33 mm.
@@ -634,6 +641,8 @@ Class clsHtml
 						' A paragraph's own center or right alignment replaces the caller's;
 						' left keeps the caller's.
 						HAlign = CType(.HorizontalAlign, StringAlignment)
+					Else
+						HAlign = HAlignObszar
 					End If
 
 					If HAlign <> StringAlignment.Near Then
@@ -673,6 +682,7 @@ Class clsHtml
 						' either the current font or the word has a bit beyond the paragraph
 						' style.
 						If CType(fntWyraz.Style Or CType(.Wyrazy(j).fntStyle, Integer), Integer) > .fntStyle Then
+							fntWyraz.Dispose()
 							fntWyraz = Nothing
 							fntWyraz = New Font("Arial", .fntSize / 3, .fntStyle Or .Wyrazy(j).fntStyle, GraphicsUnit.Millimeter)
 						End If
@@ -692,7 +702,7 @@ Class clsHtml
 							' The next line moves down by the height of the last word on the
 							' line just ended.
 							sngNextAkapitPositionY += PrevWyraz.Height
-							WyrazLineLength.Width = 0
+							WyrazLineLength.Width = WyrazSize.Width
 
 							If HAlign <> StringAlignment.Near Then
 								' Each wrapped line gets its own alignment offset, measured
@@ -749,12 +759,14 @@ Class clsHtml
 					' Only the resumed paragraph starts mid-way. Every later paragraph starts
 					' at word 0.
 					_mintLastWyraz = 0
+					fntWyraz.Dispose()
 					fntWyraz = Nothing
 
 				End With
 
 			Next
 
+			If Not IsNothing(fntWyraz) Then fntWyraz.Dispose()
 			sizTresc.Height = sngNextAkapitPositionY
 			blnRetVal = Not blnKoniecObszaru
 
@@ -788,6 +800,7 @@ Class clsHtml
 			With Akapity.Item(AkapitIndex)
 
 				If IsNothing(fntWyraz) OrElse (fntWyraz.Style <> .fntStyle OrElse fntWyraz.Size <> .fntSize / 3) Then
+					If Not IsNothing(fntWyraz) Then fntWyraz.Dispose()
 					fntWyraz = Nothing
 					fntWyraz = New Font("Arial", .fntSize / 3, .fntStyle, GraphicsUnit.Millimeter)
 				End If
@@ -795,9 +808,11 @@ Class clsHtml
 				' The first paragraph adds 0. Each later one moves down by the last measured
 				' word height.
 				sngVPosition = sngVPosition + sngLineSize.Height
+				sngHPosition = 0.0F
 
 				Do While WyrazIndex < .Wyrazy.Count And Not blnKoniecObszaru
 					If CType(fntWyraz.Style Or CType(.Wyrazy(WyrazIndex).fntStyle, Integer), Integer) > .fntStyle Then
+						fntWyraz.Dispose()
 						fntWyraz = Nothing
 						fntWyraz = New Font("Arial", .fntSize / 3, .fntStyle Or .Wyrazy(WyrazIndex).fntStyle, GraphicsUnit.Millimeter)
 					End If
@@ -826,6 +841,8 @@ Class clsHtml
 		Loop
 
 		sngRetVal = Math.Max(0, ObszarDruk.Height - (sngVPosition + sngLineSize.Height))
+		If Not IsNothing(fntWyraz) Then fntWyraz.Dispose()
+		RysowaneBrush.Dispose()
 
 		Return sngRetVal
 
@@ -854,6 +871,7 @@ Class clsHtml
 
 			Wyraz = Akapit.Wyrazy(WyrazIndex).Tekst
 			If CType(fntWyraz.Style Or CType(Akapit.Wyrazy(WyrazIndex).fntStyle, Integer), Integer) > Akapit.fntStyle Then
+				fntWyraz.Dispose()
 				fntWyraz = Nothing
 				fntWyraz = New Font("Arial", Akapit.fntSize / 3, Akapit.fntStyle Or Akapit.Wyrazy(WyrazIndex).fntStyle, GraphicsUnit.Millimeter)
 			End If
@@ -874,6 +892,8 @@ Class clsHtml
 		Loop
 
 		sngRetVal = CSng(ObszarDruk.Width - sngHPosition - 0.1)
+		fntWyraz.Dispose()
+		RysowaneBrush.Dispose()
 
 		Return sngRetVal
 
