@@ -122,7 +122,12 @@ Friend Class clsKalkulatorRejenta
                                 End If
 
                             Case GetType(String).Name
-                                Item.SetValue(Me, strNowaWartosc, Nothing)
+                                Try
+                                    Item.SetValue(Me, strNowaWartosc, Nothing)
+                                Catch ex As Exception
+                                    strWartosc = ex.Message
+                                    blnEndOfData = True
+                                End Try
                             Case GetType(Int32).Name
                                 If IsNumeric(strNowaWartosc) Then
                                     Item.SetValue(Me, CInt(strNowaWartosc), Nothing)
