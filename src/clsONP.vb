@@ -375,7 +375,7 @@ Friend Class clsONP
         If (IsNumeric(strWynik)) Then
             decPodstawa = CDec(strWynik)
         Else
-            Throw New clsException(0, clsException.enuErrorLevel.INFO, strWynik)
+            Throw New clsException(0, clsException.enuErrorLevel.INFO, strError)
         End If
         ' Step b runs only when dec16pu is above 0, which also keeps the expression from dividing
         ' by zero. It subtracts (dec16w : dec16pu) × MIN[110; dec16pd]; for example, 300, 3 and 50
@@ -388,7 +388,7 @@ Friend Class clsONP
             If (IsNumeric(strWynik)) Then
                 decPodstawa = CDec(strWynik)
             Else
-                Throw New clsException(0, clsException.enuErrorLevel.INFO, strWynik)
+                Throw New clsException(0, clsException.enuErrorLevel.INFO, strError)
             End If
         End If
         'c) podzielenie wartości uzyskanej w pkt. b) przez ilość osób obdarowywanych w danej
@@ -399,7 +399,7 @@ Friend Class clsONP
         If (IsNumeric(strWynik)) Then
             decPodstawa = CDec(strWynik)
         Else
-            Throw New clsException(0, clsException.enuErrorLevel.INFO, strWynik)
+            Throw New clsException(0, clsException.enuErrorLevel.INFO, strError)
         End If
 
         ' Tax is due only on the per-person part above the group's free amount; at or below it the
@@ -421,7 +421,7 @@ Friend Class clsONP
             If (IsNumeric(strWynik)) Then
                 decGrupaWartoscNadwyzki = CDec(strWynik)
             Else
-                Throw New clsException(0, clsException.enuErrorLevel.INFO, strWynik)
+                Throw New clsException(0, clsException.enuErrorLevel.INFO, strError)
             End If
             decGrupaWartoscNadwyzki -= dec9p
 
@@ -430,7 +430,7 @@ Friend Class clsONP
             If (IsNumeric(strWynik)) Then
                 decGrupaWartoscNadwyzki = CDec(strWynik)
             Else
-                Throw New clsException(0, clsException.enuErrorLevel.INFO, strWynik)
+                Throw New clsException(0, clsException.enuErrorLevel.INFO, strError)
             End If
 
         Else
@@ -485,11 +485,11 @@ Friend Class clsONP
         If Not IsNothing(lstGrupa) Then
             decWynik = decWartSwiadczenia * lstGrupa.decMnoznik
 
-            ' A nonzero decMax acts as a floor through Math.Max: a computed 800 with decMax 1000
-            ' gives 1000, while 1200 stays 1200. A decMax of 0 turns the floor off. The floor is
+            ' A nonzero decMax acts as a cap through Math.Min: a computed 1200 with decMax 1000
+            ' gives 1000, while 800 stays 800. A decMax of 0 turns the cap off. The cap is
             ' applied before rounding.
             If decMax <> 0 Then
-                decWynik = Math.Max(decWynik, decMax)
+                decWynik = Math.Min(decWynik, decMax)
             End If
             oParametryKalkulatorRej.aafSqlLoad()
 
@@ -535,10 +535,10 @@ Friend Class clsONP
             ' Annual value × 0.04 × the group multiplier: 10000 × 0.04 × 10 = 4000.
             decWynik = decWartSwiadczenia * 0.04D * lstGrupa.decMnoznik
 
-            ' Same floor rule as in aafSluzebnosc: Math.Max with a nonzero decMax, applied before
+            ' Same cap rule as in aafSluzebnosc: Math.Min with a nonzero decMax, applied before
             ' rounding.
             If decMax <> 0 Then
-                decWynik = Math.Max(decWynik, decMax)
+                decWynik = Math.Min(decWynik, decMax)
             End If
             oParametryKalkulatorRej.aafSqlLoad()
 
@@ -583,12 +583,14 @@ Friend Class clsONP
                 ' 2.355 gives 2.36.
                 decLiczbaZaokr = Math.Round(decLiczba, intIloscPoPrzecinku, MidpointRounding.ToEven)
             Case enuTypZaokr.Gora
-                ' 10 ^ n is a Double, so Gora and Dol are computed in Double and converted back
-                ' with CDec. At 2 places, 1.231 gives 1.24 up and 1.23 down. Ceiling and Floor
+                ' 10 ^ n is converted with CDec, so Gora and Dol are computed in Decimal.
+                ' At 2 places, 1.231 gives 1.24 up and 1.23 down. Ceiling and Floor
                 ' move toward ±infinity, so -1.231 gives -1.24 down and -1.23 up.
-                decLiczbaZaokr = CDec(Math.Ceiling(decLiczba * 10 ^ intIloscPoPrzecinku) / 10 ^ intIloscPoPrzecinku)
+                decLiczbaZaokr = Math.Ceiling(decLiczba * CDec(10 ^ intIloscPoPrzecinku)) / CDec(10 ^ intIloscPoPrzecinku)
             Case enuTypZaokr.Dol
-                decLiczbaZaokr = CDec(Math.Floor(decLiczba * 10 ^ intIloscPoPrzecinku) / 10 ^ intIloscPoPrzecinku)
+                decLiczbaZaokr = Math.Floor(decLiczba * CDec(10 ^ intIloscPoPrzecinku)) / CDec(10 ^ intIloscPoPrzecinku)
+            Case Else
+                decLiczbaZaokr = decLiczba
         End Select
 
         aafZaokraglenie = decLiczbaZaokr
@@ -618,7 +620,7 @@ Friend Class clsONP
                     ' These character codes are dropped. 160 is the non-breaking space that
                     ' fWyliczONP writes into results, so a result passed back in as an expression
                     ' still parses.
-                    Case 160, 32, 13, 30, 9 'White spaces
+                    Case 160, 32, 13, 10, 30, 9 'White spaces
                     Case Else
                         strWynik &= strZnak
                 End Select
@@ -798,7 +800,9 @@ Friend Class clsONP
                                 ' eTrybPracy and strError with this one and clears strError when
                                 ' it starts.
                                 For Each strArgument In arrArgumenty
+                                    Dim strBladPrzed As String = strError
                                     strArgumentONP = aafObliczWyrazenie(strArgument)
+                                    If strBladPrzed <> "" Then strError = strBladPrzed
                                     strWynik = strWynik & " " & strArgumentONP
                                 Next
                             Case Else
