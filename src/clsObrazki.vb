@@ -84,7 +84,11 @@ Public Class clsObrazki
         ResFileName = "PelbeTor." & ResFileName
         ' A missing resource yields Nothing here, and FromStream then throws.
         Dim objStream As IO.Stream = asmThisApp.GetManifestResourceStream(ResFileName)
-        objBMP = FromStream(objStream)
+        ' The image reads from its stream for as long as it lives, so it gets its own copy.
+        Dim objKopia As New MemoryStream()
+        objStream.CopyTo(objKopia)
+        objKopia.Position = 0
+        objBMP = FromStream(objKopia)
         objStream.Close()
         Return objBMP
     End Function
