@@ -307,6 +307,7 @@ Friend Class clsParametryBase
         Get
             ' A new collection is parsed from the stored string on every read, so changes made
             ' to the returned object are not written back into aapXMLParametry.
+            If String.IsNullOrEmpty(_aapXMLParametry.atrWartosc) Then Return New clsXMLParametry()
             Return New clsXMLParametry(_aapXMLParametry.atrWartosc)
         End Get
     End Property
@@ -399,12 +400,12 @@ Friend Class clsParametryBase
             ' below does not make this check.
             If IsNothing(x.xmlRoot) = False Then
                 x.aafXmlRead(x.xmlRoot, Me, _mIDS_XmlElement, 0)
+                blnRet = True
             End If
         End If
 
         Me.ID.atrWartosc = intID
         Me.InitOK = True
-        blnRet = True
 
         Return blnRet
     End Function
@@ -433,11 +434,11 @@ Friend Class clsParametryBase
         Dim x As New clsXml(strXML, False)
         If x.aafXMLSprawdzNaglowki(_mIDS_XmlKlasa, _mIDS_XmlKategoria) = True Then
             x.aafXmlRead(x.xmlRoot, Me, _mIDS_XmlElement, 0)
+            blnRet = True
         End If
 
         Me.ID.atrWartosc = intID
         Me.InitOK = True
-        blnRet = True
 
         Return blnRet
 
@@ -507,7 +508,7 @@ Friend Class clsXMLParametry
             ' Attribute names come from each field's atrPoleNazwa. XML attribute names are
             ' case-sensitive, so "NAZWA", "WARTOSC" and "oPIS" must stay spelled exactly as
             ' clsXMLParametr reads them.
-            str &= vbCrLf & vbTab & "<PARAMETR " & Me.aapItem(i).Nazwa.atrPoleNazwa & "='" & Me.aapItem(i).Nazwa.atrWartosc & "' " & Me.aapItem(i).Wartosc.atrPoleNazwa & "='" & Me.aapItem(i).Wartosc.atrWartosc & "' " & Me.aapItem(i).Opis.atrPoleNazwa & "='" & Me.aapItem(i).Opis.atrWartosc & "' />"
+            str &= vbCrLf & vbTab & "<PARAMETR " & Me.aapItem(i).Nazwa.atrPoleNazwa & "='" & System.Security.SecurityElement.Escape(Me.aapItem(i).Nazwa.atrWartosc) & "' " & Me.aapItem(i).Wartosc.atrPoleNazwa & "='" & System.Security.SecurityElement.Escape(Me.aapItem(i).Wartosc.atrWartosc) & "' " & Me.aapItem(i).Opis.atrPoleNazwa & "='" & System.Security.SecurityElement.Escape(Me.aapItem(i).Opis.atrWartosc) & "' />"
         Next
 
         str &= vbCrLf & "</PARAMETRY>"
@@ -539,7 +540,7 @@ Friend Class clsXMLParametry
             aafAdd(New clsXMLParametr(xmlNode.ChildNodes(i)))
         Next
 
-        blnRet = False
+        blnRet = True
 
         Return blnRet
     End Function
