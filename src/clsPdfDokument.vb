@@ -129,6 +129,7 @@ Friend Class clsPdfDokument
 
                     ' OpenFile creates the chosen file or overwrites an existing one.
                     Dim objStrm As System.IO.FileStream = sfd.OpenFile()
+                    Try
 
                     'Numerujemy Id wszystkich elementow od który będzie się rozpoczynał
                     Dim intNextID As Integer = 1
@@ -143,7 +144,9 @@ Friend Class clsPdfDokument
                     Call Me._pdfStrony.aafSave(objStrm) 'Zapis Page
                     Call Me._pdfTrailer.aafSave(objStrm) 'Zapis Trailer 
 
-                    objStrm.Close()
+                    Finally
+                        objStrm.Close()
+                    End Try
                     objStrm = Nothing
                     ' The path is stored only after a complete write, so a cancelled save keeps
                     ' the previous value.
