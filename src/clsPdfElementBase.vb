@@ -129,7 +129,7 @@ Public MustInherit Class clsPdfElementBase
 
         Dim strHelp As String = ""
 
-        strHelp += "<div style=""font-size: 18;"" font-weight: bold;>JavaScript dla PDF</div><br>"
+        strHelp += "<div style=""font-size: 18; font-weight: bold;"">JavaScript dla PDF</div><br>"
         strHelp += "<div style=""font-size: 12;"">Kilka przykładów JavaScriptu do użycia w formularzach PDF.</div><br>"
 
         strHelp += "<div style=""font-size: 12; font-weight: bold;"">Prosty alert</div><br>"
@@ -163,6 +163,7 @@ Public MustInherit Class clsPdfElementBase
         strHelp += "<i>}</i><br>"
         strHelp += "<i>else{</i><br>"
         strHelp += "<i>app.alert(""Błędny kod pocztowy!"");// Jeśli jest błąd</i><br>"
+        strHelp += "<i>}</i><br>"
         strHelp += "<b>UWAGA</b><br>"
         strHelp += "Kiedy zostanie wywołane zdarzenie (za pomocą pole.value) nie otrzymamy nowej wartości tylko tą, która oryginalnie była wpisana do pola.<br>"
         strHelp += "Standardowo przy zdarzeniu onChange nowa wartość zwracana jest przez <b>event.value</b> i wpisywana dopiero po wykonaniu funkcji walidacji.<br>"
