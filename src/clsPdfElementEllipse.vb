@@ -80,14 +80,14 @@ Public Class clsPdfElementEllipse
         '--------------------
         Dim strEllipse As String = ""
         ' Only fully opaque colours are drawn, and any other alpha skips that pass. The fill pass
-        ' uses width 0 with B. The stroke pass follows, so the outline lies on top of the fill.
+        ' uses width 0 with f. The stroke pass follows, so the outline lies on top of the fill.
         If _BackColor.A = 255 Then
             ' Components are scaled to 0..1 with two decimals, so 128 gives 0.50. The comma is
             ' replaced for locales with a decimal comma.
             strEllipse &= Format(CDbl(_BackColor.R / 255), "0.00").Replace(",", ".") & " " & Format(CDbl(_BackColor.G / 255), "0.00").Replace(",", ".") & " " & Format(CDbl(_BackColor.B / 255), "0.00").Replace(",", ".") & " rg "
             strEllipse &= " 0 w "
             strEllipse &= strData & vbNewLine
-            strEllipse &= "B" & vbNewLine
+            strEllipse &= "f" & vbNewLine
         End If
         If _ForeColor.A = 255 Then
             strEllipse &= Format(CDbl(_ForeColor.R / 255), "0.00").Replace(",", ".") & " " & Format(CDbl(_ForeColor.G / 255), "0.00").Replace(",", ".") & " " & Format(CDbl(_ForeColor.B / 255), "0.00").Replace(",", ".") & " RG "
