@@ -54,7 +54,7 @@ Public Class clsPdfElementRectangle
             strRectangle &= "0 w "
             ' re takes the flipped top-left corner with a negative height, so the box extends
             ' downward in PDF space. A 50 x 20 mm box gives "141.73 -56.69".
-            strRectangle &= Me.aafMilimeters2PdfUnit(_pdfDok.aapPdfPapier.aafGetXY(_Obszar.Left, _Obszar.Top)) & " " & Me.aafMilimeters2PdfUnit(CDec(_Obszar.Width)) & " " & Me.aafMilimeters2PdfUnit(CDec(-_Obszar.Height)) & " re B"
+            strRectangle &= Me.aafMilimeters2PdfUnit(_pdfDok.aapPdfPapier.aafGetXY(_Obszar.Left, _Obszar.Top)) & " " & Me.aafMilimeters2PdfUnit(CDec(_Obszar.Width)) & " " & Me.aafMilimeters2PdfUnit(CDec(-_Obszar.Height)) & " re f"
             strRectangle &= vbNewLine
         End If
 
