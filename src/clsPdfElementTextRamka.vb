@@ -62,7 +62,7 @@ Public Class clsPdfElementTextRamka
             If _ObszarD.Width < textW OrElse _ObszarD.Height < textH Then
                 Throw New Exception("Zbyt duży rozmiar czcionki lub zbyt mały obszar komórki !!!")
             End If
-            objText = New clsPdfElementText(_pdfDok, Char_App, _FontTyp, 12, _ObszarD, ContentAlignment.MiddleCenter, 0, _ForeColor, enuInteraktywny.Brak, "", "", "", False)
+            objText = New clsPdfElementText(_pdfDok, Char_App, _FontTyp, _FontSize, _ObszarD, ContentAlignment.MiddleCenter, 0, _ForeColor, enuInteraktywny.Brak, "", "", "", False)
             strStr += objText.aafSave
             objText = Nothing
         Next
