@@ -134,7 +134,14 @@ Friend Class clsPdfInfo
             achPom(intI + 2 + 1) = achBufor(intI)
         Next
 
-        Return achPom
+        ' Bytes equal to "(", ")" or "\" are preceded by "\" so the literal string stays intact.
+        Dim lstWynik As New System.Collections.Generic.List(Of Byte)
+        For Each btZnak As Byte In achPom
+            If btZnak = 40 OrElse btZnak = 41 OrElse btZnak = 92 Then lstWynik.Add(CByte(92))
+            lstWynik.Add(btZnak)
+        Next
+
+        Return lstWynik.ToArray()
 
     End Function
 
@@ -208,9 +215,11 @@ Public Class clsPdfStrony
             clsPdfDokument.aafWriteStream(s, System.Text.Encoding.UTF8.GetBytes("/AcroForm  " & CInt(_ID + 2).ToString & " 0 R"), True)
         End If
 
-        ' Object 3 is written as is and is not taken from the numbers assigned in
+        ' The open action points at the first page, using the number assigned in
         ' aafUzupelnijID.
-        clsPdfDokument.aafWriteStream(s, System.Text.Encoding.UTF8.GetBytes("/OpenAction [3 0 R /FitH null]"), True)
+        If Me.List.Count > 0 Then
+            clsPdfDokument.aafWriteStream(s, System.Text.Encoding.UTF8.GetBytes("/OpenAction [" & Me.aapItem(0).aapID.ToString & " 0 R /FitH null]"), True)
+        End If
 
         clsPdfDokument.aafWriteStream(s, System.Text.Encoding.UTF8.GetBytes("/PageLayout /OneColumn"), True)
 
@@ -240,7 +249,6 @@ Public Class clsPdfStrony
             clsPdfDokument.aafWriteStream(s, System.Text.Encoding.UTF8.GetBytes(CInt(_ID + 2).ToString & " 0 obj <<"), True)
             clsPdfDokument.aafWriteStream(s, System.Text.Encoding.UTF8.GetBytes("/Fields [" & strFormFields & "]"), True)
             clsPdfDokument.aafWriteStream(s, System.Text.Encoding.UTF8.GetBytes("/DR << /Font << " & strCzcionki & " >>  >> "), True)
-            clsPdfDokument.aafWriteStream(s, System.Text.Encoding.UTF8.GetBytes("/DR << >> "), True)
             ' The default field appearance uses /F1 at size 0, which means auto-sized text, in
             ' black.
             clsPdfDokument.aafWriteStream(s, System.Text.Encoding.UTF8.GetBytes("/DA (/F1 0 Tf 0 g )"), True)
