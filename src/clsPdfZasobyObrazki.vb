@@ -128,7 +128,7 @@ Friend Class clsPdfZasobyObrazek
             Next
         End If
 
-        clsPdfDokument.aafWriteStream(s, Encoding.ASCII.GetBytes("/Length " & achContent.Length.ToString), True)
+        clsPdfDokument.aafWriteStream(s, Encoding.ASCII.GetBytes("/Length " & (achContent.Length * 2).ToString), True)
         clsPdfDokument.aafWriteStream(s, Encoding.ASCII.GetBytes(">>"), True)
         clsPdfDokument.aafWriteStream(s, Encoding.ASCII.GetBytes("stream"), True)
 
@@ -177,7 +177,7 @@ Friend Class clsPdfZasobyObrazek
                 Next
             Next
 
-            clsPdfDokument.aafWriteStream(s, Encoding.ASCII.GetBytes("/Length " & achContent.Length.ToString), True)
+            clsPdfDokument.aafWriteStream(s, Encoding.ASCII.GetBytes("/Length " & (achContent.Length * 2).ToString), True)
             clsPdfDokument.aafWriteStream(s, Encoding.ASCII.GetBytes(">>"), True)
             clsPdfDokument.aafWriteStream(s, Encoding.ASCII.GetBytes("stream"), True)
 
@@ -189,6 +189,7 @@ Friend Class clsPdfZasobyObrazek
             clsPdfDokument.aafWriteStream(s, Encoding.ASCII.GetBytes("endstream"), True)
             clsPdfDokument.aafWriteStream(s, Encoding.ASCII.GetBytes("endobj"), True)
         End If
+        blnResult = True
         Return blnResult
     End Function
 
