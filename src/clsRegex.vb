@@ -13,7 +13,7 @@ Friend Class clsRegex
 
     Friend Const IDS_PESEL As String = "^\d{11}$"
 
-    Friend Const IDS_PESEL_DATAUR As String = "^(\d{11})|(\d{8})*$"
+    Friend Const IDS_PESEL_DATAUR As String = "^(\d{11})$|^(\d{8})*$"
 
     Friend Const IDS_KOD_POCZTOWY_PL As String = "^\d{2}-\d{3}$"
 
@@ -32,7 +32,7 @@ Friend Class clsRegex
 
     Friend Const IDS_ULICA_MIN As String = "^(ul.|al.|pl.)? *[0-9\w\-\ \.\,\/\\\'\""]+[0-9]*$"
     Friend Const IDS_NR_DOMU As String = "^([0-9A-Za-z\-\\\/]?){1,}$"
-    Friend Const IDS_NR_LOKALU As String = "([0-9A-Za-z\/\-\ \\]?)*"
+    Friend Const IDS_NR_LOKALU As String = "^([0-9A-Za-z\/\-\ \\]?)*$"
 
     ''' <summary>
     ''' The outer (...)* accepts an empty string, or several addresses separated by dots, commas or
@@ -48,8 +48,8 @@ Friend Class clsRegex
     ''' Each entry is either a bare address or "name &lt;address&gt;". The trailing * makes the
     ''' field optional.
     ''' </summary>
-    Friend Const IDS_EMAIL_GROUP_OPCJA As String = "^(([a-zA-Z0-9_-]+(\.[a-zA-Z0-9_-]+)*@([a-zA-Z0-9_-]+)(\.[a-zA-Z0-9_]+)*(\.[a-zA-Z]{2,4})([ ]*[\.\,\;]+[ ]*)*)|(([^\ \,\;]+)+[\ ]+[\<]{1}[a-zA-Z0-9_-]+(\.[a-zA-Z0-9_-]+)*@([a-zA-Z0-9_-]+)(\.[a-zA-Z0-9_]+)*(\.[a-zA-Z]{2,4})[\>]{1}([ ]*[\.\,\;]+[ ]*)*))*$"
-    Friend Const IDS_EMAIL_GROUP_WYMAGANE As String = "^(([a-zA-Z0-9_-]+(\.[a-zA-Z0-9_-]+)*@([a-zA-Z0-9_-]+)(\.[a-zA-Z0-9_]+)*(\.[a-zA-Z]{2,4})([ ]*[\.\,\;]+[ ]*)*)|(([^\ \,\;]+)+[\ ]+[\<]{1}[a-zA-Z0-9_-]+(\.[a-zA-Z0-9_-]+)*@([a-zA-Z0-9_-]+)(\.[a-zA-Z0-9_]+)*(\.[a-zA-Z]{2,4})[\>]{1}([ ]*[\.\,\;]+[ ]*)*))+$"
+    Friend Const IDS_EMAIL_GROUP_OPCJA As String = "^(([a-zA-Z0-9_-]+(\.[a-zA-Z0-9_-]+)*@([a-zA-Z0-9_-]+)(\.[a-zA-Z0-9_]+)*(\.[a-zA-Z]{2,4})([ ]*[\.\,\;]+[ ]*)*)|(([^\ \,\;]+)[\ ]+[\<]{1}[a-zA-Z0-9_-]+(\.[a-zA-Z0-9_-]+)*@([a-zA-Z0-9_-]+)(\.[a-zA-Z0-9_]+)*(\.[a-zA-Z]{2,4})[\>]{1}([ ]*[\.\,\;]+[ ]*)*))*$"
+    Friend Const IDS_EMAIL_GROUP_WYMAGANE As String = "^(([a-zA-Z0-9_-]+(\.[a-zA-Z0-9_-]+)*@([a-zA-Z0-9_-]+)(\.[a-zA-Z0-9_]+)*(\.[a-zA-Z]{2,4})([ ]*[\.\,\;]+[ ]*)*)|(([^\ \,\;]+)[\ ]+[\<]{1}[a-zA-Z0-9_-]+(\.[a-zA-Z0-9_-]+)*@([a-zA-Z0-9_-]+)(\.[a-zA-Z0-9_]+)*(\.[a-zA-Z]{2,4})[\>]{1}([ ]*[\.\,\;]+[ ]*)*))+$"
 
     Friend Const IDS_WWW As String = "^((https?://)?(www\.)?[a-z0-9]+(\.{1}[a-z0-9\-]+)+([\,\;\.\ ]+(https?://)?(www\.)?[a-z0-9]+(\.{1}[a-z0-9\-]+)+)*)*$"
 
@@ -63,9 +63,9 @@ Friend Class clsRegex
 
     Friend Const IDS_KRAJ_SYMBOL As String = "^[A-Za-z]{2}$"
 
-    Friend Const IDS_NIP As String = "[0-9\-]+"
+    Friend Const IDS_NIP As String = "^[0-9\-]+$"
     Friend Const IDS_JavaScript As String = "<script.*?</script>"
-    Friend Const IDS_Integer As String = "[0-9]*[0-9]"
+    Friend Const IDS_Integer As String = "^[0-9]*[0-9]$"
 
     ''' <summary>
     ''' A new Regex is built on each call. An invalid pattern throws ArgumentException, and Nothing
