@@ -460,7 +460,7 @@ Friend Class clsRejentRozwiniecieSlowne
         ' strDana must be yyyyMMdd, since the day, month and year are cut from fixed positions.
         Dim strWynik As String = ""
         Dim strData, strDzien, strMiesiac, strRok As String
-        Dim strDataTesowa As String = DateTime.Today
+        Dim strDataTesowa As String = ""
         Dim dtmData As DateTime
 
         strRok = strDana.Substring(0, 4)
@@ -844,11 +844,13 @@ Friend Class clsRejentRozwiniecieSlowne
         If intIndex <> -1 Then
             strZlotowki = strKwota.Substring(0, intIndex).Trim
             strGrosze = strKwota.Substring(intIndex + 1).Trim
+        Else
+            strZlotowki = strKwota.Trim
         End If
 
         ' The zero case requires a whole part. Groups of three are taken from the right, with
         ' group 2 for thousands, 3 for millions and 4 for billions.
-        If CType(strZlotowki, Integer) <> 0 Then
+        If CType(strZlotowki, Decimal) <> 0 Then
             While strZlotowki.Length > 0
 
                 If strZlotowki.Length > 3 Then
@@ -859,6 +861,7 @@ Friend Class clsRejentRozwiniecieSlowne
                     strZlotowki = ""
                 End If
 
+                strRozdzielacz = ""
                 If CType(strPierwszaTrojka, Integer) > 0 Then
 
                     Select Case intTrojka
@@ -923,7 +926,7 @@ Friend Class clsRejentRozwiniecieSlowne
         End Select
 
         ' The cents are always written as two digits over 100: "05/100".
-        strWynik &= Waluta & Format(CInt(strGrosze), "00") & "/100"
+        strWynik &= Waluta & Format(CInt((strGrosze & "00").Substring(0, 2)), "00") & "/100"
 
         aafKwotaSlownieMultiLang = strWynik
     End Function
@@ -956,8 +959,9 @@ Friend Class clsRejentRozwiniecieSlowne
                                 strWynik = CType(IIf(intCyfraNast > 1 AndAlso intCyfra > 0, "-", ""), String) & Choose(intCyfra, "one", "two", "three", "four", "five", "six", "seven", "eight", "nine")
                             Case "DE"
                                 ' In German a group of exactly 1 above the lowest group is "ein",
-                                ' so 1000 is "eintausend". Elsewhere it is "eins".
-                                If intTrojkaIndex = 1 OrElse CInt(strKwota) <> 1 Then
+                                ' so 1000 is "eintausend". A 1 before "und" is also "ein", as in
+                                ' 21. Elsewhere it is "eins".
+                                If intCyfra <> 1 OrElse ((intTrojkaIndex = 1 OrElse CInt(strKwota) <> 1) AndAlso intCyfraNast < 2) Then
                                     strWynik = Choose(intCyfra, "eins", "zwei", "drei", "vier", "fünf", "sechs", "sieben", "acht", "neun")
                                 Else
                                     strWynik = "ein"
