@@ -59,6 +59,9 @@ Public Class clsTray
             Case enuMenu.Przywroc
                 ' Show makes the window visible but leaves WindowState as it is.
                 modStart.aapAplikacja.aapOknoGlowne.Show()
+                If modStart.aapAplikacja.aapOknoGlowne.WindowState = FormWindowState.Minimized Then
+                    modStart.aapAplikacja.aapOknoGlowne.WindowState = FormWindowState.Maximized
+                End If
             Case enuMenu.KoniecPracy
                 modStart.aapAplikacja.aafKoniecPracy(True)
         End Select
