@@ -44,18 +44,27 @@ Friend Class clsWebSerwis
             Dim byte1() As Byte = System.Text.Encoding.UTF8.GetBytes(strAktualnePolecenie)
             myHttpWebRequest.ContentLength = byte1.Length
             myWriter = myHttpWebRequest.GetRequestStream()
-            myWriter.Write(byte1, 0, byte1.Length)
-            myWriter.Close()
+            Try
+                myWriter.Write(byte1, 0, byte1.Length)
+            Finally
+                myWriter.Close()
+            End Try
 
             myHttpWebResponse = myHttpWebRequest.GetResponse()
-            strOdpowiedzDaneStatus = CType(myHttpWebResponse, System.Net.HttpWebResponse).StatusDescription
+            Try
+                strOdpowiedzDaneStatus = CType(myHttpWebResponse, System.Net.HttpWebResponse).StatusDescription
 
-            Dim myRequestStream As IO.Stream = myHttpWebResponse.GetResponseStream()
-            Dim myRequestStreamReader As New System.IO.StreamReader(myRequestStream)
-            strDaneSuma = myRequestStreamReader.ReadToEnd()
-            myRequestStreamReader.Close()
-            myRequestStream.Close()
-            myHttpWebResponse.Close()
+                Dim myRequestStream As IO.Stream = myHttpWebResponse.GetResponseStream()
+                Dim myRequestStreamReader As New System.IO.StreamReader(myRequestStream)
+                Try
+                    strDaneSuma = myRequestStreamReader.ReadToEnd()
+                Finally
+                    myRequestStreamReader.Close()
+                    myRequestStream.Close()
+                End Try
+            Finally
+                myHttpWebResponse.Close()
+            End Try
         Catch ex As Exception
         End Try
 
