@@ -140,7 +140,7 @@ Public Class clsXml
             theDialog.CheckPathExists = True
             theDialog.Multiselect = False
             theDialog.DefaultExt = ".xml"
-            theDialog.Filter = "Pliki w formacie XML (*.xml)|"
+            theDialog.Filter = "Pliki w formacie XML (*.xml)|*.xml"
             theDialog.FileName = strPlikSciezka
             If theDialog.ShowDialog = Windows.Forms.DialogResult.OK Then
                 If theDialog.FileName <> "" Then
@@ -161,7 +161,7 @@ Public Class clsXml
                 Throw New System.Exception("Wskazany plik nie istnieje !!!")
             Else
                 'odczyt XML'a z pliku
-                Dim fs As New System.IO.FileStream(strPlikSciezka, System.IO.FileMode.Open)
+                Dim fs As New System.IO.FileStream(strPlikSciezka, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                 'odczytwanie zawartosci plku XML
                 Dim abBufor(fs.Length - 1) As Byte
                 fs.Position = 0
@@ -305,6 +305,7 @@ Public Class clsXml
                 ' This overload writes the start of the document and never uses Base64.
                 xmlSw.Write(Me.aafToXmlString(blnAddHeader, False))
                 xmlSw.Close()
+                Return True
             End If
         End If
     End Function
@@ -560,7 +561,7 @@ Public Class clsXml
                                 'wyznaczanie nazwy żądanej podklasy
                                 Dim x As String = (astrSubklasa.Trim & m_objFields(i).GetValue(objKlasa).atrPoleNazwa).Trim.ToUpper
                                 'wywołanie zewnetrznej funkcji 
-                                Dim m_xmlRoot As New clsXml(CStr(Me.aafGetAtrybut(xmlElement, 0, IDS_XmlElement, x, True)), False)
+                                Dim m_xmlRoot As New clsXml(CStr(Me.aafGetAtrybut(xmlElement, intElementNr, IDS_XmlElement, x, True)), False)
                                 m_objFields(i).GetValue(objKlasa).aafXmlLoadCallback(m_xmlRoot)
                             End If
                         Case enuKonwersjaTyp.ObjectToXml
@@ -595,7 +596,7 @@ Public Class clsXml
                     'przechowaj informacje o specyficznej podklasie
                     colSubklasa.Add(atrMetadata.atrPoleNazwa)
                     'informacja dla argumentu jest identyczna jak dla funkcji
-                    Me.aafKlasaToXmlString(intRozkazTyp, colSubklasa, m_objFields(i).GetValue(objKlasa), xmlElement, strElementName, 0)
+                    Me.aafKlasaToXmlString(intRozkazTyp, colSubklasa, m_objFields(i).GetValue(objKlasa), xmlElement, strElementName, intElementNr)
                     'usun z kolekcji informacje o podklasie (zakończenie tworzenia postaci: KLASA_[obiektX]_[obiektY]_[obiektZ])
                     colSubklasa.RemoveAt(colSubklasa.Count - 1)
 
@@ -605,7 +606,7 @@ Public Class clsXml
                             'wyznaczanie nazwy żądanego atrybutu (dodawanie ew. poziomów zagnieżdzenia)
                             Dim x As String = (astrSubklasa.Trim & m_objFields(i).GetValue(objKlasa).atrPoleNazwa).Trim.ToUpper
                             'odczytanie Nothing gdy atrybut nie istnieje
-                            If IsNothing(Me.aafGetAtrybut(xmlElement, 0, IDS_XmlElement, x, False)) = False Then
+                            If IsNothing(Me.aafGetAtrybut(xmlElement, intElementNr, IDS_XmlElement, x, False)) = False Then
                                 ' A field whose attribute is absent keeps its current value.
                                 m_objFields(i).GetValue(objKlasa).atrWartosc = Me.aafGetAtrybut(xmlElement, intElementNr, IDS_XmlElement, x, False)
                             End If
@@ -615,11 +616,11 @@ Public Class clsXml
                             'Zapamietanie klasy w postacie XML
                             Dim ndElementAttr As XmlNode = Me.CreateNode(XmlNodeType.Attribute, "", x, "")
                             'operacje konwersji typów
-                            Select Case m_objFields(i).GetType().Name.Trim.ToUpper
+                            Select Case m_objFields(i).FieldType.Name.Trim.ToUpper
                                 Case GetType(clsAtrybutDateTime).Name.ToUpper
                                     ' Date values are written as "yyyy-MM-dd HH:mm:ss",
                                     ' independent of the current culture.
-                                    ndElementAttr.Value &= (Format(m_objFields(i).GetValue(objKlasa).atrWartosc.atrWartosc, "yyyy\-MM\-dd HH\:mm\:ss"))
+                                    ndElementAttr.Value &= (Format(m_objFields(i).GetValue(objKlasa).atrWartosc, "yyyy\-MM\-dd HH\:mm\:ss"))
                                 Case Else
                                     ndElementAttr.Value = m_objFields(i).GetValue(objKlasa).atrWartosc
                             End Select
