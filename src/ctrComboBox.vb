@@ -76,7 +76,7 @@ Public Class ctrComboBox
         Try
             Dim g As Graphics = e.Graphics
             Dim gP As New clsPdfFromNetGraphics(g, Nothing)
-            Dim itemT As clsComboBoxItem = Items.Item(e.Index)
+            Dim itemT As clsComboBoxItem = If(e.Index >= 0, Items.Item(e.Index), New clsComboBoxItem(CheckState.Unchecked, Nothing, ""))
             Dim intCheckboxState As CheckState = CheckState.Unchecked
             Dim imgObrazek As Image = Nothing
 
@@ -146,14 +146,16 @@ Public Class ctrComboBox
                 brTekst = New Drawing.SolidBrush(color:=e.ForeColor)
             End If
             Dim rfControl As Rectangle = New Rectangle(x:=e.Bounds.Left, y:=e.Bounds.Top - 1, width:=e.Bounds.Width, height:=e.Bounds.Height + 2)
-            Dim brControl As Brush
+            Dim brControl As Brush = Nothing
             If IsNothing(itemT.aapBackBrush) Then
                 brControl = New Drawing.SolidBrush(color:=CType(IIf((e.State = DrawItemState.HotLight), SystemColors.MenuHighlight, BackColor), Drawing.Color))
-                Call gP.aafFillRectangle(New Drawing.SolidBrush(color:=BackColor), rfControl)
+                Using brTlo As New Drawing.SolidBrush(color:=BackColor)
+                    Call gP.aafFillRectangle(brTlo, rfControl)
+                End Using
                 Call e.DrawBackground()
             Else
-                Call gP.aafFillRectangle(itemT.aapBackBrush, rfControl)
                 Call e.DrawBackground()
+                If (e.State And DrawItemState.Selected) = 0 Then Call gP.aafFillRectangle(itemT.aapBackBrush, rfControl)
             End If
 
             ' This gap separates checkbox, picture and text. It is the ceiling of a fifth of the
@@ -192,7 +194,7 @@ Public Class ctrComboBox
                         ' nothing.
                         Case Is = CheckState.Indeterminate
                             Call gP.aafFillRectangle(Brushes.LightBlue, rfCheckbox)
-                            Call gP.aafDrawRectangle(penObwodka, rfCheckbox)
+                            Call gP.aafDrawRectangle(If(penObwodka, Pens.Gray), rfCheckbox)
                     End Select
                 End If
             End If
@@ -216,6 +218,10 @@ Public Class ctrComboBox
 
             If (e.State And DrawItemState.Focus) Then e.DrawFocusRectangle()
 
+            If penObwodka IsNot Nothing Then penObwodka.Dispose()
+            If penOdznaczony IsNot Nothing Then penOdznaczony.Dispose()
+            If brControl IsNot Nothing Then brControl.Dispose()
+            If brTekst IsNot Nothing AndAlso brTekst IsNot itemT.aapForeBrush Then brTekst.Dispose()
             penObwodka = Nothing
             penOdznaczony = Nothing
             rfCheckbox = Nothing
@@ -254,7 +260,7 @@ End Class
 Public Class clsComboboxItems
     Private mOwner As ComboBox
     'Declare a new Delegate type:
-    Public Delegate Sub aafAddCallback(ByVal Item As clsComboBoxItem)
+    Public Delegate Function aafAddCallback(ByVal Item As clsComboBoxItem) As Integer
 
     Friend Sub New(ByVal Owner As System.Windows.Forms.ComboBox)
         mOwner = Owner
@@ -268,13 +274,9 @@ Public Class clsComboboxItems
         ' Off the UI thread, the add is passed to the owner's thread through Invoke, which waits
         ' until it is done.
         If mOwner.InvokeRequired Then
-            Try
-                ' Create an instance of the Delegate type defined above:
-                Dim I As New aafAddCallback(AddressOf Add)
-                mOwner.Invoke(I, New Object() {Item})
-            Catch ex As Exception
-
-            End Try
+            ' Create an instance of the Delegate type defined above:
+            Dim I As New aafAddCallback(AddressOf Add)
+            Add = CInt(mOwner.Invoke(I, New Object() {Item}))
         Else
             Add = mOwner.Items.Add(Item)
         End If
@@ -321,7 +323,7 @@ Public Class clsComboboxItems
 
     Public ReadOnly Property aapItemsChecked As clsComboboxItems
         Get
-            aapItemsChecked = New clsComboboxItems(mOwner)
+            aapItemsChecked = New clsComboboxItems(New ComboBox)
             Dim itemT As clsComboBoxItem
             For intI As Integer = 0 To Count - 1
                 itemT = DirectCast(mOwner.Items.Item(index:=intI), clsComboBoxItem)
