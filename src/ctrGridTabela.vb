@@ -171,7 +171,7 @@ Partial Public Class ctrGridTabela
                               rParent.Top + IIf(aapNaglowek.aapVisible = True, aapNaglowek.aapHeight, 0) + _
                                             IIf(_aapNaglowekKolumn.aapVisible = True, _aapNaglowekKolumn.aapHeight, 0), _
                              rParent.Width - IIf(_aapNaglowekWierszy.aapVisible = True, _aapNaglowekWierszy.aapWidth, 0) - _
-                                             IIf(scr1Kolumna.Visible = True, scr1Wiersz.Width, 0), _
+                                             IIf(scr1Wiersz.Visible = True, scr1Wiersz.Width, 0), _
                              rParent.Height - IIf(aapNaglowek.aapVisible = True, aapNaglowek.aapHeight, 0) - _
                                               IIf(_aapNaglowekKolumn.aapVisible = True, _aapNaglowekKolumn.aapHeight, 0) - _
                                               IIf(scr1Kolumna.Visible = True, scr1Kolumna.Height, 0))
@@ -1859,9 +1859,11 @@ Partial Public Class ctrGridTabela
             End Select
 
             font = Nothing
+            FontBrushBrush.Dispose()
             FontBrushBrush = Nothing
             rTekst = Nothing
         End If
+        brBackBrush.Dispose()
         brBackBrush = Nothing
     End Sub
     Private Sub aafPaintNaglowekFiltr(ByVal intTryb As clsPdfFromNetGraphics.enuPaintUrzadzenie, _
@@ -1912,8 +1914,8 @@ Partial Public Class ctrGridTabela
 
         'Zwolnienie wszystkiego
         '----------------------
-        brForeBrush = Nothing
-        brBackBrush = Nothing
+        brForeBrush.Dispose()
+        brBackBrush.Dispose()
     End Sub
 
     Private Sub aafPaintNaglowekKolumn(ByVal intTryb As clsPdfFromNetGraphics.enuPaintUrzadzenie, _
@@ -1939,7 +1941,7 @@ Partial Public Class ctrGridTabela
         rGradient = New Rectangle(rNaglowek1.Left, rNaglowek1.Top, rNaglowek1.Width, rNaglowek1.Height + rNaglowek2.Height)
         Dim brGradientColor As System.Drawing.Drawing2D.LinearGradientBrush = New System.Drawing.Drawing2D.LinearGradientBrush(rGradient, aapNaglowekKolumn.BackColor1, aapNaglowekKolumn.BackColor2, System.Drawing.Drawing2D.LinearGradientMode.Vertical)
         Call g.aafFillRectangle(brGradientColor, rGradient)
-        brGradientColor = Nothing
+        brGradientColor.Dispose()
 
 
         'Paleta
@@ -2033,8 +2035,8 @@ Partial Public Class ctrGridTabela
                         g.aafDrawString(1, CStr(Kolumna.aapSortowanie.aapPriorytet + 1), rIkona, ContentAlignment.BottomCenter, True, aapNaglowekKolumn.aapSortowanieFont, brSortBrush, Nothing, False, Nothing, Nothing)
                 End Select
 
-                brSortPen = Nothing
-                brSortBrush = Nothing
+                brSortPen.Dispose()
+                brSortBrush.Dispose()
 
 
                 'Zawartość 
@@ -2057,7 +2059,7 @@ Partial Public Class ctrGridTabela
 
         'Zwolnienie wszystkiego
         '----------------------
-        brForeBrush = Nothing
+        brForeBrush.Dispose()
 
 
         rGradient = Nothing
@@ -2168,7 +2170,7 @@ Partial Public Class ctrGridTabela
                                            aapNaglowekWierszy.aapBackColor2, _
                                                              Drawing2D.LinearGradientMode.Vertical)
                 Call g.aafFillRectangle(brHeader, rFiltr)
-                brHeader = Nothing
+                brHeader.Dispose()
 
 
                 If _aapWiersze.aapSelectedIndex.aafExist(intWiersz) = True Then
@@ -2180,7 +2182,7 @@ Partial Public Class ctrGridTabela
                                                          New Point(rFiltr.Left + 1.5 * intKomorkaMargines, rFiltr.Bottom - 1 - intKomorkaMargines), _
                                                          New Point(rFiltr.Left + 1.5 * intKomorkaMargines + 0.7 * rFiltr.Height \ 2, rFiltr.Top + rFiltr.Height \ 2), _
                                                          Nothing, brWierszZaznaczony)
-                        brWierszZaznaczony = Nothing
+                        brWierszZaznaczony.Dispose()
                     End If
                 End If
 
@@ -2418,7 +2420,7 @@ Partial Public Class ctrGridTabela
                                         Case ContentAlignment.BottomRight, _
                                             ContentAlignment.MiddleRight, _
                                             ContentAlignment.TopRight
-                                            intx = rWierszKomorka.Right - 1 - intKomorkaMargines - rWierszKomorkaConent.Width
+                                            intx = rWierszKomorka.Right - 1 - intKomorkaMargines - img.Width
                                         Case ContentAlignment.BottomCenter, _
                                             ContentAlignment.MiddleCenter, _
                                             ContentAlignment.TopCenter
@@ -2440,7 +2442,7 @@ Partial Public Class ctrGridTabela
                                         Case ContentAlignment.BottomLeft, _
                                                                ContentAlignment.BottomCenter, _
                                                                ContentAlignment.BottomRight
-                                            inty = rWierszKomorka.Bottom - 1 - intKomorkaMargines
+                                            inty = rWierszKomorka.Bottom - 1 - intKomorkaMargines - img.Height
                                     End Select
                                     Dim r As Rectangle
                                     r = New Rectangle(intx, inty, img.Width, img.Height)
@@ -2524,7 +2526,7 @@ Partial Public Class ctrGridTabela
                             Call g.aafFillRectangle(wb, rControlButton)
                             Call g.aafDrawRectangleRounded(Pens.Silver, rControlButton, 6)
                             Call g.aafDrawString(1, "...", rControlButton, ContentAlignment.MiddleCenter, True, _aapFontKomorkaKlawisz, Brushes.Gray, "", False, "", "")
-                            wb = Nothing
+                            wb.Dispose()
                         End If
                         rControlButton = Nothing
                     End If
@@ -2632,7 +2634,7 @@ Partial Public Class ctrGridTabela
                     If sz1.Width < rTekst.Width Then
                         Call g.aafDrawString(1, intKolumna.aapStopkaTresc, rDataGridKomorka, intKolumna.aapStopkaAlignment, True, aapNaglowekKolumn.aapFont, brForeBrush, "", False, "", "")
                     End If
-                    brForeBrush = Nothing
+                    brForeBrush.Dispose()
 
                     rTekst = Nothing
                 End If
@@ -2654,7 +2656,7 @@ Partial Public Class ctrGridTabela
 
         'Zwolnienie wszystkiego
         '----------------------
-        brBackBrush = Nothing
+        brBackBrush.Dispose()
     End Sub
 
     Private Sub aafOnPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
@@ -3033,6 +3035,7 @@ Partial Public Class ctrGridTabela
             Call Me.Refresh()
         End If
 
+        _aapGridTabelaFiltrEdytor.Dispose()
         _aapGridTabelaFiltrEdytor = Nothing
     End Sub
     Private Sub aafNaglowekKolumnClick(ByVal intKolumna As Integer, ByVal r As Rectangle)
