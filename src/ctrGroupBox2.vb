@@ -58,7 +58,7 @@ Public Class ctrGroupBox2
         Me.BackColor = Color.Transparent
     End Sub
     Private Sub aafInit()
-        _aapPen = Nothing
+        _aapPen.Dispose()
         _aapPen = New Pen(_aapLiniaKolor, _aapLiniaGrubosc)
         Me.Refresh()
     End Sub
@@ -80,7 +80,7 @@ Public Class ctrGroupBox2
         ' The returned size drives both the control height and the start of the line.
         Dim aapPrzestrzen As SizeF = pdfG.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.pozycjonujOkreslone, _
                                                         aapTekst, R, ContentAlignment.MiddleLeft, True, Me.Font, aapBrush, "", False, "", "")
-        aapBrush = Nothing
+        aapBrush.Dispose()
 
         'wyrównanie wysokosci do prostokąta
         Me.Height = aapPrzestrzen.Height + Me.Padding.Top + Me.Padding.Bottom
