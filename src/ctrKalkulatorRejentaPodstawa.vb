@@ -124,7 +124,7 @@ Public Class ctrKalkulatorRejentaPodstawa
         '-------------
         Try
             '---Clear
-            ctrToolTipNew.aapItems.Clear()
+            ctrToolTipNew.aapItems.aafChangeTooltip(txtPodstawa, Nothing, clsTooltipItem.enuTyp.Informacja, "PODSTAWA", "Podstawa (wspólna) dla wyliczenia opłat i podatków ...")
             '
             Try
                 ' Closing skips the check, so a pending invalid entry does not block closing.
@@ -192,7 +192,7 @@ Public Class ctrKalkulatorRejentaPodstawa
                     e.Handled = True    'Zakaz pisania znaków (po naciśnięciu klawisza nie będzie żadnego znaku)
             End Select
         Catch ex As Exception
-            aapAplikacja.aapDiagnostyka.aafBlad(ex, 0, Name, "txtKwota_KeyPress")
+            aapAplikacja.aapDiagnostyka.aafBlad(ex, 0, Name, "txtPodstawa_KeyPress")
         End Try
     End Sub
     '
@@ -206,7 +206,7 @@ Public Class ctrKalkulatorRejentaPodstawa
                 RaiseEvent aaeDaneChanged()
             End If
         Catch ex As Exception
-            aapAplikacja.aapDiagnostyka.aafBlad(ex, 0, Name, "txtKwota_KeyPress")
+            aapAplikacja.aapDiagnostyka.aafBlad(ex, 0, Name, "txtPodstawa_TextChanged")
         End Try
     End Sub
 
