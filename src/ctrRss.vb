@@ -37,9 +37,11 @@ Public Class ctrRss
             Return _aapSelectedKategoria
         End Get
         Set(ByVal value As String)
-            ' Repaints before returning. The scroll position and selected index are kept and now
-            ' apply to positions in the newly filtered list.
+            ' Repaints before returning. The scroll position and selected index are reset to the
+            ' top of the newly filtered list.
             _aapSelectedKategoria = value
+            _aapScrolbarPos = 0
+            aapWiadomoscSlelectedIdx = -1
             Me.Refresh()
             Application.DoEvents()
             Me.Refresh()
@@ -238,9 +240,10 @@ Public Class ctrRss
             picObrazekBlad.BackgroundImage = PelbeTor.clsObrazki.aafGetImage(PelbeTor.clsObrazki.enuIDTyp.Rss_64_wykrzyknik, "png")
             picObrazekBlad.BackgroundImageLayout = ImageLayout.Center
         Else
+            pnlKomunikatBlad.Visible = False
             Dim currentContext As BufferedGraphicsContext = BufferedGraphicsManager.Current
             currentContext.MaximumBuffer = New Size(Me.ClientRectangle.Width + 1, Me.ClientRectangle.Height + 1)
-            Dim myBuffer As BufferedGraphics = currentContext.Allocate(IIf(IsNothing(e.Graphics), Me.CreateGraphics(), e.Graphics), New Rectangle(-1, -1, Me.ClientRectangle.Width + 1, Me.Height + 1))
+            Dim myBuffer As BufferedGraphics = currentContext.Allocate(If(IsNothing(e.Graphics), Me.CreateGraphics(), e.Graphics), New Rectangle(-1, -1, Me.ClientRectangle.Width + 1, Me.Height + 1))
             Try
                 ' Cleared on every paint and set again only if the loop ends with room left below
                 ' the last item.
@@ -273,6 +276,9 @@ Public Class ctrRss
                     pdfFromNetGraphics.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.GdiText, "Trwa nawiązywanie połączenia ze źródłami RSS. Pobieranie wiadomości jest możliwe tylko wtedy, gdy program może nawiązać połączenie z siecią Internet.", rect2, ContentAlignment.TopCenter, False, _aapFontOpis, Brushes.Silver)
                     rect2 = Nothing
                 Else
+                    For i = 0 To wiadomosciFiltered.Count - 1
+                        wiadomosciFiltered(i).aapTytulRect = Rectangle.Empty
+                    Next
                     For i = _aapScrolbarPos To wiadomosciFiltered.Count - 1
                         Dim wiadomosc As clsRssWiadomosc = wiadomosciFiltered(i)
 
@@ -284,6 +290,7 @@ Public Class ctrRss
                                 pdfFromNetGraphics.aafFillRectangle(hilightedItemBrush, wiadomosc.aapWiadomoscRect)
                             End If
                         End If
+                        hilightedItemBrush.Dispose()
 
                         ' The selection fill is drawn after the priority fill, so the selection
                         ' wins.
@@ -352,6 +359,7 @@ Public Class ctrRss
                 End If
 
                 pdfFromNetGraphics = Nothing
+                aSolidBrush.Dispose()
                 aSolidBrush = Nothing
                 myBuffer.Render()
                 myBuffer.Dispose()
@@ -407,18 +415,26 @@ Public Class ctrRss
                     handled = True
                 Case Keys.PageDown
                     ' Keeps at least six items ahead. For example, with 20 messages and position
-                    ' 12 the result is min(18, 14) = 14. The count is the unfiltered one.
-                    _aapScrolbarPos = Math.Max(0, Math.Min(_aapScrolbarPos + 6, _aapRssZrodla.aafGetWiadomosciZeWszystkichZrodel.Count - 6))
+                    ' 12 the result is min(18, 14) = 14. The count is the filtered one.
+                    _aapScrolbarPos = Math.Max(0, Math.Min(_aapScrolbarPos + 6, aafGetWiadomosciFilteredCount() - 6))
+                    Me.Refresh()
+                    Me.Refresh()
+                    cbtPrev.Enabled = _aapScrolbarPos > 0
+                    cbtNext.Enabled = _aapScrollbarMax = False
                     handled = True
                 Case Keys.PageUp
                     _aapScrolbarPos = Math.Max(0, _aapScrolbarPos - 6)
+                    Me.Refresh()
+                    Me.Refresh()
+                    cbtPrev.Enabled = _aapScrolbarPos > 0
+                    cbtNext.Enabled = _aapScrollbarMax = False
                     handled = True
             End Select
 
         Catch ex As Exception
 
         End Try
-        Return handled
+        Return handled OrElse MyBase.ProcessCmdKey(msg, keyData)
     End Function
 
 
@@ -479,6 +495,18 @@ Public Class ctrRss
             result += ii.aapWiadomosci.Count
         Next
         Return result
+    End Function
+
+    Private Function aafGetWiadomosciFilteredCount() As Integer
+        Dim wynik As Integer = 0
+        Dim wiadomosci As clsRssWiadomosci = _aapRssZrodla.aafGetWiadomosciZeWszystkichZrodel()
+        Dim i As Integer = 0
+        For i = 0 To wiadomosci.Count - 1
+            If _aapSelectedKategoria = "" OrElse _aapSelectedKategoria = "WSZYSTKIE" OrElse _aapSelectedKategoria = wiadomosci(i).aapDzial.Trim.ToUpper Then
+                wynik += 1
+            End If
+        Next
+        Return wynik
     End Function
 
     Private Sub aafWiadomosciFromUrlComplete() Handles Me.aafReadWiadomosciFromUrlComplete
