@@ -226,7 +226,7 @@ Partial Public Class ctrToolTipNew
     End Sub
 
     Private Sub aafOnToolTipChange(ByVal Item As clsTooltipItem) Handles _Items.aaeOnChange
-        Item.aapKontrolka.Refresh()
+        Item.aapKontrolka.Parent.Refresh()
     End Sub
 
     Private Sub _TooltipControl_MouseClick(ByVal sender As Object, ByVal e As MouseEventArgs) Handles _ctrTooltipControl.MouseClick
@@ -258,14 +258,17 @@ Partial Public Class ctrToolTipNew
 
                 Case clsTooltipItem.enuTyp.Informacja
                     img = _imgInfo
+                    sbBackColor.Dispose()
                     sbBackColor = New System.Drawing.Drawing2D.LinearGradientBrush(rObszarTlo, _BackColorInfo(0), _BackColorInfo(1), Drawing2D.LinearGradientMode.Vertical)
 
                 Case clsTooltipItem.enuTyp.Ostrzezenie
                     img = _imgOtrzezenie
+                    sbBackColor.Dispose()
                     sbBackColor = New System.Drawing.Drawing2D.LinearGradientBrush(rObszarTlo, _BackColorOstrzez(0), _BackColorOstrzez(1), Drawing2D.LinearGradientMode.Vertical)
 
                 Case clsTooltipItem.enuTyp.Blad
                     img = _imgBlad
+                    sbBackColor.Dispose()
                     sbBackColor = New System.Drawing.Drawing2D.LinearGradientBrush(rObszarTlo, _BackColorBlad(0), _BackColorBlad(1), Drawing2D.LinearGradientMode.Vertical)
 
             End Select
@@ -292,12 +295,14 @@ Partial Public Class ctrToolTipNew
             objhtml.aafPaintHTML(_DkCurrent.Tresc, e.Graphics, rObszarTresc, StringAlignment.Near, StringAlignment.Near, True, True)
             objhtml = Nothing
 
+            sbBackColor.Dispose()
             sbBackColor = Nothing
             rObszarTytul = Nothing
             rObszarTytulIkona = Nothing
             rObszarTytulTekst = Nothing
             rObszarTresc = Nothing
 
+            sbText.Dispose()
             sbText = Nothing
         End If
     End Sub
