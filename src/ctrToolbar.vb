@@ -187,7 +187,7 @@ Partial Public Class ctrToolbar
             ' The buffer is one pixel larger than the control in each direction to cover r, which
             ' runs from -1 to Width/Height.
             .MaximumBuffer = New Size(Me.Width + 1, Me.Height + 1)
-            gPaint = .Allocate(IIf(IsNothing(gr), Me.CreateGraphics, gr), New Rectangle(0, 0, Me.Width + 1, Me.Height + 1))
+            gPaint = .Allocate(If(IsNothing(gr), Me.CreateGraphics, gr), New Rectangle(0, 0, Me.Width + 1, Me.Height + 1))
         End With
 
         Try
@@ -206,7 +206,7 @@ Partial Public Class ctrToolbar
 
             Dim myLGB = New Drawing.Drawing2D.LinearGradientBrush(r, _aapBackColor(0), _aapBackColor(1), Drawing.Drawing2D.LinearGradientMode.Vertical)
             g.aafFillRectangle(myLGB, r)
-            myLGB = Nothing
+            myLGB.Dispose()
             g.aafDrawLine(Pens.DarkGray, r.Left, r.Top + 1, r.Right - 1, r.Top + 1)
             g.aafDrawLine(Pens.DarkGray, r.Left, r.Bottom - 1, r.Right - 1, r.Bottom - 1)
 
@@ -314,17 +314,18 @@ Partial Public Class ctrToolbar
                         ' toolbar height), sits in the row itself and takes its own width plus the
                         ' button's width.
                         If objKlawisz.aapPanelTyp = clsToolbarObiektKlawisz.enuPanelTyp.Widoczny OrElse objPanel.aapTryb = ctrToolbarPanelBase.enuTryb.Toolbar Then
-                            CType(objObiekt, clsToolbarObiektKlawisz).aapPanel.Left = pt.X
+                            CType(objObiekt, clsToolbarObiektKlawisz).aapPanel.Left = Me.Left + pt.X
                             CType(objObiekt, clsToolbarObiektKlawisz).aapPanel.Top = pt.Y
                             CType(objObiekt, clsToolbarObiektKlawisz).aapPanel.aapHeightToolbar = _aapHeight - 2
                             intStartLeft += CType(objObiekt, clsToolbarObiektKlawisz).aapPanel.Width
                         Else
                             ' A drop-down panel goes just below the toolbar, centred on the
-                            ' button's left x and clamped to [0, Width-panel width]. For example,
+                            ' button's left x and clamped to [0, Width-panel width] relative to
+                            ' the toolbar. For example,
                             ' Width 500, panel 200, x 450 gives Max(0,350)=350 and then
-                            ' Min(300,350)=300. A panel wider than the toolbar gets a negative
-                            ' Left. The / yields a Double that is rounded when assigned to Left.
-                            CType(objObiekt, clsToolbarObiektKlawisz).aapPanel.Left = Math.Min(Me.Width - objPanel.Width, Math.Max(0, pt.X - objPanel.Width / 2))
+                            ' Min(300,350)=300. A panel wider than the toolbar starts left of the
+                            ' toolbar. The / yields a Double that is rounded when assigned to Left.
+                            CType(objObiekt, clsToolbarObiektKlawisz).aapPanel.Left = Me.Left + Math.Min(Me.Width - objPanel.Width, Math.Max(0, pt.X - objPanel.Width / 2))
                             CType(objObiekt, clsToolbarObiektKlawisz).aapPanel.Top = pt.Y + _aapHeight
                         End If
                     End If
@@ -351,8 +352,7 @@ Partial Public Class ctrToolbar
         End Try
     End Sub
     ''' <summary>
-    ''' The total covers every item from index 0, hidden and scrolled-off ones included. The paint
-    ''' pass sums only visible items from _aapScrollbar onward.
+    ''' The total covers only visible items from _aapScrollbar onward, like the paint pass.
     ''' </summary>
     Private Sub aafCalculateScrollbar()
         Dim intIndex As Integer = 0
@@ -362,10 +362,11 @@ Partial Public Class ctrToolbar
             '===Szerokosc elementow
             Dim intStartLeft As Integer = 0
             If Not IsNothing(_aapObiekty) Then
-                For intIndex = 0 To _aapObiekty.Count - 1
+                For intIndex = _aapScrollbar To _aapObiekty.Count - 1
+                    If Not _aapObiekty(intIndex).aapVisible Then Continue For
                     If _aapObiekty(intIndex).aapObiektTyp = clsToolbarObiektBase.enuObiektTyp.Klawisz Then
                         Dim objKlawisz As clsToolbarObiektKlawisz = CType(_aapObiekty(intIndex), clsToolbarObiektKlawisz)
-                        If Not IsNothing(objKlawisz.aapPanel) Then
+                        If Not IsNothing(objKlawisz.aapPanel) AndAlso (objKlawisz.aapPanelTyp = clsToolbarObiektKlawisz.enuPanelTyp.Widoczny OrElse objKlawisz.aapPanel.aapTryb = ctrToolbarPanelBase.enuTryb.Toolbar) Then
                             Dim objPanel As ctrToolbarPanelBase = objKlawisz.aapPanel
                             intStartLeft += objKlawisz.aapPanel.Width
                         End If
@@ -400,14 +401,16 @@ Partial Public Class ctrToolbar
         Dim rImage As Rectangle
         Dim rText As Rectangle
         Dim rStrzalka As New Rectangle
-        ' IIf evaluates both branches, so aapObrazekUp and aapObrazekDown must both be set on
-        ' every button. Clone gives this paint its own image, which grayscale conversion may
+        ' If evaluates only the chosen branch, so the image for the current state must be set.
+        ' Clone gives this paint its own image, which grayscale conversion may
         ' replace.
-        Dim objObrazek As Image = IIf(objKlawisz.aapWcisniety, objKlawisz.aapObrazekDown.Clone, objKlawisz.aapObrazekUp.Clone)
+        Dim objObrazek As Image = If(objKlawisz.aapWcisniety, objKlawisz.aapObrazekDown.Clone, objKlawisz.aapObrazekUp.Clone)
         Dim objTekstBrush As Brush = objKlawisz.aapTekstBrush
 
         If Not objKlawisz.aapEnabled Then
+            Dim objKolor As Image = objObrazek
             objObrazek = g.aafImageConvertToGrayScale(objObrazek)
+            If objKolor IsNot objObrazek Then objKolor.Dispose()
             objTekstBrush = Brushes.Gray
         End If
 
@@ -488,8 +491,8 @@ Partial Public Class ctrToolbar
                 g.aafDrawLine(Pens.LightGray, rStrzalka.Left, rStrzalka.Top + 4, rStrzalka.Left, rStrzalka.Bottom - 4)
         End Select
 
-        BackgrMouseOver = Nothing
-        BackgrMouseClick = Nothing
+        BackgrMouseOver.Dispose()
+        BackgrMouseClick.Dispose()
 
 
         Select Case objKlawisz.aapKlawiszTyp
@@ -520,7 +523,7 @@ Partial Public Class ctrToolbar
                     If rKlawisz.Contains(ptMysz) Or rStrzalka.Contains(ptMysz) Then
                         Select Case objKlawisz.aapKlawiszTyp
                             Case clsToolbarObiektKlawisz.enuKlawiszTyp.Zwykly
-                                RaiseEvent aaeButtonClick(objKlawisz.ID, enuButtonClickObszar.Strzalka)
+                                RaiseEvent aaeButtonClick(objKlawisz.ID, enuButtonClickObszar.Klawisz)
                             Case clsToolbarObiektKlawisz.enuKlawiszTyp.OnOff
                                 ' The toggle flips before the event, so the handler sees the new
                                 ' state.
@@ -553,6 +556,7 @@ Partial Public Class ctrToolbar
         End If
 
         'Dispose
+        If Not IsNothing(objObrazek) Then objObrazek.Dispose()
         rText = Nothing
         rImage = Nothing
         rStrzalka = Nothing
@@ -649,8 +653,9 @@ Partial Public Class ctrToolbar
                             objKlawisz.aapPanel.aapWidok = ctrToolbarPanelBase.enuWidok.Ukryj
                             Select Case objKey
                                 Case Keys.Enter
-                                    objKlawisz.aapPanel.aafSave()
-                                    RaiseEvent aaeButtonClick(objKlawisz.ID, enuButtonClickObszar.Klawisz)
+                                    If objKlawisz.aapPanel.aafSave() Then
+                                        RaiseEvent aaeButtonClick(objKlawisz.ID, enuButtonClickObszar.Klawisz)
+                                    End If
                             End Select
                         End If
                     End If
