@@ -89,11 +89,11 @@ Public Class ctrToolbarPanelBase
             ' set, but aaeWidokChange fires only on a real change.
             Dim blnChanged As Boolean = (_aapWidok <> value)
 
-            _aapWidok = value
             Select Case value
                 Case enuWidok.Ukryj
                     'Test czy mogę ukryć
                     If _aapWidok = enuWidok.Ukryj OrElse aafSave() Then
+                        _aapWidok = value
                         Me.Width = _aapWidthUkryj
                         ' In Normalny mode hiding removes the panel. In Toolbar mode it stays
                         ' visible as a strip of toolbar height.
@@ -104,9 +104,12 @@ Public Class ctrToolbarPanelBase
                             Me.BringToFront()
                             Me.Height = _aapHeightToolbar
                         End If
+                    Else
+                        Return
                     End If
 
                 Case enuWidok.Pokaz
+                    _aapWidok = value
                     Me.Width = _aapWidthPokaz
                     Me.Height = _aapHeightNormal
                     ' Sizing happens before aafLoad, so overrides see the final size. The return
@@ -254,8 +257,8 @@ Public Class ctrToolbarPanelBase
                 objPdf.aafDrawLine(Pens.DimGray, ClientRectangle.Right - 1, ClientRectangle.Bottom - 1, ClientRectangle.Right - 1, intTop)
             End If
 
-            objGrandientBrush = Nothing
-            objLinerGrandientBrush = Nothing
+            objGrandientBrush.Dispose()
+            objLinerGrandientBrush.Dispose()
 
             ' Återge grafik-buffer
             myBuffKronor.Render()
@@ -275,6 +278,7 @@ Public Class ctrToolbarPanelBase
         If Height < 20 Then
             _aapTimer.Stop()
             aapWidok = enuWidok.Ukryj
+            If _aapWidok = enuWidok.Pokaz Then Height = _aapHeightNormal
         End If
     End Sub
 
@@ -288,6 +292,7 @@ Public Class ctrToolbarPanelBase
 
     Private Sub aafHide()
         _aapTimer.Interval = 3
+        If _aapWidok = enuWidok.Pokaz Then _aapTimer.Start()
     End Sub
 
     ''' <summary>
