@@ -14,7 +14,7 @@ Private Sub aafRozwiniecieTypChange(ByVal sender As Object, ByVal e As System.Ev
 Handles cmbRozwiniecieTyp.SelectedValueChanged
   Try
     ' The handler runs only when blnFlaga is False. The flag is set before any control value
-    ' changes and is cleared only after the last one is loaded. If a nested change event re-enters
+    ' changes and is cleared after the last one is loaded or when loading fails. If a nested change event re-enters
     ' this handler during loading, it does nothing, so only this pass refreshes the controls and
     ' the preview.
     If Not blnFlaga Then
@@ -434,6 +434,7 @@ Handles cmbRozwiniecieTyp.SelectedValueChanged
     ' The error is logged with the form name and the method name and is not rethrown, so the
     ' settings window stays open after a failed load.
     modStart.aapAplikacja.aapDiagnostyka.aafBlad(ex, clsDiagnostyka.enuPoziom.Blad, Me.Name, "aafRozwiniecieTypChange")
+    blnFlaga = False
   End Try
 End Sub
 
