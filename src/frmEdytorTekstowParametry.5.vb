@@ -106,7 +106,7 @@ Partial Public Class frmEdytorTekstowParametry
                                 _strPrzyklady(0) &= vbTab
                             Case Else
                         End Select
-                        _strPrzyklady(0) &= txtPrefix.Text
+                        _strPrzyklady(0) &= aafRtfTekst(txtPrefix.Text)
                         '------------ Separator 1
                         Select Case cmbSeparator1.SelectedIndex
                             Case 0  'Brak znaku
@@ -119,7 +119,7 @@ Partial Public Class frmEdytorTekstowParametry
                             Case 3  'Łącznik z odstępami
                                 _strPrzyklady(0) &= " - "
                             Case 4  'Myślnik
-                                _strPrzyklady(0) &= Chr(160) & "- " & Chr(160)
+                                _strPrzyklady(0) &= Chr(160) & "-" & Chr(160)
                             Case 5  'Tabulator
                                 _strPrzyklady(0) &= vbTab
                             Case Else
@@ -251,7 +251,7 @@ Partial Public Class frmEdytorTekstowParametry
                             Case Else
                         End Select
                         '------------ Suffix
-                        _strPrzyklady(0) &= txtSuffix.Text
+                        _strPrzyklady(0) &= aafRtfTekst(txtSuffix.Text)
                         '------------ Wartość rozwiniętej w słowach liczby
                         _strPrzyklady(0) &= " " & _strPrzyklady(3)
                         '------------ Suffix
@@ -433,6 +433,14 @@ Partial Public Class frmEdytorTekstowParametry
 
         End Try
     End Sub
+
+
+    ''' <summary>
+    ''' Escapes RTF special characters in plain text.
+    ''' </summary>
+    Private Function aafRtfTekst(ByVal tekst As String) As String
+        Return tekst.Replace("\", "\\").Replace("{", "\{").Replace("}", "\}")
+    End Function
 
 
     'ZMIANY WSZYSTKICH PARAMETRÓW
