@@ -29,6 +29,8 @@ Partial Public Class frmEdytorTekstowParametry
 
     Private _aapInitOK As Boolean = False
 
+    Private _tFont As Font = Nothing
+
 #Region " Konstruktor/Destruktor"
     ''' <summary>
     ''' Privilege is fixed here, before Load runs; the toolbar built in Load and the OK handler both
@@ -251,6 +253,7 @@ Partial Public Class frmEdytorTekstowParametry
             ' This one Font instance is shared by every control below, so disposing it would
             ' affect all of them at once.
             tFont = New Font("Microsoft Sans Serif", 8.25, FontStyle.Bold)
+            _tFont = tFont
 
             cmbRozwiniecieTyp.Font = tFont
             ' DropDownHeight is in pixels. At 300 a long list scrolls instead of running off the
@@ -294,11 +297,11 @@ Partial Public Class frmEdytorTekstowParametry
             cmbParagrafySymbol.Font = tFont
             cmbParagrafySymbol.DropDownHeight = 300
 
-            cmbFormat.Font = tFont
-            cmbFormat.DropDownHeight = 300
+            cmbParagrafyFormat.Font = tFont
+            cmbParagrafyFormat.DropDownHeight = 300
 
-            cmbSuffix.Font = tFont
-            cmbSuffix.DropDownHeight = 300
+            cmbParagrafySuffix.Font = tFont
+            cmbParagrafySuffix.DropDownHeight = 300
 
             txtSuffix.Font = tFont
 
@@ -386,6 +389,13 @@ Partial Public Class frmEdytorTekstowParametry
         Catch ex As Exception
             aapAplikacja.aapDiagnostyka.aafBlad(ex, , Me.Name, "aafInit")
         End Try
+    End Sub
+
+    Private Sub aafFormDisposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Disposed
+        If _tFont IsNot Nothing Then
+            _tFont.Dispose()
+            _tFont = Nothing
+        End If
     End Sub
 
     ''' <summary>
