@@ -154,7 +154,7 @@ Public Class frmKalkulatorRejentaParametry
             End If
 
         Catch ex As Exception
-            aapAplikacja.aapDiagnostyka.aafBlad(ex, 0, Me.Name, "aafToolbarButtonClick")
+            aapAplikacja.aapDiagnostyka.aafBlad(ex, 0, Me.Name, "aafKontrolaDanych")
         End Try
     End Function
 
