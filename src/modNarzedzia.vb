@@ -345,11 +345,8 @@ Friend Module modNarzedzia
       'zapis do pliku pamięciowego
       stmMemStream.Write(bytTablica, 0, bytTablica.Length)
 
-      'pobranie danych do obrazka
+      'pobranie danych do obrazka; obrazek czyta z pliku pamięciowego przez cały czas życia, więc plik zostaje otwarty
       objImg = System.Drawing.Image.FromStream(stmMemStream)
-
-      'zamknięcie pliku pamięciowego
-      stmMemStream.Close()
       stmMemStream = Nothing
 
     End If
@@ -557,8 +554,9 @@ Friend Module modNarzedzia
         Loop
     End Select
 
-    ' Strips every character with a code from 0 to 31.
+    ' Strips every character with a code from 0 to 31, except tabs and line breaks kept by the options.
     For intPoz = 0 To 31
+      If (intPoz = 9 AndAlso intUsunTab = enuRemoveTabTryby.ZostawTab) OrElse ((intPoz = 10 OrElse intPoz = 13) AndAlso Not blnUsunEnter) Then Continue For
       Do While InStr(strTekst, Chr(intPoz)) > 0
         strTekst = strTekst.Replace(Chr(intPoz), String.Empty)
       Loop
