@@ -45,6 +45,7 @@ Module modStart
       Next
       ' The second copy only shows a message and exits; it does not bring the first window
       ' forward.
+      System.Windows.Forms.Application.EnableVisualStyles()
       If ptrHWnd = IntPtr.Zero Then
         'jesteśmy pierwsi, uruchamiamy program:
         aapAplikacja = New clsAplikacja(clsAplikacja.enuTryb.SAMODZIELNY)
@@ -53,7 +54,6 @@ Module modStart
         'jesteśmy nie pierwsi, możemy już sobie pójść
         MessageBox.Show("Program QuaviRel już pracuje! Upewnij się, że żaden proces aplikacji nie jest uruchomiony i spróbuj jeszcze raz...", "QuaviRel", MessageBoxButtons.OK, MessageBoxIcon.Information)
       End If
-      System.Windows.Forms.Application.EnableVisualStyles()
 
     Catch excBlad As Exception
       ' The detailed message is shown only once the application object exists. Failures before
