@@ -76,6 +76,16 @@ Public Class KalkulatorRejentaTests
     End Sub
 
     <Fact>
+    Public Sub PoprawionaPodstawaZnowuMaPodpowiedzZamiastBledu()
+        Podstawa("abc")
+        Podstawa("5")
+
+        Dim colPodpowiedzi = CType(Panel(clsToolbarObiektBase.enuID.PierwszyWolnyID), ctrKalkulatorRejentaPodstawa).ctrToolTipNew.aapItems
+        Assert.Equal(0, colPodpowiedzi.aafCount(clsTooltipItem.enuTyp.Blad))
+        Assert.Equal(1, colPodpowiedzi.aafCount(clsTooltipItem.enuTyp.Informacja))
+    End Sub
+
+    <Fact>
     Public Sub PodstawaStuTysiecyDajeTakseVatPccSiDIDoPobrania()
         Podstawa("100000")
 
@@ -89,7 +99,7 @@ Public Class KalkulatorRejentaTests
     ''' <summary>
     ''' Pola składnika, jego kwota i DO POBRANIA: taksa (udział, stałe pozycje, protest, granica dla I grupy),
     ''' wypisy, PCC, SiD (grupy, nadwyżka równa granicy przedziału ponad kwotę wolną 9 637 zł, służebność,
-    ''' użytkowanie, ulga z art. 16, wcześniejsze darowizny z art. 9.2), opłata sądowa.
+    ''' użytkowanie, ulga z art. 16, wcześniejsze darowizny z art. 9.2, służebność do wartości maksymalnej), opłata sądowa.
     ''' </summary>
     <Theory>
     <InlineData("5000000", "rbUlamekPolowa=True;num1000zl=1;txtKwotaProtestu=21000;chk1GrPodatkowa=True", "lblTaksa", "4 855,00", "454 680,65")>
@@ -100,6 +110,7 @@ Public Class KalkulatorRejentaTests
     <InlineData("19915", "rbGrupa1=True", "lblSid", "308,00", "1 330,84")>
     <InlineData("30193", "rbGrupa1=True", "lblSid", "822,00", "2 300,53")>
     <InlineData("100000", "txtWartSwiad=1000;chkSluzebnosc=True", "lblSid", "4 169,00", "7 608,10")>
+    <InlineData("100000", "txtWartSwiad=1000;txtMaxWartosc=5000;chkSluzebnosc=True", "lblSid", "5 359,00", "8 798,10")>
     <InlineData("100000", "txtWartoscRzeczy=10000;chkUzytkowanie=True", "lblSid", "5 093,00", "8 532,10")>
     <InlineData("100000", "txtArt16WartoscBud=300;txtArt16PowUzytk=3;txtArt16PowDarow=50;chkArt16=True", "lblSid", "5 359,00", "8 798,10")>
     <InlineData("100000", "txtArt92Wartosc=20000;txtArt92PodatekZapl=100;chkArt92=True", "lblSid", "7 009,00", "10 448,10")>
