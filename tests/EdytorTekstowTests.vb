@@ -164,6 +164,7 @@ Public Class EdytorTekstowTests
     <InlineData("12345678512347", ctrKalkulatorPeselNipRegonIban.enuTyp.REGON, True)>
     <InlineData("PL61109010140000071219812874", ctrKalkulatorPeselNipRegonIban.enuTyp.IBAN, True)>
     <InlineData("PL61109010140000071219812875", ctrKalkulatorPeselNipRegonIban.enuTyp.IBAN, False)>
+    <InlineData("PL6110901014000007121981287A", ctrKalkulatorPeselNipRegonIban.enuTyp.IBAN, False)>
     Public Sub KalkulatorSprawdzaNumerSwojegoTypu(ByVal strNumer As String, ByVal enuTyp As ctrKalkulatorPeselNipRegonIban.enuTyp, ByVal blnPoprawny As Boolean)
         aafWOknie(Sub()
                       Dim frm As New frmKalkulatorPeselNipRegonIban(True, New clsKalkulatorPeselNipRegonIban(strNumer, enuTyp))
