@@ -1,4 +1,0 @@
-Partial Class frmEdytorTekstowParametry
-    Inherits System.Windows.Forms.Form
-
-End Class
