@@ -60,24 +60,24 @@ Public Class frmRss
     End Sub
 
     Public Sub CaptureTitlebarButtonClicks(ByVal fParent As Form, ByRef m As Message)
-        If m.Msg = &H84 Then
+        If m.Msg = WM_NCHITTEST Then
             Select Case m.Result.ToInt32
-                Case 2
-                    m.Result = New IntPtr(-1)
-                Case 11
-                    m.Result = New IntPtr(-1)
-                Case 12
-                    m.Result = New IntPtr(-1)
-                Case 13
-                    m.Result = New IntPtr(-1)
-                Case 14
-                    m.Result = New IntPtr(-1)
-                Case 15
-                    m.Result = New IntPtr(-1)
-                Case 16
-                    m.Result = New IntPtr(-1)
-                Case 17
-                    m.Result = New IntPtr(-1)
+                Case HitTestResult.HTCAPTION
+                    m.Result = New IntPtr(HitTestResult.HTTRANSPARENT)
+                Case HitTestResult.HTRIGHT
+                    m.Result = New IntPtr(HitTestResult.HTTRANSPARENT)
+                Case HitTestResult.HTTOP
+                    m.Result = New IntPtr(HitTestResult.HTTRANSPARENT)
+                Case HitTestResult.HTTOPLEFT
+                    m.Result = New IntPtr(HitTestResult.HTTRANSPARENT)
+                Case HitTestResult.HTTOPRIGHT
+                    m.Result = New IntPtr(HitTestResult.HTTRANSPARENT)
+                Case HitTestResult.HTBOTTOM
+                    m.Result = New IntPtr(HitTestResult.HTTRANSPARENT)
+                Case HitTestResult.HTBOTTOMLEFT
+                    m.Result = New IntPtr(HitTestResult.HTTRANSPARENT)
+                Case HitTestResult.HTBOTTOMRIGHT
+                    m.Result = New IntPtr(HitTestResult.HTTRANSPARENT)
                 Case Else
             End Select
         End If
