@@ -730,7 +730,7 @@ Class clsHtml
 								If blnDrukuj Then
 									' sngVOffset moves only the drawn text and not the layout
 									' position, so the bottom test above ignores it.
-									clsGraphics.DrawString(CType(1, clsGraphics.enuDrawStringTryb), _
+									clsGraphics.DrawString(clsGraphics.enuDrawStringTryb.Draw, _
 																					g, strWyraz, _
 																					New RectangleF(sngNextAkapitPositionX, sngNextAkapitPositionY + sngVOffset, WyrazSize.Width + 5, WyrazSize.Height), _
 																					StringAlignment.Near, StringAlignment.Center, False, _
@@ -817,7 +817,7 @@ Class clsHtml
 						fntWyraz = New Font("Arial", .fntSize / 3, .fntStyle Or .Wyrazy(WyrazIndex).fntStyle, GraphicsUnit.Millimeter)
 					End If
 					Wyraz = .Wyrazy(WyrazIndex).Tekst
-					WyrazRozmiar = clsGraphics.DrawString(CType(2, clsGraphics.enuDrawStringTryb), g, Wyraz, _
+					WyrazRozmiar = clsGraphics.DrawString(clsGraphics.enuDrawStringTryb.Measure, g, Wyraz, _
 																							ObszarRysowania, _
 																							0, 0, False, _
 																							fntWyraz, RysowaneBrush)
@@ -875,7 +875,7 @@ Class clsHtml
 				fntWyraz = Nothing
 				fntWyraz = New Font("Arial", Akapit.fntSize / 3, Akapit.fntStyle Or Akapit.Wyrazy(WyrazIndex).fntStyle, GraphicsUnit.Millimeter)
 			End If
-			WyrazRozmiar = clsGraphics.DrawString(CType(2, clsGraphics.enuDrawStringTryb), g, Wyraz, _
+			WyrazRozmiar = clsGraphics.DrawString(clsGraphics.enuDrawStringTryb.Measure, g, Wyraz, _
 																						ObszarRysowania, _
 																						0, 0, False, _
 																						fntWyraz, RysowaneBrush)

@@ -1901,7 +1901,7 @@ Partial Public Class ctrGridTabela
 
                     font = Me.aapFiltr.aapFont
 
-                    Call g.aafDrawString(1, _aapKolumny.Item(intCol).aapFiltr, rTekst, _
+                    Call g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Draw, _aapKolumny.Item(intCol).aapFiltr, rTekst, _
                         ContentAlignment.MiddleLeft, True, _
                         font, brForeBrush, "", False, "", "")
 
@@ -1977,12 +1977,12 @@ Partial Public Class ctrGridTabela
                 Next intWorkLeftCOL
                 rNaglowek1FONTSpan = New Rectangle(xLeft, rNaglowek1.Top, intWorkLeftRET1, rNaglowek1.Height)
                 If (col + Kolumna.aapNazwa1Span - 1 >= scr1Kolumna.Value) Then
-                    Dim sz1 As SizeF = g.aafDrawString(2, Kolumna.Nazwa1, rNaglowek1FONTSpan, _
+                    Dim sz1 As SizeF = g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Measure, Kolumna.Nazwa1, rNaglowek1FONTSpan, _
                                                  ContentAlignment.MiddleCenter, True, aapNaglowekKolumn.aapFont, brForeBrush, "", False, "", "")
                     ' The second call runs only when the width returned by the first call is less
                     ' than the header row's width.
                     If sz1.Width < rNaglowek1.Width Then
-                        Call g.aafDrawString(1, Kolumna.Nazwa1, rNaglowek1FONTSpan, _
+                        Call g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Draw, Kolumna.Nazwa1, rNaglowek1FONTSpan, _
                                              ContentAlignment.MiddleCenter, True, aapNaglowekKolumn.aapFont, brForeBrush, "", False, "", "")
                     End If
                 End If
@@ -2025,14 +2025,14 @@ Partial Public Class ctrGridTabela
                                           New Point(rIkona.Right + 2, rIkona.Top + 4), _
                                           brSortPen, brSortBrush)
                         ' Priorities are stored from 0, so the marker shows them from 1.
-                        g.aafDrawString(1, CStr(Kolumna.aapSortowanie.aapPriorytet + 1), rIkona, ContentAlignment.BottomCenter, True, aapNaglowekKolumn.aapSortowanieFont, brSortBrush, Nothing, False, Nothing, Nothing)
+                        g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Draw, CStr(Kolumna.aapSortowanie.aapPriorytet + 1), rIkona, ContentAlignment.BottomCenter, True, aapNaglowekKolumn.aapSortowanieFont, brSortBrush, Nothing, False, Nothing, Nothing)
                     Case clsSort.enuSortTyp.OPADAJACO
                         g.aafDrawLine(brSortPen, rIkona.Right, rIkona.Bottom, rIkona.Right, rIkona.Top)
                         g.aafDrawTriangle(New Point(rIkona.Right, rIkona.Bottom), _
                                           New Point(rIkona.Right - 2, rIkona.Bottom - 4), _
                                           New Point(rIkona.Right + 2, rIkona.Bottom - 4), _
                                           brSortPen, brSortBrush)
-                        g.aafDrawString(1, CStr(Kolumna.aapSortowanie.aapPriorytet + 1), rIkona, ContentAlignment.BottomCenter, True, aapNaglowekKolumn.aapSortowanieFont, brSortBrush, Nothing, False, Nothing, Nothing)
+                        g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Draw, CStr(Kolumna.aapSortowanie.aapPriorytet + 1), rIkona, ContentAlignment.BottomCenter, True, aapNaglowekKolumn.aapSortowanieFont, brSortBrush, Nothing, False, Nothing, Nothing)
                 End Select
 
                 brSortPen.Dispose()
@@ -2485,7 +2485,7 @@ Partial Public Class ctrGridTabela
                                                 Str = objDatagridKomorka.aapValue
                                             End If
                                     End Select
-                                    Call g.aafDrawString(1, Str, rWierszKomorkaConent, _
+                                    Call g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Draw, Str, rWierszKomorkaConent, _
                                                                 alignment, True, _
                                                                 font, brForeBrushWire, "", False, "", "")
                                 Case Else
@@ -2511,7 +2511,7 @@ Partial Public Class ctrGridTabela
                                         Str = objDatagridKomorka.aapValue.ToString
                                     End If
 
-                                    Call g.aafDrawString(1, Str, rWierszKomorkaConent, _
+                                    Call g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Draw, Str, rWierszKomorkaConent, _
                                                                 alignment, True, font, brForeBrushWire, "", False, "", "")
                             End Select
                         End If
@@ -2525,7 +2525,7 @@ Partial Public Class ctrGridTabela
 
                             Call g.aafFillRectangle(wb, rControlButton)
                             Call g.aafDrawRectangleRounded(Pens.Silver, rControlButton, 6)
-                            Call g.aafDrawString(1, "...", rControlButton, ContentAlignment.MiddleCenter, True, _aapFontKomorkaKlawisz, Brushes.Gray, "", False, "", "")
+                            Call g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Draw, "...", rControlButton, ContentAlignment.MiddleCenter, True, _aapFontKomorkaKlawisz, Brushes.Gray, "", False, "", "")
                             wb.Dispose()
                         End If
                         rControlButton = Nothing
@@ -2630,9 +2630,9 @@ Partial Public Class ctrGridTabela
                         brForeBrush = New SolidBrush(intKolumna.aapStopkaForeColor)
                     End If
 
-                    Dim sz1 As SizeF = g.aafDrawString(2, intKolumna.aapStopkaTresc, rDataGridKomorka, intKolumna.aapStopkaAlignment, True, aapNaglowekKolumn.aapFont, brForeBrush, "", False, "", "")
+                    Dim sz1 As SizeF = g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Measure, intKolumna.aapStopkaTresc, rDataGridKomorka, intKolumna.aapStopkaAlignment, True, aapNaglowekKolumn.aapFont, brForeBrush, "", False, "", "")
                     If sz1.Width < rTekst.Width Then
-                        Call g.aafDrawString(1, intKolumna.aapStopkaTresc, rDataGridKomorka, intKolumna.aapStopkaAlignment, True, aapNaglowekKolumn.aapFont, brForeBrush, "", False, "", "")
+                        Call g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Draw, intKolumna.aapStopkaTresc, rDataGridKomorka, intKolumna.aapStopkaAlignment, True, aapNaglowekKolumn.aapFont, brForeBrush, "", False, "", "")
                     End If
                     brForeBrush.Dispose()
 
