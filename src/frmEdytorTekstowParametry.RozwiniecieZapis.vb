@@ -28,7 +28,7 @@ Partial Public Class frmEdytorTekstowParametry
                 ' second round of writes into the same group.
                 blnFlaga2 = True
                 ' The item ID of cmbRozwiniecieTyp chooses which group receives the values. The
-                ' Case numbers below must stay in step with the IDs loaded into that combo. An ID
+                ' Case values below must stay in step with the IDs loaded into that combo. An ID
                 ' with no matching Case writes nothing, and the preview is still refreshed.
                 Select Case CInt(cmbRozwiniecieTyp.aapSelectedItemID)
                     ' Item ID 0 writes into aapRozwiniecieKwotaPLN. Every later Case reads the
@@ -36,7 +36,7 @@ Partial Public Class frmEdytorTekstowParametry
                     ' Separator1, Par1, Separator2, Par2, Suffix1, Suffix2. Only the target group
                     ' differs. A field added to one group has to be added to every Case, or the
                     ' other kinds keep their old value for it.
-                    Case 0
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_zl
                         ' Each field is written in its own Try. If one setter throws, the other
                         ' nine fields are still written. A single bad value cannot leave the rest
                         ' of the group unsaved. The error text goes to a tooltip on the control
@@ -155,7 +155,7 @@ Partial Public Class frmEdytorTekstowParametry
                     ' the same order, as case 0. The controls are shared, so switching the kind in
                     ' cmbRozwiniecieTyp and then editing a control writes the shown values into
                     ' the newly chosen group.
-                    Case 1
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_usd
                         ' Each setter sits in its own Try so a failure on one USD field does not
                         ' stop the remaining writes.
                         Try
@@ -240,7 +240,7 @@ Partial Public Class frmEdytorTekstowParametry
                         End If
                     ' Item ID 2 writes into aapRozwiniecieKwotaEUR with the same controls and
                     ' field order as case 0.
-                    Case 2
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_euro
                         ' Each EUR field write is wrapped separately, so a throwing setter only
                         ' marks its own control.
                         Try
@@ -325,7 +325,7 @@ Partial Public Class frmEdytorTekstowParametry
                         End If
                     ' Item ID 3 writes into aapRozwiniecieKwotaCHF with the same controls and
                     ' field order as case 0.
-                    Case 3
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_chf
                         ' Each CHF field write is wrapped separately, so the other fields are
                         ' still saved when one fails.
                         Try
@@ -411,7 +411,7 @@ Partial Public Class frmEdytorTekstowParametry
                     ' Item ID 4 writes into aapRozwiniecieLiczba. It takes the same ten values as
                     ' the amount groups, in the same order. Any field that does not apply to this
                     ' kind is still written with whatever the control holds.
-                    Case 4
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.Liczba
                         ' Each field write is wrapped separately, so one failing setter does not
                         ' stop the rest of the group.
                         Try
@@ -496,7 +496,7 @@ Partial Public Class frmEdytorTekstowParametry
                         End If
                     ' Item ID 5 writes into aapRozwinieciePowierzchnia with the same controls and
                     ' field order as case 0.
-                    Case 5
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.Powierzchnia
                         ' Each field write is wrapped separately, so the error stays with the
                         ' control that caused it.
                         Try
@@ -581,7 +581,7 @@ Partial Public Class frmEdytorTekstowParametry
                         End If
                     ' Item ID 6 writes into aapRozwiniecieObszar. It is a separate group from
                     ' aapRozwinieciePowierzchnia in case 5, and each keeps its own values.
-                    Case 6
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.Obszar
                         ' Each field write is wrapped separately, so one failure does not skip the
                         ' remaining fields.
                         Try
@@ -666,7 +666,7 @@ Partial Public Class frmEdytorTekstowParametry
                         End If
                     ' Item ID 7 writes into aapRozwiniecieKubatura with the same controls and
                     ' field order as case 0.
-                    Case 7
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.Kubatura
                         ' Each field write is wrapped separately, so the other nine values are
                         ' saved even if this one throws.
                         Try
@@ -751,7 +751,7 @@ Partial Public Class frmEdytorTekstowParametry
                         End If
                     ' Item ID 8 writes into aapRozwiniecieNrDzialki with the same controls and
                     ' field order as case 0.
-                    Case 8
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.Nr_dzialki
                         ' Each field write is wrapped separately, so the error shows only on the
                         ' control whose value was refused.
                         Try
@@ -836,7 +836,7 @@ Partial Public Class frmEdytorTekstowParametry
                         End If
                     ' Item ID 9 writes into aapRozwiniecieUlamek with the same controls and field
                     ' order as case 0.
-                    Case 9
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.Ulamek
                         ' Each field write is wrapped separately, so one failing setter leaves the
                         ' rest of the group still written.
                         Try
@@ -921,7 +921,7 @@ Partial Public Class frmEdytorTekstowParametry
                         End If
                     ' Item ID 10 writes into aapRozwiniecieProcent with the same controls and
                     ' field order as case 0.
-                    Case 10
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.Procenty
                         ' Each field write is wrapped separately, so one failing setter does not
                         ' stop the remaining writes.
                         Try
@@ -1006,7 +1006,7 @@ Partial Public Class frmEdytorTekstowParametry
                         End If
                     ' Item ID 11 writes into aapRozwiniecieData with the same ten controls as the
                     ' numeric kinds, in the same order.
-                    Case 11
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.Data
                         ' Each field write is wrapped separately, so one failing setter does not
                         ' stop the remaining writes.
                         Try
@@ -1091,7 +1091,7 @@ Partial Public Class frmEdytorTekstowParametry
                         End If
                     ' Item ID 12 writes into aapRozwinieciePKD with the same controls and field
                     ' order as case 0.
-                    Case 12
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.Pkd
                         ' Each field write is wrapped separately, so the error stays on its own
                         ' control.
                         Try
@@ -1177,7 +1177,7 @@ Partial Public Class frmEdytorTekstowParametry
                     ' Item ID 13 writes into aapRozwiniecieKodyPocztowe. This is the highest ID
                     ' handled, and a kind added to cmbRozwiniecieTyp needs its own Case after this
                     ' one.
-                    Case 13
+                    Case modEdytorTekstow.enuUslugaEdytorTyp.KodPocztowy
                         ' Each field write is wrapped separately, so one failure does not stop the
                         ' other fields.
                         Try

@@ -338,35 +338,35 @@ Partial Public Class frmEdytorTekstowParametry
             ' The item ID picks which collection to reset. An ID not listed here resets nothing,
             ' but the controls are still reloaded below.
             Select Case CInt(cmbRozwiniecieTyp.aapSelectedItemID)
-                Case 11
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Data
                     _aapEdytorTekstowParametry.aapRozwiniecieData.aafClear()
-                Case 13
+                Case modEdytorTekstow.enuUslugaEdytorTyp.KodPocztowy
                     _aapEdytorTekstowParametry.aapRozwiniecieKodyPocztowe.aafClear()
-                Case 20
+                Case modEdytorTekstow.enuUslugaEdytorTyp.KsiegaWieczysta
                     _aapEdytorTekstowParametry.aapRozwiniecieKsiegaWieczysta.aafClear()
-                Case 7
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Kubatura
                     _aapEdytorTekstowParametry.aapRozwiniecieKubatura.aafClear()
-                Case 3
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_chf
                     _aapEdytorTekstowParametry.aapRozwiniecieKwotaCHF.aafClear()
-                Case 2
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_euro
                     _aapEdytorTekstowParametry.aapRozwiniecieKwotaEUR.aafClear()
-                Case 1
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_usd
                     _aapEdytorTekstowParametry.aapRozwiniecieKwotaUSD.aafClear()
-                Case 0
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_zl
                     _aapEdytorTekstowParametry.aapRozwiniecieKwotaPLN.aafClear()
-                Case 4
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Liczba
                     _aapEdytorTekstowParametry.aapRozwiniecieLiczba.aafClear()
-                Case 8
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Nr_dzialki
                     _aapEdytorTekstowParametry.aapRozwiniecieNrDzialki.aafClear()
-                Case 9
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Ulamek
                     _aapEdytorTekstowParametry.aapRozwiniecieUlamek.aafClear()
-                Case 6
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Obszar
                     _aapEdytorTekstowParametry.aapRozwiniecieObszar.aafClear()
-                Case 5
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Powierzchnia
                     _aapEdytorTekstowParametry.aapRozwinieciePowierzchnia.aafClear()
-                Case 12
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Pkd
                     _aapEdytorTekstowParametry.aapRozwinieciePKD.aafClear()
-                Case 10
+                Case modEdytorTekstow.enuUslugaEdytorTyp.Procenty
                     _aapEdytorTekstowParametry.aapRozwiniecieProcent.aafClear()
             End Select
             '********************
