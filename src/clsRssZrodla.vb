@@ -17,27 +17,27 @@ Public Class clsRssZrodla
         ' Each known value adds exactly one source, always with ID 1. Any other value adds none,
         ' so loading and merging then produce nothing.
         Select Case aapAplikacja.IDRin
-            Case 15
+            Case clsAplikacja.enuIzbyNotarialne.WARSZAWA
                 Me.aafAdd(New clsRssZrodlo(1, "RIN Warszawa", "", My.Settings.RssUrl & "2"))
-            Case 17
+            Case clsAplikacja.enuIzbyNotarialne.WROCLAW
                 Me.aafAdd(New clsRssZrodlo(1, "RIN Wrocław", "", My.Settings.RssUrl & "3"))
-            Case 9
+            Case clsAplikacja.enuIzbyNotarialne.KATOWICE
                 Me.aafAdd(New clsRssZrodlo(1, "RIN Katowice", "", My.Settings.RssUrl & "4"))
-            Case 10
+            Case clsAplikacja.enuIzbyNotarialne.BIALYSTOK
                 Me.aafAdd(New clsRssZrodlo(1, "RIN Białystok", "", My.Settings.RssUrl & "5"))
-            Case 11
+            Case clsAplikacja.enuIzbyNotarialne.KRAKOW
                 Me.aafAdd(New clsRssZrodlo(1, "RIN Kraków", "", My.Settings.RssUrl & "6"))
-            Case 12
+            Case clsAplikacja.enuIzbyNotarialne.RZESZOW
                 Me.aafAdd(New clsRssZrodlo(1, "RIN Rzeszów", "", My.Settings.RssUrl & "7"))
-            Case 13
+            Case clsAplikacja.enuIzbyNotarialne.LODZ
                 Me.aafAdd(New clsRssZrodlo(1, "RIN Łódź", "", My.Settings.RssUrl & "8"))
-            Case 14
+            Case clsAplikacja.enuIzbyNotarialne.SZCZECIN
                 Me.aafAdd(New clsRssZrodlo(1, "RIN Szczecin", "", My.Settings.RssUrl & "9"))
-            Case 16
+            Case clsAplikacja.enuIzbyNotarialne.LUBLIN
                 Me.aafAdd(New clsRssZrodlo(1, "RIN Lublin", "", My.Settings.RssUrl & "10"))
-            Case 18
+            Case clsAplikacja.enuIzbyNotarialne.POZNAN
                 Me.aafAdd(New clsRssZrodlo(1, "RIN Poznań", "", My.Settings.RssUrl & "11"))
-            Case 19
+            Case clsAplikacja.enuIzbyNotarialne.GDANSK
                 Me.aafAdd(New clsRssZrodlo(1, "RIN Gdańsk", "", My.Settings.RssUrl & "12"))
 
         End Select
