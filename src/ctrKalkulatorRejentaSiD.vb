@@ -344,9 +344,9 @@ Partial Public Class ctrKalkulatorRejentaSiD
             Select Case KeyAsc
                 ' Backspace and Enter must be tested before the <= 32 case, which would otherwise
                 ' catch them.
-                Case 8  'backspace
+                Case Keys.Back
                     Exit Sub
-                Case 13  'enter
+                Case Keys.Enter
                     e.Handled = True
                     ' Enter moves focus to the next control, which also triggers LostFocus
                     ' formatting.

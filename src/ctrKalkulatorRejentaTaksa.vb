@@ -179,9 +179,9 @@ Public Class ctrKalkulatorRejentaTaksa
             Dim strAsciiCode As Short = Asc(e.KeyChar)
 
             Select Case strAsciiCode
-                Case 8 ' = BackSpace
+                Case Keys.Back
                     Exit Sub
-                Case 13 ' = Enter
+                Case Keys.Enter
                     e.Handled = True
                     ' The box is multiline, so Enter would insert a line break; it is suppressed
                     ' and focus moves as with Tab.

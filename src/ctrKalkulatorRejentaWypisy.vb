@@ -144,9 +144,9 @@ Public Class ctrKalkulatorRejentaWypisy
 
                 ' Select Case takes the first match, so backspace and Enter must stay above the
                 ' "<= 32" case.
-                Case 8  'backspace
+                Case Keys.Back
                     Exit Sub
-                Case 13 'enter
+                Case Keys.Enter
                     e.Handled = True
                     SendKeys.Send("{TAB}")
                     pom = 0
