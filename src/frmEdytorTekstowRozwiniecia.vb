@@ -381,8 +381,8 @@ Friend Class frmEdytorTekstowRozwiniecia
             Select Case CType(cmbTyp.aapSelectedItemID, modEdytorTekstow.enuUslugaEdytorTyp)
                 Case modEdytorTekstow.enuUslugaEdytorTyp.Liczba
                     Select Case shtAsciiKod
-                        Case vbKeyBack   'BACKSPACE
-                        Case vbKeyReturn 'ENTER
+                        Case Keys.Back   'BACKSPACE
+                        Case Keys.Return 'ENTER
                             e.Handled = True
                             shtAsciiKod = 0
                         Case 0 To 32
@@ -404,8 +404,8 @@ Friend Class frmEdytorTekstowRozwiniecia
                     End Select
                 Case modEdytorTekstow.enuUslugaEdytorTyp.Kwota_zl, modEdytorTekstow.enuUslugaEdytorTyp.Kwota_usd, modEdytorTekstow.enuUslugaEdytorTyp.Kwota_euro, modEdytorTekstow.enuUslugaEdytorTyp.Kwota_chf
                     Select Case shtAsciiKod
-                        Case vbKeyBack   'BACKSPACE
-                        Case vbKeyReturn 'ENTER
+                        Case Keys.Back   'BACKSPACE
+                        Case Keys.Return 'ENTER
                             e.Handled = True
                             shtAsciiKod = 0
                         Case 0 To 32
@@ -420,8 +420,8 @@ Friend Class frmEdytorTekstowRozwiniecia
                     End Select
                 Case modEdytorTekstow.enuUslugaEdytorTyp.Ulamek
                     Select Case shtAsciiKod
-                        Case vbKeyBack   'BACKSPACE
-                        Case vbKeyReturn 'ENTER
+                        Case Keys.Back   'BACKSPACE
+                        Case Keys.Return 'ENTER
                             e.Handled = True
                             shtAsciiKod = 0
                         Case 0 To 32

@@ -23,10 +23,6 @@ Friend Module modNarzedzia
   Friend Const IDS_DataCzasSig As String = "yyyyMMddHHmmss"
   Friend Const IDS_DataRokMiesiac As String = "yyyy-MM"
 
-  'kody klawiszy (jak w VB6)
-  Friend Const vbKeyBack As Short = 8
-  Friend Const vbKeyReturn As Short = 13
-
   Friend Enum enuPriorytet As Integer
     BRAK = -1
     WYSOKI = 0
