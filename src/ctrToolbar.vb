@@ -119,11 +119,11 @@ Partial Public Class ctrToolbar
         Me.Parent.Controls.Add(_cbtScrollbarRight)
         _cbtScrollbarRight.BringToFront()
 
-        ' &H100 is WM_KEYDOWN, posted rather than sent, so it is handled only after Load returns
+        ' WM_KEYDOWN is posted rather than sent, so it is handled only after Load returns
         ' and the parent has laid out the toolbar. The message loop turns it into a character
         ' message, which raises KeyPress on the hidden button and runs aafCalculateScrollbar.
         ' Where user32 is missing (not Windows) the scroll arrows wait for the next resize.
-        Try : PostMessage(_cbtCalculateScrolbar.Handle, &H100, 65, 0) : Catch : End Try
+        Try : PostMessage(_cbtCalculateScrolbar.Handle, WM_KEYDOWN, Keys.A, 0) : Catch : End Try
 
     End Sub
     Private Sub aafResize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize

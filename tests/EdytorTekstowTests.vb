@@ -47,7 +47,7 @@ Public Class EdytorTekstowTests
 
     ''' <summary>Enter pressed in a dialog (WM_KEYDOWN through ProcessCmdKey), as the user confirms it.</summary>
     Private Shared Sub aafEnter(ByVal frm As Windows.Forms.Form)
-        Dim msg As Windows.Forms.Message = Windows.Forms.Message.Create(frm.Handle, &H100, New IntPtr(Windows.Forms.Keys.Enter), IntPtr.Zero)
+        Dim msg As Windows.Forms.Message = Windows.Forms.Message.Create(frm.Handle, modStart.WM_KEYDOWN, New IntPtr(Windows.Forms.Keys.Enter), IntPtr.Zero)
         frm.PreProcessMessage(msg)
     End Sub
 

@@ -49,7 +49,7 @@ Public Class KalkulatorRejentaTests
 
     ''' <summary>Klawisz wciśnięty na kontrolce, jak z pętli komunikatów.</summary>
     Private Shared Sub Klawisz(ctl As Control, intKlawisz As Keys)
-        ctl.PreProcessMessage(Message.Create(ctl.Handle, &H100, New IntPtr(intKlawisz), IntPtr.Zero))
+        ctl.PreProcessMessage(Message.Create(ctl.Handle, modStart.WM_KEYDOWN, New IntPtr(intKlawisz), IntPtr.Zero))
     End Sub
 
     ''' <summary>Odpowiada na najbliższe pytanie (MessageBox) tak, jak użytkownik.</summary>
