@@ -214,17 +214,17 @@ Friend Class clsONP
             ' aafSluzebnosc and aafUzytkowanie use the same codes, and the settings are reloaded
             ' on every call.
             Select Case oParametryKalkulatorRej.aapZaokrTaksa.atrWartosc
-                Case 2
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.GROSZE_WALUTOWE
                     decKwotaTaksy = aafZaokraglenie(decKwotaTaksy, 2, clsONP.enuTypZaokr.Walutowe)
-                Case 3
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.GROSZE_GORA
                     decKwotaTaksy = aafZaokraglenie(decKwotaTaksy, 2, clsONP.enuTypZaokr.Gora)
-                Case 4
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.GROSZE_DOL
                     decKwotaTaksy = aafZaokraglenie(decKwotaTaksy, 2, clsONP.enuTypZaokr.Dol)
-                Case 5
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.ZLOTE_WALUTOWE
                     decKwotaTaksy = aafZaokraglenie(decKwotaTaksy, 0, clsONP.enuTypZaokr.Walutowe)
-                Case 6
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.ZLOTE_GORA
                     decKwotaTaksy = aafZaokraglenie(decKwotaTaksy, 0, clsONP.enuTypZaokr.Gora)
-                Case 7
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.ZLOTE_DOL
                     decKwotaTaksy = aafZaokraglenie(decKwotaTaksy, 0, clsONP.enuTypZaokr.Dol)
             End Select
         End If
@@ -311,17 +311,17 @@ Friend Class clsONP
         oParametryKalkulatorRej.aafSqlLoad()
 
         Select Case oParametryKalkulatorRej.aapZaokrPcc.atrWartosc
-            Case 2
+            Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.GROSZE_WALUTOWE
                 decWartosc = aafZaokraglenie(decWartosc, 2, clsONP.enuTypZaokr.Walutowe)
-            Case 3
+            Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.GROSZE_GORA
                 decWartosc = aafZaokraglenie(decWartosc, 2, clsONP.enuTypZaokr.Gora)
-            Case 4
+            Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.GROSZE_DOL
                 decWartosc = aafZaokraglenie(decWartosc, 2, clsONP.enuTypZaokr.Dol)
-            Case 5
+            Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.ZLOTE_WALUTOWE
                 decWartosc = aafZaokraglenie(decWartosc, 0, clsONP.enuTypZaokr.Walutowe)
-            Case 6
+            Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.ZLOTE_GORA
                 decWartosc = aafZaokraglenie(decWartosc, 0, clsONP.enuTypZaokr.Gora)
-            Case 7
+            Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.ZLOTE_DOL
                 decWartosc = aafZaokraglenie(decWartosc, 0, clsONP.enuTypZaokr.Dol)
         End Select
 
@@ -494,17 +494,17 @@ Friend Class clsONP
             oParametryKalkulatorRej.aafSqlLoad()
 
             Select Case oParametryKalkulatorRej.aapZaokrSluzUzytk.atrWartosc
-                Case 2
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.GROSZE_WALUTOWE
                     decWynik = aafZaokraglenie(decWynik, 2, clsONP.enuTypZaokr.Walutowe)
-                Case 3
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.GROSZE_GORA
                     decWynik = aafZaokraglenie(decWynik, 2, clsONP.enuTypZaokr.Gora)
-                Case 4
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.GROSZE_DOL
                     decWynik = aafZaokraglenie(decWynik, 2, clsONP.enuTypZaokr.Dol)
-                Case 5
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.ZLOTE_WALUTOWE
                     decWynik = aafZaokraglenie(decWynik, 0, clsONP.enuTypZaokr.Walutowe)
-                Case 6
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.ZLOTE_GORA
                     decWynik = aafZaokraglenie(decWynik, 0, clsONP.enuTypZaokr.Gora)
-                Case 7
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.ZLOTE_DOL
                     decWynik = aafZaokraglenie(decWynik, 0, clsONP.enuTypZaokr.Dol)
             End Select
         Else
@@ -543,17 +543,17 @@ Friend Class clsONP
             oParametryKalkulatorRej.aafSqlLoad()
 
             Select Case oParametryKalkulatorRej.aapZaokrSluzUzytk.atrWartosc
-                Case 2
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.GROSZE_WALUTOWE
                     decWynik = aafZaokraglenie(decWynik, 2, clsONP.enuTypZaokr.Walutowe)
-                Case 3
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.GROSZE_GORA
                     decWynik = aafZaokraglenie(decWynik, 2, clsONP.enuTypZaokr.Gora)
-                Case 4
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.GROSZE_DOL
                     decWynik = aafZaokraglenie(decWynik, 2, clsONP.enuTypZaokr.Dol)
-                Case 5
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.ZLOTE_WALUTOWE
                     decWynik = aafZaokraglenie(decWynik, 0, clsONP.enuTypZaokr.Walutowe)
-                Case 6
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.ZLOTE_GORA
                     decWynik = aafZaokraglenie(decWynik, 0, clsONP.enuTypZaokr.Gora)
-                Case 7
+                Case clsParametryKalkulatorRejZaokrTyp.enuKalkulatorZaokrTyp.ZLOTE_DOL
                     decWynik = aafZaokraglenie(decWynik, 0, clsONP.enuTypZaokr.Dol)
             End Select
 
