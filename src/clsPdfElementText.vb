@@ -435,8 +435,8 @@ Partial Public Class clsPdfElementText
         sngYt = CType(((_Obszar.Height - (colLinie.Count - 1) * aafGetLineHeight(_pdfDok)) \ 2), Long)
 
         Dim strLines As String = ""
-        Dim ysss As Single = aafGetStringHeight(_pdfDok)
-        Dim sngTextHeight As Single = (ysss * colLinie.Count)
+        Dim sngStringHeight As Single = aafGetStringHeight(_pdfDok)
+        Dim sngTextHeight As Single = (sngStringHeight * colLinie.Count)
 
         For intI = 0 To colLinie.Count - 1
 
@@ -462,47 +462,47 @@ Partial Public Class clsPdfElementText
             Select Case _Alignment
                 Case ContentAlignment.TopLeft
                     newObszar = New RectangleF( _
-                                newObszar.X, newObszar.Y + ysss * (intI + 1), sngTextWidth, ysss)
+                                newObszar.X, newObszar.Y + sngStringHeight * (intI + 1), sngTextWidth, sngStringHeight)
 
                 Case ContentAlignment.TopCenter
                     newObszar = New RectangleF( _
                                 newObszar.X + (newObszar.Width / 2 - sngTextWidth / 2), _
-                                newObszar.Y + ysss * (intI + 1), sngTextWidth, ysss)
+                                newObszar.Y + sngStringHeight * (intI + 1), sngTextWidth, sngStringHeight)
 
                 Case ContentAlignment.TopRight
                     newObszar = New RectangleF( _
                                 newObszar.Right - sngTextWidth, _
-                                newObszar.Y + ysss * (intI + 1), sngTextWidth, ysss)
+                                newObszar.Y + sngStringHeight * (intI + 1), sngTextWidth, sngStringHeight)
 
                 Case ContentAlignment.MiddleLeft
                     newObszar = New RectangleF( _
                                 newObszar.X, _
-                                newObszar.Top + (newObszar.Height / 2 - sngTextHeight / 2) + ysss * (intI + 1), sngTextWidth, ysss)
+                                newObszar.Top + (newObszar.Height / 2 - sngTextHeight / 2) + sngStringHeight * (intI + 1), sngTextWidth, sngStringHeight)
 
                 Case ContentAlignment.MiddleCenter
                     newObszar = New RectangleF( _
                                 newObszar.X + (newObszar.Width / 2 - sngTextWidth / 2), _
-                                newObszar.Top + (newObszar.Height / 2 - sngTextHeight / 2) + ysss * (intI + 1), sngTextWidth, ysss)
+                                newObszar.Top + (newObszar.Height / 2 - sngTextHeight / 2) + sngStringHeight * (intI + 1), sngTextWidth, sngStringHeight)
 
                 Case ContentAlignment.MiddleRight
                     newObszar = New RectangleF( _
                                 newObszar.Right - sngTextWidth, _
-                                newObszar.Top + (newObszar.Height / 2 - sngTextHeight / 2) + ysss * (intI + 1), sngTextWidth, ysss)
+                                newObszar.Top + (newObszar.Height / 2 - sngTextHeight / 2) + sngStringHeight * (intI + 1), sngTextWidth, sngStringHeight)
 
                 Case ContentAlignment.BottomLeft
 
                     newObszar = New RectangleF( _
-                                newObszar.X, newObszar.Bottom - sngTextHeight + ysss * (intI + 1), sngTextWidth, ysss)
+                                newObszar.X, newObszar.Bottom - sngTextHeight + sngStringHeight * (intI + 1), sngTextWidth, sngStringHeight)
 
 
                     '<--sprawdzenie czy ten tekst w wy¿szej czêœcie starczy³ a jak nie to mu dostrzyknac najpierw mniej
-                    If colLinie.Count * ysss > _Obszar.Height Then
+                    If colLinie.Count * sngStringHeight > _Obszar.Height Then
 
-                        sngYt = (colLinie.Count * ysss) - _Obszar.Height
-                        Dim intScalar As Integer = CType(sngYt \ ysss, Long)
+                        sngYt = (colLinie.Count * sngStringHeight) - _Obszar.Height
+                        Dim intScalar As Integer = CType(sngYt \ sngStringHeight, Long)
 
-                        sngYt = sngYt - (intScalar * ysss)
-                        sngYt = ysss - sngYt
+                        sngYt = sngYt - (intScalar * sngStringHeight)
+                        sngYt = sngStringHeight - sngYt
 
                         newObszar.Y = newObszar.Y + sngYt
 
@@ -511,16 +511,16 @@ Partial Public Class clsPdfElementText
                 Case ContentAlignment.BottomCenter
                     newObszar = New RectangleF( _
                                 newObszar.X + (newObszar.Width / 2 - sngTextWidth / 2), _
-                                newObszar.Bottom - sngTextHeight + ysss * (intI + 1), sngTextWidth, ysss)
+                                newObszar.Bottom - sngTextHeight + sngStringHeight * (intI + 1), sngTextWidth, sngStringHeight)
 
                     '<--sprawdzenie czy ten tekst w wy¿szej czêœcie starczy³ a jak nie to mu dostrzyknac najpierw mniej
-                    If colLinie.Count * ysss > _Obszar.Height Then
+                    If colLinie.Count * sngStringHeight > _Obszar.Height Then
 
-                        sngYt = (colLinie.Count * ysss) - _Obszar.Height
-                        Dim intScalar As Integer = CType(sngYt \ ysss, Long)
+                        sngYt = (colLinie.Count * sngStringHeight) - _Obszar.Height
+                        Dim intScalar As Integer = CType(sngYt \ sngStringHeight, Long)
 
-                        sngYt = sngYt - (intScalar * ysss)
-                        sngYt = ysss - sngYt
+                        sngYt = sngYt - (intScalar * sngStringHeight)
+                        sngYt = sngStringHeight - sngYt
 
                         newObszar.Y = newObszar.Y + sngYt
 
@@ -529,17 +529,17 @@ Partial Public Class clsPdfElementText
                 Case ContentAlignment.BottomRight
                     newObszar = New RectangleF( _
                                 newObszar.Right - sngTextWidth, _
-                                newObszar.Bottom - sngTextHeight + ysss * (intI + 1), sngTextWidth, ysss)
+                                newObszar.Bottom - sngTextHeight + sngStringHeight * (intI + 1), sngTextWidth, sngStringHeight)
 
 
                     '<--sprawdzenie czy ten tekst w wy¿szej czêœcie starczy³ a jak nie to mu dostrzyknac najpierw mniej
-                    If colLinie.Count * ysss > _Obszar.Height Then
+                    If colLinie.Count * sngStringHeight > _Obszar.Height Then
 
-                        sngYt = (colLinie.Count * ysss) - _Obszar.Height
-                        Dim intScalar As Integer = CType(sngYt \ ysss, Long)
+                        sngYt = (colLinie.Count * sngStringHeight) - _Obszar.Height
+                        Dim intScalar As Integer = CType(sngYt \ sngStringHeight, Long)
 
-                        sngYt = sngYt - (intScalar * ysss)
-                        sngYt = ysss - sngYt
+                        sngYt = sngYt - (intScalar * sngStringHeight)
+                        sngYt = sngStringHeight - sngYt
 
                         newObszar.Y = newObszar.Y + sngYt
 

@@ -247,8 +247,8 @@ Friend Module modNarzedzia
     Dim r As Integer
     Dim R1 As Integer
     Dim R2 As Integer
-    Dim szpt As Integer
-    Dim sycz As Integer
+    Dim h As Integer
+    Dim i As Integer
     Dim x As Integer
     Dim M As Integer
     Dim y As Integer
@@ -264,16 +264,16 @@ Friend Module modNarzedzia
     r = b Mod 4
     R1 = CInt(Math.Floor((b + 8) / 25))
     R2 = CInt(Math.Floor((b - R1 + 1) / 3))
-    szpt = (19 * a + b - d - R2 + 15) Mod 30
-    sycz = CInt(Math.Floor(c / 4))
+    h = (19 * a + b - d - R2 + 15) Mod 30
+    i = CInt(Math.Floor(c / 4))
     x = c Mod 4
-    M = (32 + 2 * r + 2 * sycz - szpt - x) Mod 7
-    y = CInt(Math.Floor((a + 11 * szpt + 22 * M) / 451))
+    M = (32 + 2 * r + 2 * i - h - x) Mod 7
+    y = CInt(Math.Floor((a + 11 * h + 22 * M) / 451))
     ' The sum is the day-and-month count: the quotient by 31 is the month (3 or 4) and the
     ' remainder plus 1 is the day. For example, 123 gives month 3, day 31.
-    t = (szpt + M - 7 * y + 114) Mod 31
+    t = (h + M - 7 * y + 114) Mod 31
 
-    datWielkanoc = New DateTime(intRok, CInt(Math.Floor((szpt + M - 7 * y + 114) / 31)), t + 1)
+    datWielkanoc = New DateTime(intRok, CInt(Math.Floor((h + M - 7 * y + 114) / 31)), t + 1)
 
     Return datWielkanoc
 
