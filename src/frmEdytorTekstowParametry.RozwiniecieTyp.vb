@@ -13,12 +13,12 @@ Partial Public Class frmEdytorTekstowParametry
 Private Sub aafRozwiniecieTypChange(ByVal sender As Object, ByVal e As System.EventArgs) _
 Handles cmbRozwiniecieTyp.SelectedValueChanged
   Try
-    ' The handler runs only when blnFlaga is False. The flag is set before any control value
+    ' The handler runs only when blnWczytywanieTypu is False. The flag is set before any control value
     ' changes and is cleared after the last one is loaded or when loading fails. If a nested change event re-enters
     ' this handler during loading, it does nothing, so only this pass refreshes the controls and
     ' the preview.
-    If Not blnFlaga Then
-      blnFlaga = True
+    If Not blnWczytywanieTypu Then
+      blnWczytywanieTypu = True
       ' Clears the Blad and Informacja tooltip entries left over from the previously chosen kind,
       ' so they do not stay attached to controls that are about to be reloaded.
       Me.ctrToolTipNew.aapItems.aafResetTyp(clsTooltipItem.enuTyp.Blad, clsTooltipItem.enuTyp.Informacja)
@@ -424,7 +424,7 @@ Handles cmbRozwiniecieTyp.SelectedValueChanged
       End Select
       ' This line is reached only after every control holds the chosen kind's values, so the
       ' preview below is built from one consistent set of settings.
-      blnFlaga = False
+      blnWczytywanieTypu = False
       ' Enabled once a kind's settings are on screen, so there is always a loaded kind for the
       ' restore-defaults action to apply to.
       cbtRozwinieciaPrzywrocDomyslne.Enabled = True
@@ -434,7 +434,7 @@ Handles cmbRozwiniecieTyp.SelectedValueChanged
     ' The error is logged with the form name and the method name and is not rethrown, so the
     ' settings window stays open after a failed load.
     modStart.aapAplikacja.aapDiagnostyka.aafBlad(ex, clsDiagnostyka.enuPoziom.Blad, Me.Name, "aafRozwiniecieTypChange")
-    blnFlaga = False
+    blnWczytywanieTypu = False
   End Try
 End Sub
 

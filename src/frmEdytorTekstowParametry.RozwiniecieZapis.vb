@@ -17,16 +17,16 @@ Partial Public Class frmEdytorTekstowParametry
         ' is sent to the application diagnostics with the form name. The handler does not rethrow,
         ' so a failing event never reaches the Windows Forms message loop.
         Try
-            ' Saving happens only once _aapInitOK is set and neither blnFlaga2 nor blnFlaga is
+            ' Saving happens only once _aapInitOK is set and neither blnZapisRozwiniecia nor blnWczytywanieTypu is
             ' raised. Events raised while the form is still being set up are therefore not written
             ' into the settings. Events raised while either flag is up skip the save block and
             ' only refresh the preview.
-            If _aapInitOK AndAlso blnFlaga2 = False AndAlso blnFlaga = False Then
-                ' blnFlaga2 is raised before the first write and lowered only after the Select
+            If _aapInitOK AndAlso blnZapisRozwiniecia = False AndAlso blnWczytywanieTypu = False Then
+                ' blnZapisRozwiniecia is raised before the first write and lowered only after the Select
                 ' Case. If this handler runs again while the writes are in progress, the guard
                 ' above sends it straight to the preview call. That nested call cannot start a
                 ' second round of writes into the same group.
-                blnFlaga2 = True
+                blnZapisRozwiniecia = True
                 ' The item ID of cmbRozwiniecieTyp chooses which group receives the values. The
                 ' Case values below must stay in step with the IDs loaded into that combo. An ID
                 ' with no matching Case writes nothing, and the preview is still refreshed.
@@ -1263,7 +1263,7 @@ Partial Public Class frmEdytorTekstowParametry
                 End Select
                 ' The flag is lowered only on the normal path through the Select Case, after every
                 ' field of the chosen group has been written. Later events can then save again.
-                blnFlaga2 = False
+                blnZapisRozwiniecia = False
             End If
             ' The preview is rebuilt on every event, whether or not the save block ran. This
             ' includes events during setup and nested calls blocked by the flags. Until the save

@@ -24,8 +24,8 @@ Partial Public Class frmEdytorTekstowParametry
     Private _aapPrzywilej As clsPrzywilej.enuWartosc = clsPrzywilej.enuWartosc.Brak
 
     'Zmienne:
-    Private blnFlaga As Boolean = False
-    Private blnFlaga2 As Boolean = False
+    Private blnWczytywanieTypu As Boolean = False
+    Private blnZapisRozwiniecia As Boolean = False
 
     Private _aapInitOK As Boolean = False
 
