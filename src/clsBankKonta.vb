@@ -59,27 +59,27 @@ Friend Class clsBankKonta
         '***************************************************
 
         '---------- Zmienne ----------
-        Dim XIR As String = ""
+        Dim strNRB As String = ""
         Dim i As Integer = 0
         Dim SUM As Integer
-        Dim XIRh As String = ""
+        Dim strNRBOdwrocony As String = ""
         SUM = 0
 
         '---------- Sumowanie liczb ----------
-        XIR = strNumerZmiana.Trim
+        strNRB = strNumerZmiana.Trim
         ' Example: 26 digits plus "2521" gives 30 characters. The first two are then moved to the
         ' end, and the string is reversed before weighting.
-        XIR = XIR & "2521"
+        strNRB = strNRB & "2521"
 
-        XIR = Microsoft.VisualBasic.Right(XIR, Microsoft.VisualBasic.Len(XIR) - 2) & Microsoft.VisualBasic.Left(XIR, 2)
-        i = Microsoft.VisualBasic.Len(XIR)
+        strNRB = Microsoft.VisualBasic.Right(strNRB, Microsoft.VisualBasic.Len(strNRB) - 2) & Microsoft.VisualBasic.Left(strNRB, 2)
+        i = Microsoft.VisualBasic.Len(strNRB)
         Do While i >= 1
-            XIRh = XIRh & Microsoft.VisualBasic.Mid(XIR, i, 1)
+            strNRBOdwrocony = strNRBOdwrocony & Microsoft.VisualBasic.Mid(strNRB, i, 1)
             i -= 1
         Loop
-        For i = 1 To Microsoft.VisualBasic.Len(XIRh)
+        For i = 1 To Microsoft.VisualBasic.Len(strNRBOdwrocony)
             ' The highest possible sum is 30 × 9 × 93 = 25110, well inside Integer.
-            SUM = SUM + CInt(Microsoft.VisualBasic.Mid(XIRh, i, 1)) * intWagi(i - 1)
+            SUM = SUM + CInt(Microsoft.VisualBasic.Mid(strNRBOdwrocony, i, 1)) * intWagi(i - 1)
         Next i
 
         SUM = SUM Mod (97)
