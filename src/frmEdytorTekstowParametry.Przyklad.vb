@@ -6,15 +6,15 @@ Partial Public Class frmEdytorTekstowParametry
     ''' Builds an RTF sample of the options on the selected tab and shows it in txtPrzyklad.
     ''' </summary>
     Private Sub aafPrzyklad()
-        Dim skipit As Boolean = True
+        Dim blnBudujPrzyklad As Boolean = True
         ' Element 0 collects the RTF body. Elements 1 and 2 hold the two forms the expansion
         ' fields can show, and element 3 holds the text written after the suffix. The empty
         ' defaults mean a type that sets nothing renders only prefix, separators and suffix.
         Dim _strPrzyklady() As String = {"", "", "", ""}
         Dim _strZapis As String
         Dim _dt As Date
-        Dim _rejrozs As clsRejentRozwiniecieSlowne
-        Dim _sztabl As String()
+        Dim _objRozwiniecie As clsRejentRozwiniecieSlowne
+        Dim _strSlownie As String()
         Dim _sttmp As String
         Dim _numtmp As String
         Dim _skrot As String
@@ -23,8 +23,8 @@ Partial Public Class frmEdytorTekstowParametry
         Try
             ' The preview is built only once _aapInitOK is set. Before that, the method does
             ' nothing.
-            If skipit AndAlso _aapInitOK Then
-                skipit = False
+            If blnBudujPrzyklad AndAlso _aapInitOK Then
+                blnBudujPrzyklad = False
 
                 _strZapis = ""
 
@@ -38,19 +38,19 @@ Partial Public Class frmEdytorTekstowParametry
                             Case modEdytorTekstow.enuUslugaEdytorTyp.Data
                                 '------------ przykładowa data
                                 _dt = Date.Today.ToString()
-                                _rejrozs = New clsRejentRozwiniecieSlowne(
+                                _objRozwiniecie = New clsRejentRozwiniecieSlowne(
                                     _dt,
                                     cmbRozwiniecieTyp.aapSelectedItemID,
                                     cmbPrzypadek.aapSelectedItemID,
                                     cmbFormat.aapSelectedItemID,
                                     "PL")
-                                _sztabl = _rejrozs.aafSlownie
+                                _strSlownie = _objRozwiniecie.aafSlownie
                                 ' Element 1 joins pieces 0 and 2. Trim drops the joining space
                                 ' when either piece is empty.
-                                _strPrzyklady(1) = (_sztabl(0) & " " & _sztabl(2)).Trim
-                                _strPrzyklady(2) = _sztabl(1)
-                                _strPrzyklady(3) = _sztabl(3)
-                                _rejrozs = Nothing
+                                _strPrzyklady(1) = (_strSlownie(0) & " " & _strSlownie(2)).Trim
+                                _strPrzyklady(2) = _strSlownie(1)
+                                _strPrzyklady(3) = _strSlownie(3)
+                                _objRozwiniecie = Nothing
 
                             Case modEdytorTekstow.enuUslugaEdytorTyp.Nr_dzialki
                                 '------------ przykładowe cyfry z przełomami
@@ -60,32 +60,32 @@ Partial Public Class frmEdytorTekstowParametry
                                     _numtmp = "1234/98"
                                 End If
 
-                                _rejrozs = New clsRejentRozwiniecieSlowne(
+                                _objRozwiniecie = New clsRejentRozwiniecieSlowne(
                                     _numtmp,
                                     cmbRozwiniecieTyp.aapSelectedItemID,
                                     cmbPrzypadek.aapSelectedItemID,
                                     cmbFormat.aapSelectedItemID,
                                     "PL")
-                                _sztabl = _rejrozs.aafSlownie
-                                _strPrzyklady(1) = (_sztabl(0) & " " & _sztabl(2)).Trim
-                                _strPrzyklady(2) = _sztabl(1)
-                                _strPrzyklady(3) = _sztabl(3)
-                                _rejrozs = Nothing
+                                _strSlownie = _objRozwiniecie.aafSlownie
+                                _strPrzyklady(1) = (_strSlownie(0) & " " & _strSlownie(2)).Trim
+                                _strPrzyklady(2) = _strSlownie(1)
+                                _strPrzyklady(3) = _strSlownie(3)
+                                _objRozwiniecie = Nothing
 
 
                             Case modEdytorTekstow.enuUslugaEdytorTyp.Powierzchnia
                                 _numtmp = "12,3     "
-                                _rejrozs = New clsRejentRozwiniecieSlowne(
+                                _objRozwiniecie = New clsRejentRozwiniecieSlowne(
                                     _numtmp,
                                     cmbRozwiniecieTyp.aapSelectedItemID,
                                     cmbPrzypadek.aapSelectedItemID,
                                     cmbFormat.aapSelectedItemID,
                                     "PL")
-                                _sztabl = _rejrozs.aafSlownie
-                                _strPrzyklady(1) = (_sztabl(0) & " " & _sztabl(2)).Trim
-                                _strPrzyklady(2) = _sztabl(1)
-                                _strPrzyklady(3) = _sztabl(3)
-                                _rejrozs = Nothing
+                                _strSlownie = _objRozwiniecie.aafSlownie
+                                _strPrzyklady(1) = (_strSlownie(0) & " " & _strSlownie(2)).Trim
+                                _strPrzyklady(2) = _strSlownie(1)
+                                _strPrzyklady(3) = _strSlownie(3)
+                                _objRozwiniecie = Nothing
 
                             ' The postal code is shown as a fixed sample pair without a
                             ' clsRejentRozwiniecieSlowne conversion.
@@ -419,7 +419,7 @@ Partial Public Class frmEdytorTekstowParametry
                             "{\f2\fmodern\fprq1\fcharset238{\*\fname Courier New;}Courier New CE;}" & _
                         "}" & _sttmp & String.Concat(_strPrzyklady(0).Select(Function(c) If(AscW(c) > 127, "\u" & AscW(c) & "?", c))) & "\par}"
                 End If
-                skipit = True
+                blnBudujPrzyklad = True
             End If
             Exit Sub
 
@@ -429,7 +429,7 @@ Partial Public Class frmEdytorTekstowParametry
             aapAplikacja.aapDiagnostyka.aafBlad(exERROR, 0, Me.Name, "aafPrzyklad")
 
         Finally
-            skipit = True
+            blnBudujPrzyklad = True
 
         End Try
     End Sub
