@@ -45,8 +45,8 @@ Friend Class clsKalkulatorRejentaDokument
         Dim strTMP As String = strNazwaPola
         ' "A::B.C" becomes the segments A, B and C. Only the first is resolved here; the rest
         ' is passed down.
-        Dim aroNazwaPola() As String = strTMP.Split(CChar("."))
-        Dim dataoNazwaPola As PropertyInfo
+        Dim strNazwaPolaCzesci() As String = strTMP.Split(CChar("."))
+        Dim objWlasciwosc As PropertyInfo
 
         Dim strTypNameAtrybut As String = ""
         Dim strPrzygotowanaWartosci As String = ""
@@ -55,19 +55,19 @@ Friend Class clsKalkulatorRejentaDokument
         strTypNameAtrybut = Me.GetType.Name
 
         ' Znajdz właściwość w kolekcji
-        For Each dataoNazwaPola In GetType(clsKalkulatorRejentaDokument).GetProperties(BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
+        For Each objWlasciwosc In GetType(clsKalkulatorRejentaDokument).GetProperties(BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance)
 
             ' Matching ignores case and surrounding spaces. Only properties of
             ' clsKalkulatorRejentaDokument itself, public or not, are searched.
-            If dataoNazwaPola.Name.ToUpper.Trim = aroNazwaPola(0).ToUpper.Trim Then
+            If objWlasciwosc.Name.ToUpper.Trim = strNazwaPolaCzesci(0).ToUpper.Trim Then
 
-                If aroNazwaPola.Length = 1 Then
+                If strNazwaPolaCzesci.Length = 1 Then
 
                     If Not blnWrite Then
 
                         ' The property must hold an object, since its runtime type name
                         ' decides how the value is read.
-                        strTypPropertis = CStr(dataoNazwaPola.GetValue(Me, Nothing).GetType.Name)
+                        strTypPropertis = CStr(objWlasciwosc.GetValue(Me, Nothing).GetType.Name)
                         If strTypPropertis = GetType(clsAtrybutString).Name Or _
                             strTypPropertis = GetType(clsAtrybutInt16).Name Or _
                             strTypPropertis = GetType(clsAtrybutInt32).Name Or _
@@ -76,18 +76,18 @@ Friend Class clsKalkulatorRejentaDokument
                             strTypPropertis = GetType(clsAtrybutDateTime).Name Then
                             ' Attribute wrappers are read through their atrwartosc member by
                             ' late binding. Other values are converted with CStr.
-                            strPrzygotowanaWartosci = CStr(dataoNazwaPola.GetValue(Me, Nothing).atrwartosc)
+                            strPrzygotowanaWartosci = CStr(objWlasciwosc.GetValue(Me, Nothing).atrwartosc)
 
                         Else
-                            strPrzygotowanaWartosci = CStr(dataoNazwaPola.GetValue(Me, Nothing))
+                            strPrzygotowanaWartosci = CStr(objWlasciwosc.GetValue(Me, Nothing))
                         End If
 
                     Else
 
-                        strTypPropertis = CStr(dataoNazwaPola.GetValue(Me, Nothing).GetType.Name)
+                        strTypPropertis = CStr(objWlasciwosc.GetValue(Me, Nothing).GetType.Name)
                         If strTypPropertis = GetType(clsAtrybutString).Name Then
 
-                            Dim clsAtrybutString As clsAtrybutString = CType(dataoNazwaPola.GetValue(Me, Nothing), clsAtrybutString)
+                            Dim clsAtrybutString As clsAtrybutString = CType(objWlasciwosc.GetValue(Me, Nothing), clsAtrybutString)
 
                             If Not IsNothing(clsAtrybutString) Then
                                 Try
@@ -100,7 +100,7 @@ Friend Class clsKalkulatorRejentaDokument
 
                         ElseIf strTypPropertis = GetType(clsAtrybutInt16).Name Then
 
-                            Dim clsAtrybutInt16 As clsAtrybutInt16 = CType(dataoNazwaPola.GetValue(Me, Nothing), clsAtrybutInt16)
+                            Dim clsAtrybutInt16 As clsAtrybutInt16 = CType(objWlasciwosc.GetValue(Me, Nothing), clsAtrybutInt16)
 
                             If Not IsNothing(clsAtrybutInt16) Then
                                 Try
@@ -116,7 +116,7 @@ Friend Class clsKalkulatorRejentaDokument
 
                         ElseIf strTypPropertis = GetType(clsAtrybutInt32).Name Then
 
-                            Dim clsAtrybutInt32 As clsAtrybutInt32 = CType(dataoNazwaPola.GetValue(Me, Nothing), clsAtrybutInt32)
+                            Dim clsAtrybutInt32 As clsAtrybutInt32 = CType(objWlasciwosc.GetValue(Me, Nothing), clsAtrybutInt32)
 
                             If Not IsNothing(clsAtrybutInt32) Then
                                 Try
@@ -131,7 +131,7 @@ Friend Class clsKalkulatorRejentaDokument
 
                         ElseIf strTypPropertis = GetType(clsAtrybutInt64).Name Then
 
-                            Dim clsAtrybutInt64 As clsAtrybutInt64 = CType(dataoNazwaPola.GetValue(Me, Nothing), clsAtrybutInt64)
+                            Dim clsAtrybutInt64 As clsAtrybutInt64 = CType(objWlasciwosc.GetValue(Me, Nothing), clsAtrybutInt64)
                             If Not IsNothing(clsAtrybutInt64) Then
                                 Try
                                     clsAtrybutInt64.atrWartosc = CLng(IIf(IsNumeric(strNowaWartosc), strNowaWartosc, 0))
@@ -143,7 +143,7 @@ Friend Class clsKalkulatorRejentaDokument
 
                         ElseIf strTypPropertis = GetType(clsAtrybutDecimal).Name Then
 
-                            Dim clsAtrybutDecimal As clsAtrybutDecimal = CType(dataoNazwaPola.GetValue(Me, Nothing), clsAtrybutDecimal)
+                            Dim clsAtrybutDecimal As clsAtrybutDecimal = CType(objWlasciwosc.GetValue(Me, Nothing), clsAtrybutDecimal)
                             If Not IsNothing(clsAtrybutDecimal) Then
                                 Try
                                     clsAtrybutDecimal.atrWartosc = CDec(IIf(IsNumeric(strNowaWartosc), strNowaWartosc, 0))
@@ -155,7 +155,7 @@ Friend Class clsKalkulatorRejentaDokument
 
                         ElseIf strTypPropertis = GetType(clsAtrybutDateTime).Name Then
 
-                            Dim clsAtrybutDateTime As clsAtrybutDateTime = CType(dataoNazwaPola.GetValue(Me, Nothing), clsAtrybutDateTime)
+                            Dim clsAtrybutDateTime As clsAtrybutDateTime = CType(objWlasciwosc.GetValue(Me, Nothing), clsAtrybutDateTime)
                             ' Text that is not a date leaves the stored date unchanged instead
                             ' of clearing it.
                             If Not IsNothing(clsAtrybutDateTime) AndAlso _
@@ -171,25 +171,25 @@ Friend Class clsKalkulatorRejentaDokument
                         ElseIf strTypPropertis = GetType(String).Name Then
                             ' Plain string properties take the value as given, without any
                             ' check.
-                            dataoNazwaPola.SetValue(Me, strNowaWartosc, Nothing)
+                            objWlasciwosc.SetValue(Me, strNowaWartosc, Nothing)
 
                         ElseIf strTypPropertis = GetType(Int32).Name Then
                             If IsNumeric(strNowaWartosc) Then
-                                dataoNazwaPola.SetValue(Me, CInt(strNowaWartosc), Nothing)
+                                objWlasciwosc.SetValue(Me, CInt(strNowaWartosc), Nothing)
                             Else
-                                dataoNazwaPola.SetValue(Me, 0, Nothing)
+                                objWlasciwosc.SetValue(Me, 0, Nothing)
                             End If
 
                         ElseIf strTypPropertis = GetType(Decimal).Name OrElse _
                             strTypPropertis = GetType(Double).Name Then
                             If IsNumeric(strNowaWartosc) Then
-                                dataoNazwaPola.SetValue(Me, CDec(strNowaWartosc), Nothing)
+                                objWlasciwosc.SetValue(Me, CDec(strNowaWartosc), Nothing)
                             Else
-                                dataoNazwaPola.SetValue(Me, 0D, Nothing)
+                                objWlasciwosc.SetValue(Me, 0D, Nothing)
                             End If
 
                         ElseIf strTypPropertis = GetType(Boolean).Name Then
-                            dataoNazwaPola.SetValue(Me, CBool(strNowaWartosc), Nothing)
+                            objWlasciwosc.SetValue(Me, CBool(strNowaWartosc), Nothing)
 
                         End If
                     End If
@@ -206,18 +206,18 @@ Friend Class clsKalkulatorRejentaDokument
                     ' clsAtrybutSubklasaKolekcja is treated as a collection, and the item at
                     ' intRowIndex receives the rest of the path. Any other value must itself
                     ' expose aafCzytajZapiszDane.
-                    If Not IsNothing(dataoNazwaPola.PropertyType.BaseType) Then
+                    If Not IsNothing(objWlasciwosc.PropertyType.BaseType) Then
 
-                        If dataoNazwaPola.PropertyType.BaseType.Name.ToUpper.Trim = "COLLECTIONBASE" OrElse _
-                            dataoNazwaPola.PropertyType.BaseType.Name.ToUpper.Trim = GetType(clsAtrybutSubklasaKolekcja).Name.ToUpper.Trim Then
+                        If objWlasciwosc.PropertyType.BaseType.Name.ToUpper.Trim = "COLLECTIONBASE" OrElse _
+                            objWlasciwosc.PropertyType.BaseType.Name.ToUpper.Trim = GetType(clsAtrybutSubklasaKolekcja).Name.ToUpper.Trim Then
 
                             ' KOLEKCJA !
 
-                            If dataoNazwaPola.GetValue(Me, Nothing).count > intRowIndex Then
+                            If objWlasciwosc.GetValue(Me, Nothing).count > intRowIndex Then
                                 ' For "Strony.Kwota" and row 2, item 2 of Strony gets "Kwota".
                                 ' The same intRowIndex is passed on, so nested collections use
                                 ' the same row.
-                                strReturn = dataoNazwaPola.GetValue(Me, Nothing).aapItem(intRowIndex).aafCzytajZapiszDane(CStr(String.Join(".", aroNazwaPola, 1, aroNazwaPola.Length - 1)), intRowIndex, blnEndOfData, blnWrite, strNowaWartosc)
+                                strReturn = objWlasciwosc.GetValue(Me, Nothing).aapItem(intRowIndex).aafCzytajZapiszDane(CStr(String.Join(".", strNazwaPolaCzesci, 1, strNazwaPolaCzesci.Length - 1)), intRowIndex, blnEndOfData, blnWrite, strNowaWartosc)
                             Else
                                 blnEndOfData = True
                             End If
@@ -228,7 +228,7 @@ Friend Class clsKalkulatorRejentaDokument
                     End If
 
                     ' Subklasa
-                    strReturn = dataoNazwaPola.GetValue(Me, Nothing).aafCzytajZapiszDane(CStr(String.Join(".", aroNazwaPola, 1, aroNazwaPola.Length - 1)), intRowIndex, blnEndOfData, blnWrite, strNowaWartosc)
+                    strReturn = objWlasciwosc.GetValue(Me, Nothing).aafCzytajZapiszDane(CStr(String.Join(".", strNazwaPolaCzesci, 1, strNazwaPolaCzesci.Length - 1)), intRowIndex, blnEndOfData, blnWrite, strNowaWartosc)
 
                 End If
 
