@@ -84,7 +84,7 @@ Public Class frmRss
     End Sub
 
     Private Sub frmStart_Deactivate(sender As Object, e As System.EventArgs) Handles Me.Deactivate
-        If aapAplikacja.aapSideBar.aapFlagaTmp = False Then
+        If aapAplikacja.aapSideBar.aapMyszNadPaskiem = False Then
             Application.DoEvents()
             Me.Hide()
         End If

@@ -89,7 +89,7 @@ Public Class frmSideBar
     ''' True while the pointer is over the form, picZwinRozwin, picKrn or picZamknij, and False
     ''' after it leaves them. The other icons do not change it.
     ''' </summary>
-    Friend aapFlagaTmp As Boolean = False
+    Friend aapMyszNadPaskiem As Boolean = False
 
     ''' <summary>
     ''' RegisterBar toggles the registration. After a load that registered the bar, this call sends
@@ -216,7 +216,7 @@ Public Class frmSideBar
             Me.Cursor = Cursors.Default
             Me.picZwinRozwin.Image = clsObrazki.aafGetImage(clsObrazki.enuIDTyp.Pasek_21_ZwinRozwin, "png")
 
-            Me.aapFlagaTmp = False
+            Me.aapMyszNadPaskiem = False
         Catch ex As Exception
             modStart.aapAplikacja.aapDiagnostyka.aafBlad(ex.Message, 0, Me.GetType.Name, "picZwinRozwin_MouseLeave")
         End Try
@@ -227,7 +227,7 @@ Public Class frmSideBar
             Me.Cursor = Cursors.Hand
             Me.picZwinRozwin.Image = clsObrazki.aafGetImage(clsObrazki.enuIDTyp.Pasek_21_ZwinRozwinHover, "png")
 
-            Me.aapFlagaTmp = True
+            Me.aapMyszNadPaskiem = True
         Catch ex As Exception
             modStart.aapAplikacja.aapDiagnostyka.aafBlad(ex.Message, 0, Me.GetType.Name, "picZwinRozwin_MouseMove")
         End Try
@@ -246,7 +246,7 @@ Public Class frmSideBar
         Try
             Me.Cursor = Cursors.Default
             Me.picKrn.Image = clsObrazki.aafGetImage(clsObrazki.enuIDTyp.Pasek_21_Krn, "png")
-            Me.aapFlagaTmp = False
+            Me.aapMyszNadPaskiem = False
 
         Catch ex As Exception
             modStart.aapAplikacja.aapDiagnostyka.aafBlad(ex.Message, 0, Me.GetType.Name, "picKrn_MouseLeave")
@@ -257,7 +257,7 @@ Public Class frmSideBar
         Try
             Me.Cursor = Cursors.Hand
             Me.picKrn.Image = clsObrazki.aafGetImage(clsObrazki.enuIDTyp.Pasek_21_KrnHover, "png")
-            Me.aapFlagaTmp = True
+            Me.aapMyszNadPaskiem = True
 
         Catch ex As Exception
             modStart.aapAplikacja.aapDiagnostyka.aafBlad(ex.Message, 0, Me.GetType.Name, "picKrn_MouseMove")
@@ -277,7 +277,7 @@ Public Class frmSideBar
         Try
             Me.Cursor = Cursors.Default
             Me.picZamknij.Image = clsObrazki.aafGetImage(clsObrazki.enuIDTyp.Pasek_21_Zakoncz, "png")
-            Me.aapFlagaTmp = False
+            Me.aapMyszNadPaskiem = False
 
         Catch ex As Exception
             modStart.aapAplikacja.aapDiagnostyka.aafBlad(ex.Message, 0, Me.GetType.Name, "picKrn_MouseMove")
@@ -288,7 +288,7 @@ Public Class frmSideBar
         Try
             Me.Cursor = Cursors.Hand
             Me.picZamknij.Image = clsObrazki.aafGetImage(clsObrazki.enuIDTyp.Pasek_21_ZakonczHover, "png")
-            Me.aapFlagaTmp = True
+            Me.aapMyszNadPaskiem = True
 
         Catch ex As Exception
             modStart.aapAplikacja.aapDiagnostyka.aafBlad(ex.Message, 0, Me.GetType.Name, "picZamknij_MouseMove")
@@ -406,11 +406,11 @@ Public Class frmSideBar
     End Sub
 
     Private Sub frmMain_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.MouseLeave
-        aapFlagaTmp = False
+        aapMyszNadPaskiem = False
     End Sub
 
     Private Sub frmMain_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
-        aapFlagaTmp = True
+        aapMyszNadPaskiem = True
     End Sub
 
     ''' <summary>
