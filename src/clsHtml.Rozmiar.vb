@@ -49,8 +49,8 @@ Partial Class clsHtml
 
     'obv - zadana proporca x/y
     Dim ratio As Single
-    Dim Width As Single
-    Dim perfectW As Single
+    Dim sngWysokosc As Single
+    Dim perfectH As Single
     Dim skok As Single = 50
     Dim PrevH As Single
     Dim PrevW As Single
@@ -61,10 +61,9 @@ Partial Class clsHtml
     Dim sngGorniKrok As Single
     Dim sngSredniKrok As Single
 
-    ' For a 4:3 request obv is about 1.333. Note that Width holds the content height, not the
-    ' width.
+    ' For a 4:3 request obv is about 1.333.
     Dim obv As Single = CType(intX / intY, Single)
-    Width = 0
+    sngWysokosc = 0
     PrevW = 0
     sngGorniKrok = 0
     PrevH = 0
@@ -73,7 +72,7 @@ Partial Class clsHtml
     intKrok = 0
     intPerfectKrok = 0
     sngSredniKrok = 0
-    perfectW = 0
+    perfectH = 0
     perfectR = 0
 
     ' Taller text gives a lower ratio. The width is doubled from 100 (100, 200, 400 …) until the
@@ -83,47 +82,47 @@ Partial Class clsHtml
       PrevW = skok
       skok = skok * 2
 
-      Width = Me.aafComputeSize(g, strDokumentHTML, CInt(skok))
-      ratio = CType(skok / Width, Single)
+      sngWysokosc = Me.aafComputeSize(g, strDokumentHTML, CInt(skok))
+      ratio = skok / sngWysokosc
 
     Loop
 
     'zatrzymało mnie na max i min - uściślimy zakres
     intKrok = 0
     Do
-      sngGorniKrok = CType(skok, Single)
+      sngGorniKrok = skok
 
       ' Each step moves half the gap to the previous probe. With a bracket of 200 and 400 it tries
       ' 300, then 350 or 250.
       If ratio < obv Then
         'zmniejsz skok w górę 
-        skok = skok + (CType(Math.Abs(skok - PrevW), Single) / 2.0F)
+        skok = skok + (Math.Abs(skok - PrevW) / 2.0F)
       Else
         'zmniejsz skok w dół
-        skok = skok - (CType(Math.Abs(skok - PrevW), Single) / 2.0F)
+        skok = skok - (Math.Abs(skok - PrevW) / 2.0F)
       End If
-      PrevW = CType(sngGorniKrok, Single)
-      PrevH = Width
-      Width = Me.aafComputeSize(g, strDokumentHTML, CInt(skok))
-      PrevR = CType(ratio, Single)
-      ratio = CType(skok / Width, Single)
+      PrevW = sngGorniKrok
+      PrevH = sngWysokosc
+      sngWysokosc = Me.aafComputeSize(g, strDokumentHTML, CInt(skok))
+      PrevR = ratio
+      ratio = skok / sngWysokosc
       intKrok = intKrok + 1
       ' Keeps the probe closest to the target, since halving can move past it.
       If Math.Abs(ratio - obv) < Math.Abs(perfectR - obv) Then
         intPerfectKrok = intKrok
-        sngSredniKrok = CType(skok, Single)
-        perfectW = Width
-        perfectR = CType(sngSredniKrok / perfectW, Single)
+        sngSredniKrok = skok
+        perfectH = sngWysokosc
+        perfectR = sngSredniKrok / perfectH
       End If
     Loop Until Math.Abs(ratio - obv) <= 0.03 Or intKrok >= intPerfectKrok + 10
 
     ' After 10 steps with no better probe, the best one found is used instead of the last.
     If intKrok >= intPerfectKrok + 10 Then
-      skok = CType(sngSredniKrok, Single)
-      Width = perfectW
+      skok = sngSredniKrok
+      sngWysokosc = perfectH
     End If
 
-    RetVal = New Size(CType(skok, Integer), CType(Width, Integer))
+    RetVal = New Size(CType(skok, Integer), CType(sngWysokosc, Integer))
     Return RetVal
 
   End Function
