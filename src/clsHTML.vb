@@ -236,14 +236,14 @@ Class clsHtml
 			Dim strLetter As String = ""
 			Dim kolor As Brush = Brushes.Black
 			' Only inline tags read fsStyl. A paragraph's own size starts at 10 until a div
-			' sets it, and later paragraphs copy dblFontSize.
-			Dim dblFontSize As Single = _fntSize
+			' sets it, and later paragraphs copy sngFontSize.
+			Dim sngFontSize As Single = _fntSize
 			Dim fsStyl As FontStyle = _fntStyle
 			Dim Alignment As enuAlignment = enuAlignment.DoLewejGornej
 			Dim Akapit As New clsDokumentWydruk.clsAkapity.clsAkapit
 			Dim Akapity As New clsDokumentWydruk.clsAkapity
 			Dim PointType As clsDokumentWydruk.enuPointType = clsDokumentWydruk.enuPointType.BRAK
-			Dim dblPointPoziom As Integer = 0
+			Dim intPointPoziom As Integer = 0
 			Dim sngMarginTop As Single = 0.0F
 			Dim sngMarginLeft As Single = 0.0F
 			Dim stkPoinType As New Stack
@@ -317,8 +317,8 @@ Class clsHtml
 									Akapit = Nothing
 									Akapit = New clsDokumentWydruk.clsAkapity.clsAkapit
 									Akapit.Wypunktowanie = PointType
-									Akapit.WypunktowaniePoziom = dblPointPoziom
-									Akapit.fntSize = dblFontSize
+									Akapit.WypunktowaniePoziom = intPointPoziom
+									Akapit.fntSize = sngFontSize
 								Case "LI"
 									' The paragraph is split when it holds any word other
 									' than the single space word left after a tag. A paragraph
@@ -328,10 +328,10 @@ Class clsHtml
 										Akapit = Nothing
 										Akapit = New clsDokumentWydruk.clsAkapity.clsAkapit
 										Akapit.Wypunktowanie = PointType
-										Akapit.WypunktowaniePoziom = dblPointPoziom
+										Akapit.WypunktowaniePoziom = intPointPoziom
 										Akapit.MarginLeft = sngMarginLeft
 										Akapit.MarginTop = sngMarginTop
-										Akapit.fntSize = dblFontSize
+										Akapit.fntSize = sngFontSize
 									End If
 								Case "UL"
 									' An opening list first closes off any text before it, so
@@ -344,8 +344,8 @@ Class clsHtml
 									If blnZamknietyTag Then
 										' Closing a list goes back to the outer type from the
 										' stack. At level 0 there is no bullet.
-										dblPointPoziom = dblPointPoziom - 1
-										If dblPointPoziom = 0 Then
+										intPointPoziom = intPointPoziom - 1
+										If intPointPoziom = 0 Then
 											PointType = clsDokumentWydruk.enuPointType.BRAK
 										ElseIf stkPoinType.Count > 0 Then
 											PointType = CType(stkPoinType.Pop, clsDokumentWydruk.enuPointType)
@@ -380,13 +380,13 @@ Class clsHtml
 										End If
 										' Margins are not reset when a list closes. They are
 										' set again by the next opening list that states them.
-										dblPointPoziom = dblPointPoziom + 1
+										intPointPoziom = intPointPoziom + 1
 									End If
 									Akapit.Wypunktowanie = PointType
-									Akapit.WypunktowaniePoziom = dblPointPoziom
+									Akapit.WypunktowaniePoziom = intPointPoziom
 									Akapit.MarginLeft = sngMarginLeft
 									Akapit.MarginTop = sngMarginTop
-									Akapit.fntSize = dblFontSize
+									Akapit.fntSize = sngFontSize
 								Case "DIV"
 									'szuka: treści font-size: wielkosc
 									'zamienia fontsize - mm
@@ -415,11 +415,11 @@ Class clsHtml
 									If FontSizeMatchVal.Success Then
 										FontSizeMatchSizeVal = Regex.Match(FontSizeMatchVal.Value, patternSize, RegexOptions.IgnoreCase)
 										If FontSizeMatchSizeVal.Success Then
-											Single.TryParse(FontSizeMatchSizeVal.Value, dblFontSize)
-											' The size stays in dblFontSize, so paragraphs later
+											Single.TryParse(FontSizeMatchSizeVal.Value, sngFontSize)
+											' The size stays in sngFontSize, so paragraphs later
 											' started by BR, LI or UL inherit it. A closing div
 											' changes nothing, since it carries no attributes.
-											Akapit.fntSize = dblFontSize
+											Akapit.fntSize = sngFontSize
 										End If
 									End If
 

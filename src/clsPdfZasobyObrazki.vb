@@ -207,13 +207,13 @@ Friend Class clsPdfZasobyObrazek
     End Function
     ''' <summary>Czyta Int32 z tablicy bajtów i przesuwa pozycję</summary>
     Private Function aafReadInt(ByVal achObrazek() As Byte, ByRef intPos As Integer) As Long
-        Dim sngResult As Long
-        sngResult = achObrazek(intPos) * 256 * 256 * 256 _
+        Dim lngResult As Long
+        lngResult = achObrazek(intPos) * 256 * 256 * 256 _
             + achObrazek(intPos + 1) * 256 * 256 _
             + achObrazek(intPos + 2) * 256 _
             + achObrazek(intPos + 3)
         intPos += 4
-        Return sngResult
+        Return lngResult
     End Function
     ''' <summary>Czyta Byte z tablicy bajtów i przesuwa pozycję</summary>
     Private Function aafReadByte(ByVal achObrazek() As Byte, ByRef intPos As Integer) As Byte

@@ -1120,8 +1120,8 @@ Friend Class clsRejentRozwiniecieSlowne
         ' strLiczba is changed in place: whitespace is removed, "\" becomes "/", a recognised
         ' suffix is cut, and a detected date is rewritten.
         Dim blnGoTo As Boolean
-        Dim lngLicznik As Decimal
-        Dim lngMianownik As Decimal
+        Dim decLicznik As Decimal
+        Dim decMianownik As Decimal
         Dim intI As Integer
         Dim intIndex() As Integer
         Dim strZnakKwotaZlote As String
@@ -1204,10 +1204,10 @@ Friend Class clsRejentRozwiniecieSlowne
                 ' throw inside the Try and leave the type as Inne.
                 If intIndex(0) <> -1 And intIndex(1) = -1 Then
                     Try
-                        lngLicznik = CType(strLiczba.Substring(0, intIndex(0)), Decimal)
-                        lngMianownik = CType(strLiczba.Substring(intIndex(0) + 1), Decimal)
+                        decLicznik = CType(strLiczba.Substring(0, intIndex(0)), Decimal)
+                        decMianownik = CType(strLiczba.Substring(intIndex(0) + 1), Decimal)
                         '' licznik i mianownik muszą spełniać warunki
-                        If lngLicznik = 0 Or lngMianownik = 0 Or lngLicznik > lngMianownik Then
+                        If decLicznik = 0 Or decMianownik = 0 Or decLicznik > decMianownik Then
                             typListaZnakowUslugi = modEdytorTekstow.enuUslugaEdytorTyp.Nr_dzialki
                             Exit Select
                         Else

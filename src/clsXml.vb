@@ -215,7 +215,7 @@ Public Class clsXml
         Dim functionReturnValue As String = ""
 
         'konwersja do tekstu
-        Dim mstrXml As New System.IO.MemoryStream
+        Dim msXml As New System.IO.MemoryStream
 
         Dim xmlSettings As New XmlWriterSettings()
         With xmlSettings
@@ -227,7 +227,7 @@ Public Class clsXml
         End With
 
         Dim xmlNewWriter As Xml.XmlWriter
-        xmlNewWriter = Xml.XmlWriter.Create(mstrXml, xmlSettings)
+        xmlNewWriter = Xml.XmlWriter.Create(msXml, xmlSettings)
 
         If blnWriteStartDocument = True Then
             xmlNewWriter.WriteStartDocument()
@@ -242,10 +242,10 @@ Public Class clsXml
         Dim sTemp As String = ""
         If blnToBase64 Then
             'encode to BASE64 string
-            sTemp = Convert.ToBase64String(mstrXml.ToArray)
+            sTemp = Convert.ToBase64String(msXml.ToArray)
         Else
             Dim enc As Encoding = Encoding.UTF8
-            sTemp = enc.GetString(mstrXml.ToArray).Trim
+            sTemp = enc.GetString(msXml.ToArray).Trim
         End If
 
         functionReturnValue = sTemp

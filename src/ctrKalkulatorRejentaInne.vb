@@ -110,19 +110,19 @@ Public Class ctrKalkulatorRejentaInne
 
     Private Sub txtKwota_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtKwota.KeyPress
         Try
-            Dim aaintKlawisz As Short = Asc(e.KeyChar)
+            Dim shtKlawisz As Short = Asc(e.KeyChar)
 
-            Select Case aaintKlawisz
+            Select Case shtKlawisz
                 Case System.Windows.Forms.Keys.Back 'backspace
                     Exit Sub
 
                 Case System.Windows.Forms.Keys.Enter
                     e.Handled = True
                     Windows.Forms.SendKeys.Send("{TAB}")
-                    aaintKlawisz = 0
+                    shtKlawisz = 0
 
                 Case Is <= System.Windows.Forms.Keys.Space
-                    aaintKlawisz = 0
+                    shtKlawisz = 0
 
                 Case System.Windows.Forms.Keys.D0 To System.Windows.Forms.Keys.D9
                     Exit Sub

@@ -176,9 +176,9 @@ Public Class ctrKalkulatorRejentaTaksa
 
     Private Sub txtKwota_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPodstawa.KeyPress, txtKwotaProtestu.KeyPress
         Try
-            Dim strAsciiCode As Short = Asc(e.KeyChar)
+            Dim shtAsciiKod As Short = Asc(e.KeyChar)
 
-            Select Case strAsciiCode
+            Select Case shtAsciiKod
                 Case Keys.Back
                     Exit Sub
                 Case Keys.Enter
@@ -186,10 +186,10 @@ Public Class ctrKalkulatorRejentaTaksa
                     ' The box is multiline, so Enter would insert a line break; it is suppressed
                     ' and focus moves as with Tab.
                     SendKeys.Send("{TAB}")
-                    strAsciiCode = 0
+                    shtAsciiKod = 0
                     Exit Sub
                 Case Is <= 32
-                    strAsciiCode = 0
+                    shtAsciiKod = 0
                 Case 48 To 57
                     Exit Sub
                 ' Only one comma is allowed; a second one moves the caret past the existing comma
