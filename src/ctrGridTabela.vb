@@ -2583,7 +2583,7 @@ Partial Public Class ctrGridTabela
         Dim strNazwa As String
         Dim intWorkLeftCOL As Integer
         Dim intTextLeft As Integer
-        Dim intKolumna As clsGridTabelaKolumna
+        Dim objKolumna As clsGridTabelaKolumna
         Dim rDataGridKomorka As Rectangle
         Dim brForeBrush As Brush
 
@@ -2593,13 +2593,13 @@ Partial Public Class ctrGridTabela
         intCol = -1
         xLeft = r.Left + IIf(aapNaglowekWierszy.aapVisible = True, aapNaglowekWierszy.aapWidth, 0)
         For col = 0 To _aapKolumny.Count - 1
-            intKolumna = _aapKolumny.Item(col)
-            If intKolumna.Visible = True Then intCol += 1
+            objKolumna = _aapKolumny.Item(col)
+            If objKolumna.Visible = True Then intCol += 1
 
             ' Footer spans work like header groups: a footer text covers its own column and the
             ' next span - 1 columns.
-            If intWorkspan <= 0 Then intWorkspan = intKolumna.aapStopkaSpan
-            strNazwa = intKolumna.aapStopkaTresc
+            If intWorkspan <= 0 Then intWorkspan = objKolumna.aapStopkaSpan
+            strNazwa = objKolumna.aapStopkaTresc
 
             If strNazwa.Trim.Length > 0 Then
                 intTextLeft = 0
@@ -2607,7 +2607,7 @@ Partial Public Class ctrGridTabela
                 ' The text width sums the visible columns of the span from the scroll position on.
                 ' Example: a span of 3 over visible columns of 50, 60 and 70 px, none scrolled
                 ' out, gives 180, and the text box is 2 px in on each side.
-                For intWorkLeftCOL = col To System.Math.Min(col + intKolumna.aapStopkaSpan - 1, _aapKolumny.Count - 1)
+                For intWorkLeftCOL = col To System.Math.Min(col + objKolumna.aapStopkaSpan - 1, _aapKolumny.Count - 1)
                     If (intCol + intWorkLeftCOL - col) >= scr1Kolumna.Value Then
                         intTextLeft += IIf(_aapKolumny.Item(intWorkLeftCOL).Visible = True, _aapKolumny.Item(intWorkLeftCOL).Width, 0)
                     End If
@@ -2618,7 +2618,7 @@ Partial Public Class ctrGridTabela
 
                 'RYSUJE NAZWE TAM GDZIE TRZEBA
                 '-----------------------------
-                If (intWorkLeftCOL + intKolumna.aapStopkaSpan - 1) >= scr1Kolumna.Value Then
+                If (intWorkLeftCOL + objKolumna.aapStopkaSpan - 1) >= scr1Kolumna.Value Then
                     Dim rTekst As Rectangle
 
                     rTekst = New Rectangle(xLeft + intTekstMargines, r.Top, intTextLeft - 2 * intTekstMargines, r.Height)
@@ -2626,13 +2626,13 @@ Partial Public Class ctrGridTabela
                     'określam kolor
                     brForeBrush = New SolidBrush(aapStopka.aapForeColor)
                     ' A column footer colour with a non-zero alpha overrides the footer default.
-                    If intKolumna.aapStopkaForeColor.A <> 0 Then
-                        brForeBrush = New SolidBrush(intKolumna.aapStopkaForeColor)
+                    If objKolumna.aapStopkaForeColor.A <> 0 Then
+                        brForeBrush = New SolidBrush(objKolumna.aapStopkaForeColor)
                     End If
 
-                    Dim sz1 As SizeF = g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Measure, intKolumna.aapStopkaTresc, rDataGridKomorka, intKolumna.aapStopkaAlignment, True, aapNaglowekKolumn.aapFont, brForeBrush, "", False, "", "")
+                    Dim sz1 As SizeF = g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Measure, objKolumna.aapStopkaTresc, rDataGridKomorka, objKolumna.aapStopkaAlignment, True, aapNaglowekKolumn.aapFont, brForeBrush, "", False, "", "")
                     If sz1.Width < rTekst.Width Then
-                        Call g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Draw, intKolumna.aapStopkaTresc, rDataGridKomorka, intKolumna.aapStopkaAlignment, True, aapNaglowekKolumn.aapFont, brForeBrush, "", False, "", "")
+                        Call g.aafDrawString(clsPdfFromNetGraphics.enuDrawStringTryb.Draw, objKolumna.aapStopkaTresc, rDataGridKomorka, objKolumna.aapStopkaAlignment, True, aapNaglowekKolumn.aapFont, brForeBrush, "", False, "", "")
                     End If
                     brForeBrush.Dispose()
 
@@ -2645,9 +2645,9 @@ Partial Public Class ctrGridTabela
                 Call g.aafDrawLine(Pens.LightGray, rDataGridKomorka.Left, rDataGridKomorka.Bottom, rDataGridKomorka.Right - 1, rDataGridKomorka.Bottom)
             End If
             ' xLeft advances only for visible columns that are on screen.
-            If intKolumna.Visible = True AndAlso _
+            If objKolumna.Visible = True AndAlso _
                intCol >= scr1Kolumna.Value Then
-                xLeft += intKolumna.Width
+                xLeft += objKolumna.Width
             End If
 
             intWorkspan -= 1
@@ -2692,7 +2692,7 @@ Partial Public Class ctrGridTabela
         Dim intWork1 As Integer
         Dim intWork2 As Integer
         Dim rGrid As Rectangle
-        Dim intKolumna As clsGridTabelaKolumna
+        Dim objKolumna As clsGridTabelaKolumna
         Dim intRozmiarWiersza As Integer
 
         If Me._aapInitOK = False Then Exit Sub
@@ -2789,9 +2789,9 @@ Partial Public Class ctrGridTabela
         intWork2 = 0
         intCol = -1
         For col = 0 To _aapKolumny.Count - 1
-            intKolumna = _aapKolumny.Item(col)
-            If intKolumna.Visible = True Then intCol += 1
-            If intKolumna.Visible = True AndAlso _
+            objKolumna = _aapKolumny.Item(col)
+            If objKolumna.Visible = True Then intCol += 1
+            If objKolumna.Visible = True AndAlso _
                 intCol >= scr1Kolumna.Value Then
                 ' Vertical grid lines start in the lower header row for columns under a group
                 ' caption, and in the upper row otherwise. intWork1 and intWork2 count down the
@@ -2813,7 +2813,7 @@ Partial Public Class ctrGridTabela
 
                 rGrid = New Rectangle(xLeft, _
                                         yTop, _
-                                              intKolumna.Width, _
+                                              objKolumna.Width, _
                                         intRozmiarWiersza)
 
                 Call g.aafDrawLine(Pens.Gray, rGrid.Left, rGrid.Top, rGrid.Left, rGrid.Bottom)
@@ -2825,10 +2825,10 @@ Partial Public Class ctrGridTabela
             'OBLICZAM SPAN
             '-------------
             If intWork1 <= 0 Then
-                intWork1 = intKolumna.aapNazwa1Span
+                intWork1 = objKolumna.aapNazwa1Span
             End If
             If intWork2 <= 0 Then
-                intWork2 = intKolumna.aapStopkaSpan
+                intWork2 = objKolumna.aapStopkaSpan
             End If
             intWork1 -= 1
             intWork2 -= 1
