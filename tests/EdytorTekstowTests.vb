@@ -8,7 +8,7 @@ Public Class EdytorTekstowTests
     Private Const PLIK_USTAWIEN As String = "\RenneNex\KONFIGURACJA\1001.S.xml"
 
     Public Sub New()
-        ' The chamber chosen on the first run (job 1), so the service starts without asking.
+        ' The chamber chosen on the first run, so the service starts without asking.
         If Not IO.File.Exists("\RenneNex\KONFIGURACJA\1001.xml") Then
             IO.Directory.CreateDirectory("\RenneNex\KONFIGURACJA")
             IO.File.WriteAllText("\RenneNex\KONFIGURACJA\1001.xml", "<DOKUMENT><INFO APLIKACJA=""RenneNexRSS"" KLASA=""KONFIGURACJA"" TYP=""LOKALNA"" WERSJA_XML=""200801"" /><ELEMENT IDRIN=""15"" /></DOKUMENT>")
