@@ -15,7 +15,7 @@ Friend Class clsGridTabelaKolumny
         Dim indKolumna As Integer = List.Add(objKolumna)
         ' The handler is attached only here, so columns put into the list another way do not
         ' forward their changes.
-        AddHandler CType(objKolumna, clsGridTabelaKolumna).aaeDaneChanged _
+        AddHandler objKolumna.aaeDaneChanged _
         , AddressOf aaeKolumnaSizeChanged
         RaiseEvent aaeDataChanged()
         Return indKolumna
@@ -39,7 +39,7 @@ Friend Class clsGridTabelaKolumny
             For intIndex = 0 To List.Count - 1
                 Dim objKolumna As clsGridTabelaKolumna = _
                 CType(List.Item(intIndex), clsGridTabelaKolumna)
-                If CType(objKolumna, clsGridTabelaKolumna).ID = intID Then
+                If objKolumna.ID = intID Then
                     objKolumnaResult = objKolumna
                     Exit For
                 End If

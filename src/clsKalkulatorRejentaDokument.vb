@@ -67,7 +67,7 @@ Friend Class clsKalkulatorRejentaDokument
 
                         ' The property must hold an object, since its runtime type name
                         ' decides how the value is read.
-                        strTypPropertis = CStr(objWlasciwosc.GetValue(Me, Nothing).GetType.Name)
+                        strTypPropertis = objWlasciwosc.GetValue(Me, Nothing).GetType.Name
                         If strTypPropertis = GetType(clsAtrybutString).Name Or _
                             strTypPropertis = GetType(clsAtrybutInt16).Name Or _
                             strTypPropertis = GetType(clsAtrybutInt32).Name Or _
@@ -84,7 +84,7 @@ Friend Class clsKalkulatorRejentaDokument
 
                     Else
 
-                        strTypPropertis = CStr(objWlasciwosc.GetValue(Me, Nothing).GetType.Name)
+                        strTypPropertis = objWlasciwosc.GetValue(Me, Nothing).GetType.Name
                         If strTypPropertis = GetType(clsAtrybutString).Name Then
 
                             Dim clsAtrybutString As clsAtrybutString = CType(objWlasciwosc.GetValue(Me, Nothing), clsAtrybutString)
@@ -217,7 +217,7 @@ Friend Class clsKalkulatorRejentaDokument
                                 ' For "Strony.Kwota" and row 2, item 2 of Strony gets "Kwota".
                                 ' The same intRowIndex is passed on, so nested collections use
                                 ' the same row.
-                                strReturn = objWlasciwosc.GetValue(Me, Nothing).aapItem(intRowIndex).aafCzytajZapiszDane(CStr(String.Join(".", strNazwaPolaCzesci, 1, strNazwaPolaCzesci.Length - 1)), intRowIndex, blnEndOfData, blnWrite, strNowaWartosc)
+                                strReturn = objWlasciwosc.GetValue(Me, Nothing).aapItem(intRowIndex).aafCzytajZapiszDane(String.Join(".", strNazwaPolaCzesci, 1, strNazwaPolaCzesci.Length - 1), intRowIndex, blnEndOfData, blnWrite, strNowaWartosc)
                             Else
                                 blnEndOfData = True
                             End If
@@ -228,7 +228,7 @@ Friend Class clsKalkulatorRejentaDokument
                     End If
 
                     ' Subklasa
-                    strReturn = objWlasciwosc.GetValue(Me, Nothing).aafCzytajZapiszDane(CStr(String.Join(".", strNazwaPolaCzesci, 1, strNazwaPolaCzesci.Length - 1)), intRowIndex, blnEndOfData, blnWrite, strNowaWartosc)
+                    strReturn = objWlasciwosc.GetValue(Me, Nothing).aafCzytajZapiszDane(String.Join(".", strNazwaPolaCzesci, 1, strNazwaPolaCzesci.Length - 1), intRowIndex, blnEndOfData, blnWrite, strNowaWartosc)
 
                 End If
 

@@ -1081,7 +1081,7 @@ Friend Class clsONP
                                 'warunek - punkt 2a
                                 If strArgument1.Replace("/", "") <> "" And strArgument2.Replace("/", "") <> "" Then
                                     If (strArgument1.IndexOf("/") = -1 And strArgument2.IndexOf("/") = 0) Or (strArgument1.IndexOf("/") = strArgument1.Length - 1 And strArgument2.IndexOf("/") = -1) Then
-                                        strWynik = CStr(strArgument1 & strArgument2)
+                                        strWynik = strArgument1 & strArgument2
                                     Else
                                         'liczba ułamkowa
                                         strWynik = fDzialanie(strArgument1, strArgument2, strPlaceholder)
@@ -1253,7 +1253,7 @@ Friend Class clsONP
 
             ' Each operand is split into numerator and denominator. A plain number gets
             ' denominator 1, so "4" is 4/1 and "4/3" stays 4/3.
-            intLancuchPozycja = CInt(strArgument1.IndexOf("/"))
+            intLancuchPozycja = strArgument1.IndexOf("/")
             'przypadek dla 4 lub 4/3
             If intLancuchPozycja = -1 Then
                 decLancuchZawartosc1 = CDec(strArgument1)
@@ -1263,7 +1263,7 @@ Friend Class clsONP
                 decLancuchZawartosc2 = CDec(strArgument1.Substring(intLancuchPozycja + 1))
             End If
 
-            intLancuchPozycja = CInt(strArgument2.IndexOf("/"))
+            intLancuchPozycja = strArgument2.IndexOf("/")
             'przypadek dla 4 lub 4/3
             If intLancuchPozycja = -1 Then
                 decLancuchZawartosc3 = CDec(strArgument2)
@@ -1448,7 +1448,7 @@ Friend Class clsONP
             intIloscMiejsc = CInt(strIloscMiejsc)
 
             '-------------------ZAOKRĄGLENIE WŁAŚCIWE-----------------------------
-            If intIloscMiejsc < CInt(strCzesc2.Length) And eRodzZaokr <> enuTypZaokr.Brak Then
+            If intIloscMiejsc < strCzesc2.Length And eRodzZaokr <> enuTypZaokr.Brak Then
                 'wyodrebnienie czesci dzisietnej
                 strCzesc3 = strCzesc2.Substring(intIloscMiejsc)
                 strCzesc2 = strCzesc2.Substring(0, intIloscMiejsc)

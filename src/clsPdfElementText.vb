@@ -499,7 +499,7 @@ Partial Public Class clsPdfElementText
                     If colLinie.Count * sngStringHeight > _Obszar.Height Then
 
                         sngYt = (colLinie.Count * sngStringHeight) - _Obszar.Height
-                        Dim intScalar As Integer = CType(sngYt \ sngStringHeight, Long)
+                        Dim intScalar As Integer = sngYt \ sngStringHeight
 
                         sngYt = sngYt - (intScalar * sngStringHeight)
                         sngYt = sngStringHeight - sngYt
@@ -517,7 +517,7 @@ Partial Public Class clsPdfElementText
                     If colLinie.Count * sngStringHeight > _Obszar.Height Then
 
                         sngYt = (colLinie.Count * sngStringHeight) - _Obszar.Height
-                        Dim intScalar As Integer = CType(sngYt \ sngStringHeight, Long)
+                        Dim intScalar As Integer = sngYt \ sngStringHeight
 
                         sngYt = sngYt - (intScalar * sngStringHeight)
                         sngYt = sngStringHeight - sngYt
@@ -536,7 +536,7 @@ Partial Public Class clsPdfElementText
                     If colLinie.Count * sngStringHeight > _Obszar.Height Then
 
                         sngYt = (colLinie.Count * sngStringHeight) - _Obszar.Height
-                        Dim intScalar As Integer = CType(sngYt \ sngStringHeight, Long)
+                        Dim intScalar As Integer = sngYt \ sngStringHeight
 
                         sngYt = sngYt - (intScalar * sngStringHeight)
                         sngYt = sngStringHeight - sngYt

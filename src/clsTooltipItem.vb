@@ -73,8 +73,8 @@ Friend Class clsTooltipItem
       ' Every slot starts as "", so reading a type that was never set returns an empty string, not
       ' Nothing.
       For i = 0 To _Naglowek.GetUpperBound(0)
-         Me._Naglowek(CInt(i)) = ""
-         Me._Tresc(CInt(i)) = ""
+         Me._Naglowek(i) = ""
+         Me._Tresc(i) = ""
       Next
       Me._Kontrolka = objKontrolka
       Me._Zakladka = objZakladka

@@ -100,9 +100,9 @@ Public Class clsXml
         ' A header that carries WERSJA instead of WERSJA_XML is still accepted; when both are
         ' present, WERSJA_XML wins.
         If IsNothing(ndeInfo.Attributes("WERSJA_XML")) Then
-            lclWersjaStr = ndeInfo.Attributes("WERSJA").Value.ToString.Trim
+            lclWersjaStr = ndeInfo.Attributes("WERSJA").Value.Trim
         Else
-            lclWersjaStr = ndeInfo.Attributes("WERSJA_XML").Value.ToString.Trim
+            lclWersjaStr = ndeInfo.Attributes("WERSJA_XML").Value.Trim
         End If
         If ndeInfo.Attributes("APLIKACJA").Value.ToUpper.Trim.Length = 0 OrElse _
             ndeInfo.Attributes("KLASA").Value.ToUpper.Trim.Length = 0 OrElse _
@@ -189,8 +189,8 @@ Public Class clsXml
                 If ndeInfo.Attributes("APLIKACJA").Value.ToUpper.Trim.Length = 0 OrElse _
                         ndeInfo.Attributes("KLASA").Value.ToUpper.Trim.Length = 0 OrElse _
                         ndeInfo.Attributes("TYP").Value.ToUpper.Trim.Length = 0 OrElse _
-                        ndeInfo.Attributes("WERSJA_XML").Value.ToString.Trim.Length = 0 OrElse _
-                        rgxXmlWersja.IsMatch(ndeInfo.Attributes("WERSJA_XML").Value.ToString.Trim) = False Then
+                        ndeInfo.Attributes("WERSJA_XML").Value.Trim.Length = 0 OrElse _
+                        rgxXmlWersja.IsMatch(ndeInfo.Attributes("WERSJA_XML").Value.Trim) = False Then
 
                     Throw New System.Exception(_mIDS_XmlBladNaglowka)
                 Else
@@ -198,7 +198,7 @@ Public Class clsXml
                     Me.Aplikacja = ndeInfo.Attributes("APLIKACJA").Value.ToUpper.Trim
                     Me.Klasa = ndeInfo.Attributes("KLASA").Value.ToUpper.Trim
                     Me.Typ = ndeInfo.Attributes("TYP").Value.ToUpper.Trim
-                    Me.xmlWersja = ndeInfo.Attributes("WERSJA_XML").Value.ToString.Trim
+                    Me.xmlWersja = ndeInfo.Attributes("WERSJA_XML").Value.Trim
                 End If
             End If
         End If

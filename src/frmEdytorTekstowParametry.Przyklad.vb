@@ -37,7 +37,7 @@ Partial Public Class frmEdytorTekstowParametry
                         Select Case CInt(cmbRozwiniecieTyp.aapSelectedItemID)
                             Case modEdytorTekstow.enuUslugaEdytorTyp.Data
                                 '------------ przykładowa data
-                                _dt = Date.Today.ToString()
+                                _dt = Date.Today
                                 _objRozwiniecie = New clsRejentRozwiniecieSlowne(
                                     _dt,
                                     cmbRozwiniecieTyp.aapSelectedItemID,
