@@ -61,8 +61,7 @@ Friend Class clsAktualizacje
 
     End Sub
     Friend Function aafAdd(ByVal objItem As clsAktualizacjaInfo) As Integer
-        Dim intIndex As Integer = List.Add(objItem)
-        Return intIndex
+        Return List.Add(objItem)
     End Function
     Default Friend Property aapItem(ByVal intIndex As Integer) As clsAktualizacjaInfo
         Get

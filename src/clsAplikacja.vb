@@ -104,8 +104,7 @@ Friend Class clsAplikacja
     Friend ReadOnly Property aapKonfiguracjaPath() As String
         Get
             Dim strSubPath As String = "KONFIGURACJA\" & _ID.ToString & ".xml"
-            Dim strPath As String = Left(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles).ToString.Trim, 2) & "\RenneNex\" & strSubPath
-            Return strPath
+            Return Left(Environment.GetFolderPath(Environment.SpecialFolder.ProgramFiles).Trim, 2) & "\RenneNex\" & strSubPath
         End Get
     End Property
     Private _aapDiagnostyka As clsDiagnostyka = Nothing

@@ -94,12 +94,9 @@ Public Class clsException
   Public Overrides Function ToString() As String
 
     '---------- Przekazywanie parametrów ----------
-    Dim strWynik As String
     ' Only the message is returned, so ToString shows no exception type, inner exception or stack
     ' trace.
-    strWynik = MyBase.Message
-
-    Return strWynik
+    Return MyBase.Message
 
   End Function
 #End Region

@@ -73,7 +73,6 @@ Public Class clsGraphics
         Dim aV As StringAlignment
         aH = StringAlignment.Near
         aV = StringAlignment.Center
-        Dim sk As System.Drawing.SizeF
         Select Case Alignment
             Case Is = ContentAlignment.TopLeft
                 aH = StringAlignment.Near : aV = StringAlignment.Near
@@ -94,8 +93,7 @@ Public Class clsGraphics
             Case Is = ContentAlignment.BottomRight
                 aH = StringAlignment.Far : aV = StringAlignment.Far
         End Select
-        sk = DrawString(Tryb, g, s, r, aH, aV, blnLineLimit, f, br)
-        Return sk
+        Return DrawString(Tryb, g, s, r, aH, aV, blnLineLimit, f, br)
 
     End Function
     ''' <summary>

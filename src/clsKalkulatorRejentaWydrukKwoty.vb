@@ -4,9 +4,7 @@ Friend Class clsKalkulatorRejentaWydrukKwoty : Inherits CollectionBase
 
     Friend Function aafAdd(ByVal Item As clsKalkulatorRejentaWydrukKwota) As Integer
         ' Returns the zero-based position of the new item, usable with aapItem.
-        Dim Index As Integer = List.Add(Item)
-
-        Return Index
+        Return List.Add(Item)
     End Function
 
     ''' <summary>

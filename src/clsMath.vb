@@ -114,9 +114,7 @@ Public Class clsMath
     ''' </summary>
     Friend Function aafMinuty2GodzinyMinuty(ByVal intMinuty As Object) As clsMathCzas
 
-        Dim dataoMathCzas As New clsMathCzas(CInt(intMinuty))
-
-        Return dataoMathCzas
+        Return New clsMathCzas(CInt(intMinuty))
 
     End Function
 

@@ -130,7 +130,6 @@ Friend Class clsONP
     Friend Function aafWypisyNetto(ByVal intIloscSztuk As Integer, ByVal intIloscStron As Integer) As Decimal
         ' Per-page rate × pages, then × copies: 6.00 × 3 pages × 2 copies = 36.00. The parameters
         ' are reloaded on every call.
-        Dim decWartosc As Decimal = 0
         Dim decSuma As Decimal = 0
         Dim oParametryKalkulatorRej As New clsParametryKalkulatorRej
 
@@ -140,8 +139,7 @@ Friend Class clsONP
         decSuma = clsMath.aafMulCurrency(oParametryKalkulatorRej.aapWypisKwota.atrWartosc, intIloscStron, 2)
         decSuma = clsMath.aafMulCurrency(decSuma, intIloscSztuk, 2)
 
-        decWartosc = decSuma
-        Return decWartosc
+        Return decSuma
     End Function
 
     ''' <summary>
@@ -272,10 +270,8 @@ Friend Class clsONP
     Friend Function aafVat(ByVal decKwotaNetto As Decimal) As Decimal
         ' Uses the highest rate from clsStawkiVat, given as a percentage and divided by 100: a
         ' rate of 23 on 100.00 gives 23.00.
-        Dim decVat As Decimal = 0
         Dim oStawki As New clsStawkiVat
-        decVat = clsMath.aafMulCurrency(decKwotaNetto, oStawki.aafGetMaxStawka() / 100, 2)
-        Return decVat
+        Return clsMath.aafMulCurrency(decKwotaNetto, oStawki.aafGetMaxStawka() / 100, 2)
     End Function
 
     ''' <summary>
@@ -304,7 +300,6 @@ Friend Class clsONP
     ''' <returns>W przypadku błędu zwraca kod błędu. W przypadku poprawnego obliczenia
     ''' podatku zwraca wyliczoną kwotę</returns>
     Friend Function aafPCC(ByVal decPodstawa As Decimal, ByVal decStawka As Decimal, ByVal decDodatek As Decimal) As Object
-        Dim intWynik As Object = 0
         ' decStawka is a fraction, not a percentage: a base of 100000 at 0.02 gives 2000.
         Dim decWartosc As Decimal = decPodstawa * decStawka
         Dim oParametryKalkulatorRej As New clsParametryKalkulatorRej
@@ -328,9 +323,8 @@ Friend Class clsONP
         ' The surcharge is added after rounding, so it is never rounded itself: 2000 + 19 = 2019.
         decWartosc += decDodatek
 
-        intWynik = decWartosc
         ' The Object result holds a boxed Decimal.
-        Return intWynik
+        Return decWartosc
     End Function
 
     ''' <summary>

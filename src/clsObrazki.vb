@@ -55,8 +55,7 @@ Public Class clsObrazki
     ''' </summary>
     Friend Shared Function aafGetImage(ByVal intIDTyp As clsObrazki.enuIDTyp, Optional ByVal strPlikRozszerzenie As String = "png") As Image
 
-        Dim imgReturn As Image = aafGetImageFromResource(intIDTyp.ToString & "." & strPlikRozszerzenie)
-        Return imgReturn
+        Return aafGetImageFromResource(intIDTyp.ToString & "." & strPlikRozszerzenie)
 
     End Function
 

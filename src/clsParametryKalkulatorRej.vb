@@ -243,11 +243,8 @@ Friend Class clsParametryKalkulatorRejZaokrTyp
     End Sub
 
     Public Overrides Function ToString() As String
-        Dim strResult As String
-
         ' Display text, e.g. ID 5 gives "5 - do pełnych złotych (walutowe)".
-        strResult = ID.ToString & " - " & Nazwa
-        Return strResult
+        Return ID.ToString & " - " & Nazwa
     End Function
 
 End Class

@@ -452,12 +452,8 @@ Public Class clsXml
     ''' an exception, because nothing is caught here.
     ''' </summary>
     Friend Function aafGetAtrybutCount(ByVal index As Integer, ByVal strElementNazwa As String) As Integer
-        Dim functionReturnValue As Integer = 0
-
         Dim ndElement As XmlNode = Me.GetElementsByTagName(strElementNazwa.Trim.ToUpper).Item(index)
-        functionReturnValue = ndElement.Attributes.Count
-
-        Return functionReturnValue
+        Return ndElement.Attributes.Count
     End Function
 
     ''' <summary>
@@ -525,13 +521,9 @@ Public Class clsXml
     ''' zamiana niedozwolonych znaków w stringu na ich surogaty
     ''' </summary>
     Friend Shared Function aafZamienZnakiSpecjalne(ByVal strTresc As String) As String
-        Dim functionReturnValue As String
-
         ' "&" is replaced first so the entities produced by the later replacements are not escaped
         ' again: "a<b&c" becomes "a&lt;b&amp;c".
-        functionReturnValue = strTresc.Replace("&", "&amp;").Replace(">", "&gt;").Replace("<", "&lt;").Replace("""", "&quot;").Replace("'", "&apos;")
-
-        Return functionReturnValue
+        Return strTresc.Replace("&", "&amp;").Replace(">", "&gt;").Replace("<", "&lt;").Replace("""", "&quot;").Replace("'", "&apos;")
     End Function
 
     ''' <summary>
