@@ -239,7 +239,6 @@ Class clsHtml
 			' sets it, and later paragraphs copy sngFontSize.
 			Dim sngFontSize As Single = _fntSize
 			Dim fsStyl As FontStyle = _fntStyle
-			Dim Alignment As enuAlignment = enuAlignment.DoLewejGornej
 			Dim Akapit As New clsDokumentWydruk.clsAkapity.clsAkapit
 			Dim Akapity As New clsDokumentWydruk.clsAkapity
 			Dim PointType As clsDokumentWydruk.enuPointType = clsDokumentWydruk.enuPointType.BRAK

@@ -37,7 +37,6 @@ Friend Class clsKalkulatorRejentaDokument
     Public Function aafCzytajZapiszDane(ByVal strNazwaPola As String, ByVal intRowIndex As Int32, ByRef blnEndOfData As Boolean, ByVal blnWrite As Boolean, ByVal strNowaWartosc As String) As String
 
         Dim strReturn As String = ""
-        Dim objWartosc As Object = Nothing
 
         ' Zamien wszystkie separatory na kropki
         strNazwaPola = strNazwaPola.Replace("::", ".")

@@ -97,7 +97,6 @@ Public Class clsMath
 
         Dim strFormat As String
 
-        Dim decResult As Decimal
 
         strFormat = CStr(IIf(intIloscCyfrPoPrzecinku > 0, "N" & CStr(intIloscCyfrPoPrzecinku), "#0"))
 

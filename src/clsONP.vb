@@ -239,7 +239,6 @@ Friend Class clsONP
     ''' za wyjątkiem stałych.</remarks>
     Friend Function aafKwotaProtestu(ByVal decWartosc As Decimal) As Decimal
         ' Zero or negative values return 0. Up to 1000 the amount is a flat 5.
-        Dim decWPB As Decimal = 0
         Dim decDodatek As Decimal = 0
         Dim decWartoscProcent As Decimal = 0
 
@@ -343,10 +342,8 @@ Friend Class clsONP
     ''' <param name="decUzytkowanie">Kwota użytkowania</param>
     ''' <returns>Wyliczona kwota podatku</returns>
     Friend Function aafSiD(ByVal decPodstawa As Decimal, ByVal intGrupaPodatkowa As Integer, ByVal dec9k As Decimal, ByVal dec9p As Decimal, ByVal dec16w As Decimal, ByVal dec16pu As Decimal, ByVal dec16pd As Decimal, ByVal intIloscDarujacych As Integer, ByVal intIloscObdarowanych As Integer, ByVal decSluzebnosc As Decimal, ByVal decUzytkowanie As Decimal) As Decimal
-        Dim decKwotaPCC As Decimal
         Dim decGrupaIIIWartoscNadwyzki As Decimal
         Dim decGrupaWartoscNadwyzki As Decimal
-        Dim oParametryKalkulatorRej As clsParametryKalkulatorRej
         Dim strWynik As String = ""
         Dim oGrupyPodatkowe As New clsSidGrupyPodatkoweDane
         Dim oGrupaPodatkowa As clsSidStawkaSid
@@ -870,7 +867,6 @@ Friend Class clsONP
         ' function names get through.
         Try
             'Miejsce przecinka
-            Dim intMiejsceKropki As Integer = 0
             'Licznik
             Dim intLicznik As Integer = 0
             ' Element, który zostanie sprawdzony
@@ -1036,7 +1032,6 @@ Friend Class clsONP
         Dim strArgument1 As String = ""
         Dim strArgument2 As String = ""
         Dim strArgument3 As String = ""
-        Dim strPomocnicza As String = ""
         Dim strPlaceholder As String = ""
 
         Try
@@ -1238,7 +1233,6 @@ Friend Class clsONP
             Dim decUlamekLicz2 As Decimal = 0 ' licznik lub mianownik wyniku
             Dim decMianownik1 As Decimal = 0 ' wartość pierwszego ułamka
             Dim decMianownik2 As Decimal = 0 ' wartość drugiego ułamka
-            Dim decLancuchWynikOgolny As Decimal = 0
             Dim decWspolnyMianownik As Decimal = 0
             Dim decMnoznik As Decimal = 0
             Dim decWspolnyDzielnik As Decimal = 0

@@ -39,7 +39,6 @@ Public Class clsPdfElementLine
     ''' </summary>
     Friend Overrides Function aafSave() As String
 
-        Dim strDane As String = ""
         '200 400 m 200 350 l S
         '0 w[]0 d 200 400 m 200 350 l S
         Dim strLine As String = ""

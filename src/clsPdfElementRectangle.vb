@@ -43,7 +43,6 @@ Public Class clsPdfElementRectangle
     ''' </summary>
     Friend Overrides Function aafSave() As String
 
-        Dim strData As String = ""
 
         'Kol tła
         Dim strRectangle As String = ""

@@ -136,7 +136,7 @@ Partial Public Class clsPdfElementText
         Dim colLinie As ArrayList
         Dim intABSmax, intABSstart, intABSkoniecLinii As Integer
         Dim intI As Integer
-        Dim sngDlugoscLinii, sngDlugoscWyrazu As Single
+        Dim sngDlugoscWyrazu As Single
         If Me.aapInteraktywny = clsPdfElementBase.enuInteraktywny.Brak Then
 
             '<====================================================

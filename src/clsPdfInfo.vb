@@ -333,8 +333,6 @@ Friend Class clsPdfStrona
         clsPdfDokument.aafWriteStream(s, System.Text.Encoding.UTF8.GetBytes("/Type /Page"), True)
         clsPdfDokument.aafWriteStream(s, System.Text.Encoding.UTF8.GetBytes("/Parent " & intIDParent.ToString & " 0 R"), True)
 
-        Dim strWidth As String = "595.28"
-        Dim strHeight As String = "841.89"
 
         Dim intI As Integer = 0
         Dim strFormFields As String = ""

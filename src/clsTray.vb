@@ -36,7 +36,6 @@ Public Class clsTray
         _aapTray.ContextMenuStrip = _aapTrayMenu
 
         Dim objTrayMenu As ToolStripMenuItem = Nothing
-        Dim objTrayMenuSub As ToolStripMenuItem = Nothing
 
         '%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%%
         ' Menu Tray'a - Przywroc 

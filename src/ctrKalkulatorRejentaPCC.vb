@@ -99,7 +99,7 @@ Public Class ctrKalkulatorRejentaPCC
     ''' </remarks>
     Friend Sub aafPrzelicz()
         Try
-            Dim decProcent As Decimal, decMinimalna19 As Decimal, decDoZaplaty As Decimal, decPodstawa As Decimal
+            Dim decProcent As Decimal, decMinimalna19 As Decimal, decDoZaplaty As Decimal
 
             'Jaki procent
             decProcent = 0

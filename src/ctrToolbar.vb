@@ -238,7 +238,6 @@ Partial Public Class ctrToolbar
             End If
             Dim rScrollL As New Rectangle(r.Right - rScrollR.Width, rScrollR.Top, rScrollR.Width, rScrollR.Height)
 
-            Dim intScrollbarKlawiszStanL As enuScrollbarKlawiszStan = enuScrollbarKlawiszStan.Normal
 
             Dim blnScrolbat As Boolean = False
             'Szerokosc elementow
@@ -462,7 +461,6 @@ Partial Public Class ctrToolbar
         Dim BackgrMouseClick As Drawing.Brush = _
             New Drawing.Drawing2D.LinearGradientBrush(rClient, Color.FromArgb(232, 127, 8), Color.FromArgb(247, 218, 124), Drawing.Drawing2D.LinearGradientMode.Vertical)
 
-        Dim intStan As enuObiektStan = enuObiektStan.Normal
 
         If objKlawisz.aapEnabled Then
             If rClient.Contains(ptMysz) Then
