@@ -147,13 +147,13 @@ Public MustInherit Class clsPdfElementBase
         strHelp += "<div style=""font-size: 12; font-weight: bold;"">Odwołanie do zawartości pola</div><br>"
 
         strHelp += "<i>getField(""nazwa_pola"") // odwołanie do pola, zwraca null jeśli pole nie istnieje</i><br>"
-        strHelp += "<i>app.alert(getField(""Pole1"").aapValue); // Wyświetli alert z zawartością pola</i><br>"
+        strHelp += "<i>app.alert(getField(""Pole1"").value); // Wyświetli alert z zawartością pola</i><br>"
 
         strHelp += "<div style=""font-size: 12; font-weight: bold;"">Operacje arytmetyczne</div><br>"
         strHelp += "<div style=""font-size: 12;"">Mamy formularz składający się z 3 pól: ""pole1"", ""pole2"", ""wynik"". Do pola ""wynik"" chcemy wpisać sumę pól ""pole1"" oraz ""pole2"".</div><br>"
-        strHelp += "<i>event.value = getField(""pole1"").aapValue + getField(""pole2"").aapValue;</i><br>"
-        strHelp += "<i>event.value = parseFloat(getField(""pole1"").aapValue) + parseFloat(getField(""pole2"").aapValue);</i> // Jeśli liczby są typu Float (separatorem części dziesiętnej jest kropka (.)<br>"
-        strHelp += "<i>event.value = parseInt(getField(""pole1"").aapValue) + parseInt(getField(""pole2"").aapValue);</i> // Jeśli liczby są typu Integer<br>"
+        strHelp += "<i>event.value = getField(""pole1"").value + getField(""pole2"").value;</i><br>"
+        strHelp += "<i>event.value = parseFloat(getField(""pole1"").value) + parseFloat(getField(""pole2"").value);</i> // Jeśli liczby są typu Float (separatorem części dziesiętnej jest kropka (.)<br>"
+        strHelp += "<i>event.value = parseInt(getField(""pole1"").value) + parseInt(getField(""pole2"").value);</i> // Jeśli liczby są typu Integer<br>"
 
         strHelp += "<div style=""font-size: 12; font-weight: bold;"">Wyrażenia regularne</div><br>"
         strHelp += "<i>var strWyrRegularne = /^[0-9]{2}-[0-9]{3}$/;// Przygotowujemy wyrażenie regularne (w formie akceptowanej przez javascript a nie VB.NET)</i><br>"
