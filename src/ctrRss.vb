@@ -80,19 +80,7 @@ Public Class ctrRss
 
 
             Dim i As Integer = 0
-            Dim wiadomosci As clsRssWiadomosci = _aapRssZrodla.aafGetWiadomosciZeWszystkichZrodel()
-            Dim wiadomosciFiltered As New clsRssWiadomosci
-            For i = 0 To wiadomosci.Count - 1
-                ' An empty string or "WSZYSTKIE" shows every section. Any other value matches only
-                ' if it is already trimmed and upper-case.
-                If _aapSelectedKategoria <> "" Then
-                    If _aapSelectedKategoria = "WSZYSTKIE" Then
-                    ElseIf _aapSelectedKategoria <> wiadomosci(i).aapDzial.Trim.ToUpper Then
-                        Continue For
-                    End If
-                End If
-                wiadomosciFiltered.aafAdd(wiadomosci(i))
-            Next
+            Dim wiadomosciFiltered As clsRssWiadomosci = aafGetWiadomosciFiltered()
 
             ' Hit rects are written only while painting, so the click must use the same filter and
             ' start index as aafPaint. Otherwise the indices and aapWiadomoscSlelectedIdx would
@@ -258,17 +246,7 @@ Public Class ctrRss
                 Dim h As Integer = 0
                 Dim i As Integer = 0
 
-                Dim wiadomosci As clsRssWiadomosci = _aapRssZrodla.aafGetWiadomosciZeWszystkichZrodel()
-                Dim wiadomosciFiltered As New clsRssWiadomosci
-                For i = 0 To wiadomosci.Count - 1
-                    If _aapSelectedKategoria <> "" Then
-                        If _aapSelectedKategoria = "WSZYSTKIE" Then
-                        ElseIf _aapSelectedKategoria <> wiadomosci(i).aapDzial.Trim.ToUpper Then
-                            Continue For
-                        End If
-                    End If
-                    wiadomosciFiltered.aafAdd(wiadomosci(i))
-                Next
+                Dim wiadomosciFiltered As clsRssWiadomosci = aafGetWiadomosciFiltered()
 
                 If wiadomosciFiltered.Count = 0 Then
                     ' Also shown when the selected section matches no message.
@@ -416,7 +394,7 @@ Public Class ctrRss
                 Case Keys.PageDown
                     ' Keeps at least six items ahead. For example, with 20 messages and position
                     ' 12 the result is min(18, 14) = 14. The count is the filtered one.
-                    _aapScrolbarPos = Math.Max(0, Math.Min(_aapScrolbarPos + 6, aafGetWiadomosciFilteredCount() - 6))
+                    _aapScrolbarPos = Math.Max(0, Math.Min(_aapScrolbarPos + 6, aafGetWiadomosciFiltered().Count - 6))
                     Me.Refresh()
                     Me.Refresh()
                     cbtPrev.Enabled = _aapScrolbarPos > 0
@@ -497,16 +475,26 @@ Public Class ctrRss
         Return result
     End Function
 
-    Private Function aafGetWiadomosciFilteredCount() As Integer
-        Dim wynik As Integer = 0
-        Dim wiadomosci As clsRssWiadomosci = _aapRssZrodla.aafGetWiadomosciZeWszystkichZrodel()
+    ''' <summary>
+    ''' The messages of the selected section, in the order of aafGetWiadomosciZeWszystkichZrodel.
+    ''' Paint, click and paging use the same list, so their indices point at the same items.
+    ''' </summary>
+    Private Function aafGetWiadomosciFiltered() As clsRssWiadomosci
         Dim i As Integer = 0
+        Dim wiadomosci As clsRssWiadomosci = _aapRssZrodla.aafGetWiadomosciZeWszystkichZrodel()
+        Dim wiadomosciFiltered As New clsRssWiadomosci
         For i = 0 To wiadomosci.Count - 1
-            If _aapSelectedKategoria = "" OrElse _aapSelectedKategoria = "WSZYSTKIE" OrElse _aapSelectedKategoria = wiadomosci(i).aapDzial.Trim.ToUpper Then
-                wynik += 1
+            ' An empty string or "WSZYSTKIE" shows every section. Any other value matches only
+            ' if it is already trimmed and upper-case.
+            If _aapSelectedKategoria <> "" Then
+                If _aapSelectedKategoria = "WSZYSTKIE" Then
+                ElseIf _aapSelectedKategoria <> wiadomosci(i).aapDzial.Trim.ToUpper Then
+                    Continue For
+                End If
             End If
+            wiadomosciFiltered.aafAdd(wiadomosci(i))
         Next
-        Return wynik
+        Return wiadomosciFiltered
     End Function
 
     Private Sub aafWiadomosciFromUrlComplete() Handles Me.aafReadWiadomosciFromUrlComplete
