@@ -117,6 +117,13 @@ Public MustInherit Class clsPdfElementBase
         aafFontSize2PdfUnit = s
     End Function
 
+    ''' <summary>
+    ''' Tekst do ciągu PDF w nawiasach: "\", "(" i ")" poprzedzone znakiem "\".
+    ''' </summary>
+    Friend Function aafString2PdfString(ByVal strTekst As String) As String
+        aafString2PdfString = If(strTekst, "").Replace("\", "\\").Replace("(", "\(").Replace(")", "\)")
+    End Function
+
 
     ''' <summary>
     ''' Metoda statyczna, która zwraca kod html zawierający pomoc w edytowaniu elementu PDF formularza oraz ich właściwości. 

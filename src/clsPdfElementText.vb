@@ -166,15 +166,24 @@ Partial Public Class clsPdfElementText
 
                         Else
 
-                            '<--wyrazy siê nie zmieci³y siê w obszarze
-                            colLinie.Add(strLinieTMP.Substring(intABSstart, intABSkoniecLinii - intABSstart).Trim())
+                            '<--wyrazy siê nie zmieci³y siê w obszarze: the line ends at the last word
+                            '<--that fitted; a first word wider than the area stays alone on its line
+                            If intABSkoniecLinii > intABSstart Then
+                                colLinie.Add(strLinieTMP.Substring(intABSstart, intABSkoniecLinii - intABSstart).Trim())
 
-                            intABSstart = intABSkoniecLinii + 1
+                                intABSstart = intABSkoniecLinii + 1
+                            End If
+                            intABSkoniecLinii = intI
 
                         End If
 
                     Case ControlChars.Lf
 
+                        '<--the last word before the break wraps as at a space
+                        If intABSkoniecLinii > intABSstart AndAlso aafGetStringWidth(_pdfDok, strLinieTMP.Substring(intABSstart, intI - intABSstart)) >= _Obszar.Width Then
+                            colLinie.Add(strLinieTMP.Substring(intABSstart, intABSkoniecLinii - intABSstart).Trim())
+                            intABSstart = intABSkoniecLinii + 1
+                        End If
                         colLinie.Add(strLinieTMP.Substring(intABSstart, intI - intABSstart).Replace(ControlChars.Lf, "").Trim)
                         intABSkoniecLinii = intI + 1
                         intABSstart = intABSkoniecLinii
@@ -184,7 +193,12 @@ Partial Public Class clsPdfElementText
 
             Next
 
-            If intI > intABSstart + 1 Or strLinieTMP.Length = 1 Then
+            '<--the text's last word wraps as at a space
+            If intABSkoniecLinii > intABSstart AndAlso aafGetStringWidth(_pdfDok, strLinieTMP.Substring(intABSstart, intI - intABSstart)) >= _Obszar.Width Then
+                colLinie.Add(strLinieTMP.Substring(intABSstart, intABSkoniecLinii - intABSstart).Trim())
+                intABSstart = intABSkoniecLinii + 1
+            End If
+            If intI > intABSstart Or strLinieTMP.Length = 1 Then
 
                 colLinie.Add(strLinieTMP.Substring(intABSstart, intI - intABSstart).Replace(ControlChars.Lf, "").Trim)
 
@@ -219,15 +233,15 @@ Partial Public Class clsPdfElementText
             strString &= "/AP << /N " & Me.aapID + 1 & " 0 R >>" & ControlChars.CrLf
 
             '<--nazwa terminu
-            strString &= "/T (" & _Nazwa & ")" & ControlChars.CrLf
+            strString &= "/T (" & aafString2PdfString(_Nazwa) & ")" & ControlChars.CrLf
             '<--typ terminu
             strString &= "/FT /Tx" & ControlChars.CrLf
             '<--dodatkowe parametry textboxa
             strString &= "/Ff " & (2 ^ 22).ToString() & ControlChars.CrLf
 
             '<--wartosc startowa i runtime
-            strString &= "/DV (" & _Tekst & ")" & ControlChars.CrLf
-            strString &= "/V (" & _Tekst & ")" & ControlChars.CrLf
+            strString &= "/DV (" & aafString2PdfString(_Tekst) & ")" & ControlChars.CrLf
+            strString &= "/V (" & aafString2PdfString(_Tekst) & ")" & ControlChars.CrLf
 
             '<--podpiecie javascript
             strString &= "/AA << /V " & Me.aapID + 3 & " 0 R >>" & ControlChars.CrLf
@@ -310,7 +324,7 @@ Partial Public Class clsPdfElementText
             End Select
 
 
-            strStream &= "(" & _Tekst & ") Tj" & ControlChars.CrLf
+            strStream &= "(" & aafString2PdfString(_Tekst) & ") Tj" & ControlChars.CrLf
             strStream &= "ET" & ControlChars.CrLf
             strStream &= "EMC" & ControlChars.CrLf
 
@@ -327,7 +341,7 @@ Partial Public Class clsPdfElementText
 
             '<--estawienie akcji javascriptowej (JS)
             strString &= "/S /JavaScript" & ControlChars.CrLf
-            strString &= "/JS (" & _JavaScript & ")" & ControlChars.CrLf
+            strString &= "/JS (" & aafString2PdfString(_JavaScript) & ")" & ControlChars.CrLf
             strString &= ">>" & ControlChars.CrLf
             strString &= "endobj" & ControlChars.CrLf
 
@@ -339,7 +353,7 @@ Partial Public Class clsPdfElementText
                 '<--
                 strString &= "/Type/Annot/Popup " & Me.aapID + 5 & " 0 R" & ControlChars.CrLf
                 '<--
-                strString &= "/Subtype/Text/C[1.0 1.0 1.0]/F28" & ControlChars.CrLf
+                strString &= "/Subtype/Text/C[1.0 1.0 1.0]/F 28" & ControlChars.CrLf
                 '<--
                 strString &= "/CreationDate(D:" & Format(Now(), "yyyyMMddHHmmss") & ")" & ControlChars.CrLf
                 '<--
@@ -347,20 +361,18 @@ Partial Public Class clsPdfElementText
                                         New PointF(_Obszar.Left, _Obszar.Top))) & " " & _
                                         aafMilimeters2PdfUnit(_pdfDok.aapPdfPapier.aafGetXY( _
                                          New PointF(_Obszar.Right + 10, _Obszar.Bottom))) & " ]" & ControlChars.CrLf
-                '<--opis (description_text)
-                strString &= "]" & ControlChars.CrLf
                 '<--
-                strString &= "/Contents(" & _ToolTip & ")" & ControlChars.CrLf
+                strString &= "/Contents(" & aafString2PdfString(_ToolTip) & ")" & ControlChars.CrLf
                 '<--
                 strString &= "/M(D:" & Format(Now(), "yyyyMMddHHmmss") & ")" & ControlChars.CrLf
                 '<--
                 strString &= "/Name/Comment/P " & _pdfDok.aapPdfStrony.aapID & ControlChars.CrLf
                 '<--
-                strString &= "/T(" & _pdfDok.aapPdfInfo.Autor & ")" & ControlChars.CrLf
+                strString &= "/T(" & aafString2PdfString(_pdfDok.aapPdfInfo.Autor) & ")" & ControlChars.CrLf
                 '<--
                 strString &= "/Subj(Uwaga)" & ControlChars.CrLf
                 '<--
-                strString &= "/RC(<?xml version=""1.0""?><body xmlns=""http://www.w3.org/1999/xhtml"" xmlns:xfa=""http://www.xfa.org/schema/xfa-data/1.0/"" xfa:APIVersion=""Acrobat:7.0.0"" xfa:spec=""2.0.2"" >" & _ToolTip & "</body>)" & ControlChars.CrLf
+                strString &= "/RC(<?xml version=""1.0""?><body xmlns=""http://www.w3.org/1999/xhtml"" xmlns:xfa=""http://www.xfa.org/schema/xfa-data/1.0/"" xfa:APIVersion=""Acrobat:7.0.0"" xfa:spec=""2.0.2"" >" & aafString2PdfString(_ToolTip) & "</body>)" & ControlChars.CrLf
                 '<--
                 strString &= "/AP<</D " & Me.aapID + 6 & " 0 R/N " & Me.aapID + 7 & " 0 R>> " & ControlChars.CrLf
                 '<--
@@ -380,9 +392,6 @@ Partial Public Class clsPdfElementText
                                                 New PointF(_Obszar.Left, _Obszar.Bottom))) & " " & _
                                     aafMilimeters2PdfUnit(_pdfDok.aapPdfPapier.aafGetXY( _
                                           New PointF(_Obszar.Right + 10, _Obszar.Bottom))) & " ]" & ControlChars.CrLf
-                '<--opis rozwiniecia
-                strString &= "]" & ControlChars.CrLf
-
                 '<--pozostale opcje
                 strString &= "/Subtype/Popup" & ControlChars.CrLf
                 strString &= "/Parent " & Me.aapID + 4 & " 0 R/F 28" & ControlChars.CrLf
@@ -567,11 +576,9 @@ Partial Public Class clsPdfElementText
 
                             strLines &= aafMilimeters2PdfUnit(_pdfDok.aapPdfPapier.aafGetXY(New PointF( _
                                             newObszar.Left, newObszar.Top - sngBaseLine))) & " Td (" & _
-                                            colLinie.Item(intI) & ") Tj ET" & ControlChars.CrLf
+                                            aafString2PdfString(colLinie.Item(intI)) & ") Tj ET" & ControlChars.CrLf
 
                         Case Else
-
-                            strLines = ""
 
                             strLines &= Format((_ForeColor.R / 255), "0.00").Replace(",", ".") & " " & _
                             Format((_ForeColor.G / 255), "0.00").Replace(",", ".") & " " & _
@@ -581,7 +588,7 @@ Partial Public Class clsPdfElementText
                             strLines &= "0.57 w" & ControlChars.CrLf
 
                             strLines &= "BT /F" & (_FontTyp + 1).ToString & " " & _
-                                            aafMilimeters2PdfUnit(_FontSize) & " Tf " & ControlChars.CrLf
+                                            aafFontSize2PdfUnit(_FontSize) & " Tf " & ControlChars.CrLf
 
                             '<--przygotowanie sterowania rotacja za pomoca obrotu macierzy transjo¿enia
                             strLines &= aafDecimal2PdfUnit(Math.Cos(_Rotacja)) & " " & _
@@ -590,7 +597,7 @@ Partial Public Class clsPdfElementText
                                 aafDecimal2PdfUnit(Math.Cos(_Rotacja)) & " " & _
                                 aafMilimeters2PdfUnit(_pdfDok.aapPdfPapier.aafGetXY(New PointF( _
                                             newObszar.Left, newObszar.Top))) & " Tm (" & _
-                                            colLinie.Item(intI) & ") Tj ET" & ControlChars.CrLf
+                                            aafString2PdfString(colLinie.Item(intI)) & ") Tj ET" & ControlChars.CrLf
 
                     End Select
 
