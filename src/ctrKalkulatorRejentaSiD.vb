@@ -182,7 +182,7 @@ Partial Public Class ctrKalkulatorRejentaSiD
                     ' Otherwise it stays 0.
                     If chkSluzebnosc.Checked Then
                         If clsMath.aafIsDecimal(txtWartSwiad.Text.Trim) AndAlso clsMath.aafIsDecimal(txtMaxWartosc.Text.Trim) Then
-                            decWartSluzeb = _aapONP.aafSluzebnosc(CDec(txtWartSwiad.Text.Trim), CInt(Me.cmbWiek.aapSelectedItemID), CDec(txtMaxWartosc.Text.Trim))
+                            decWartSluzeb = _aapONP.aafSluzebnosc(CDec(txtWartSwiad.Text.Trim) * numMnoznik.Value, CInt(Me.cmbWiek.aapSelectedItemID), CDec(txtMaxWartosc.Text.Trim))
                         End If
                     End If
                     If chkUzytkowanie.Checked Then
@@ -272,7 +272,7 @@ Partial Public Class ctrKalkulatorRejentaSiD
             modStart.aapAplikacja.aapDiagnostyka.aafBlad(ex, , Me.Name, "aafTextboxLostfocus")
         End Try
     End Sub
-    Private Sub aafCtrValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbKwota.CheckedChanged, rbGrupa3.CheckedChanged, rbGrupa2.CheckedChanged, rbGrupa1.CheckedChanged, numObdarowani.ValueChanged, numDarujacy.ValueChanged, txtPodstawa.TextChanged, txtNetto.TextChanged, txtMaxWartosc2.TextChanged, txtMaxWartosc.TextChanged, txtArt92PodatekZapl.TextChanged, txtArt92Wartosc.TextChanged, txtArt16WartoscBud.TextChanged, txtArt16PowUzytk.TextChanged, txtArt16PowDarow.TextChanged, txtWartSwiad.TextChanged, txtWartoscRzeczy.TextChanged, cmbWiek2.SelectedValueChanged, cmbWiek.SelectedValueChanged, chkArt16.CheckedChanged, chkArt92.CheckedChanged, chkSluzebnosc.CheckedChanged, chkUzytkowanie.CheckedChanged
+    Private Sub aafCtrValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbKwota.CheckedChanged, rbGrupa3.CheckedChanged, rbGrupa2.CheckedChanged, rbGrupa1.CheckedChanged, numObdarowani.ValueChanged, numDarujacy.ValueChanged, numMnoznik.ValueChanged, txtPodstawa.TextChanged, txtNetto.TextChanged, txtMaxWartosc2.TextChanged, txtMaxWartosc.TextChanged, txtArt92PodatekZapl.TextChanged, txtArt92Wartosc.TextChanged, txtArt16WartoscBud.TextChanged, txtArt16PowUzytk.TextChanged, txtArt16PowDarow.TextChanged, txtWartSwiad.TextChanged, txtWartoscRzeczy.TextChanged, cmbWiek2.SelectedValueChanged, cmbWiek.SelectedValueChanged, chkArt16.CheckedChanged, chkArt92.CheckedChanged, chkSluzebnosc.CheckedChanged, chkUzytkowanie.CheckedChanged
         Try
             If _aapInitOK Then
                 If TypeOf (sender) Is TextBox Then

@@ -109,7 +109,7 @@ Public Class KalkulatorRejentaTests
     <InlineData("100000", "rbGrupa3=True", "lblSid", "17 786,00", "21 225,10")>
     <InlineData("19915", "rbGrupa1=True", "lblSid", "308,00", "1 330,84")>
     <InlineData("30193", "rbGrupa1=True", "lblSid", "822,00", "2 300,53")>
-    <InlineData("100000", "txtWartSwiad=1000;chkSluzebnosc=True", "lblSid", "4 169,00", "7 608,10")>
+    <InlineData("100000", "chkSluzebnosc=True;txtWartSwiad=100;numMnoznik=10", "lblSid", "4 169,00", "7 608,10")>
     <InlineData("100000", "txtWartSwiad=1000;txtMaxWartosc=5000;chkSluzebnosc=True", "lblSid", "5 359,00", "8 798,10")>
     <InlineData("100000", "txtWartoscRzeczy=10000;chkUzytkowanie=True", "lblSid", "5 093,00", "8 532,10")>
     <InlineData("100000", "txtArt16WartoscBud=300;txtArt16PowUzytk=3;txtArt16PowDarow=50;chkArt16=True", "lblSid", "5 359,00", "8 798,10")>
