@@ -338,12 +338,12 @@ Public Class clsEdytorTekstowParametrySkrotyKlaw
         aafGetKlawisz = ""
 
         ' Only an index past the end is turned into an empty string. intParamIndex must not be
-        ' negative.
+        ' negative. A shortcut is four digits (0112 for a plain F1); an unassigned 0 stays "0".
         If intParamIndex < List.Count Then
             If Not blnDomyslne Then
-                aafGetKlawisz = Me.aapItem(intParamIndex).aapSkrot.atrWartosc
+                aafGetKlawisz = Me.aapItem(intParamIndex).aapSkrot.atrWartosc.ToString("0000;;0")
             Else
-                aafGetKlawisz = Me.aapItem(intParamIndex).aapSkrot.atrWartoscDomyslna
+                aafGetKlawisz = Me.aapItem(intParamIndex).aapSkrot.atrWartoscDomyslna.ToString("0000;;0")
             End If
         End If
 

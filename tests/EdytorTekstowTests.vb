@@ -95,6 +95,10 @@ Public Class EdytorTekstowTests
                           frm.cmbRozwiniecieTyp.aapSelectedItemID = enuUslugaEdytorTyp.Kwota_zl
                           frm.cmbFormat.aapSelectedItemID = 3
                           frm.aapEdytorTekstowParametry.aapSkrotyKlawiaturowe(0).aapSkrot.atrWartosc = 2065
+                          ' F5 with no modifier, pressed in the new-shortcut box of the second function.
+                          frm.cmbKlawiszeFunkcja.SelectedIndex = 1
+                          GetType(Windows.Forms.Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm.txtKlawiszeNowy, New Object() {New Windows.Forms.KeyEventArgs(Windows.Forms.Keys.F5)})
+                          Assert.Equal("F5", frm.txtKlawiszeNowy.Text)
                           aafEnter(frm)
                           Assert.Equal(Windows.Forms.DialogResult.OK, frm.DialogResult)
                           frm.Close()
@@ -102,6 +106,7 @@ Public Class EdytorTekstowTests
             Dim objUsluga As New clsUslugaEdytorTekstowRss
             Assert.Equal("3", objUsluga.aafGetParametr(enuUslugaEdytorTyp.Kwota_zl, 1, False))
             Assert.Equal("2065", objUsluga.aafGetKlawisz(0, False))
+            Assert.Equal("0116", objUsluga.aafGetKlawisz(1, False))
             Assert.Equal("jeden tysiąc dwieście trzydzieści cztery złote i 56/100", New clsRejentRozwiniecieSlowne("1234,56", enuUslugaEdytorTyp.Kwota_zl, enuPrzypadek.Brak).aafSlownie(1))
         Finally
             If strPoprzedni Is Nothing Then IO.File.Delete(PLIK_USTAWIEN) Else IO.File.WriteAllText(PLIK_USTAWIEN, strPoprzedni)
