@@ -179,11 +179,7 @@ Partial Public Class clsPdfElementText
 
                     Case ControlChars.Lf
 
-                        '<--the last word before the break wraps as at a space
-                        If intABSkoniecLinii > intABSstart AndAlso aafGetStringWidth(_pdfDok, strLinieTMP.Substring(intABSstart, intI - intABSstart)) >= _Obszar.Width Then
-                            colLinie.Add(strLinieTMP.Substring(intABSstart, intABSkoniecLinii - intABSstart).Trim())
-                            intABSstart = intABSkoniecLinii + 1
-                        End If
+                        aafZawinOstatniWyraz(colLinie, strLinieTMP, intABSstart, intABSkoniecLinii, intI)
                         colLinie.Add(strLinieTMP.Substring(intABSstart, intI - intABSstart).Replace(ControlChars.Lf, "").Trim)
                         intABSkoniecLinii = intI + 1
                         intABSstart = intABSkoniecLinii
@@ -193,11 +189,7 @@ Partial Public Class clsPdfElementText
 
             Next
 
-            '<--the text's last word wraps as at a space
-            If intABSkoniecLinii > intABSstart AndAlso aafGetStringWidth(_pdfDok, strLinieTMP.Substring(intABSstart, intI - intABSstart)) >= _Obszar.Width Then
-                colLinie.Add(strLinieTMP.Substring(intABSstart, intABSkoniecLinii - intABSstart).Trim())
-                intABSstart = intABSkoniecLinii + 1
-            End If
+            aafZawinOstatniWyraz(colLinie, strLinieTMP, intABSstart, intABSkoniecLinii, intI)
             If intI > intABSstart Or strLinieTMP.Length = 1 Then
 
                 colLinie.Add(strLinieTMP.Substring(intABSstart, intI - intABSstart).Replace(ControlChars.Lf, "").Trim)
@@ -432,6 +424,18 @@ Partial Public Class clsPdfElementText
         Return strReturn
 
     End Function
+
+    ''' <summary>
+    ''' The last word of a line that ends at a break or at the end of the text wraps as at a
+    ''' space: when the line up to intKoniec is too wide, the words that fitted (up to
+    ''' intABSkoniecLinii) become a line of their own.
+    ''' </summary>
+    Private Sub aafZawinOstatniWyraz(ByVal colLinie As ArrayList, ByVal strLinieTMP As String, ByRef intABSstart As Integer, ByVal intABSkoniecLinii As Integer, ByVal intKoniec As Integer)
+        If intABSkoniecLinii > intABSstart AndAlso aafGetStringWidth(_pdfDok, strLinieTMP.Substring(intABSstart, intKoniec - intABSstart)) >= _Obszar.Width Then
+            colLinie.Add(strLinieTMP.Substring(intABSstart, intABSkoniecLinii - intABSstart).Trim())
+            intABSstart = intABSkoniecLinii + 1
+        End If
+    End Sub
 
     Private Function aafPrzygotujTekst(ByVal colLinie As ArrayList) As String
 
