@@ -379,10 +379,10 @@ Partial Public Class frmEdytorTekstowParametry
                             ' A value too short or not numeric is swallowed here, so the row keeps
                             ' whatever prefix was built so far, possibly none.
                             Try
-                                ' The first of the four digits selects the modifier: 0 none, 1 ALT+,
-                                ' 2 CTR+. Any other character leaves no prefix. An unassigned 0
-                                ' stays "0", too short for a key, so its row stays empty.
-                                Select Case _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe(_i).aapSkrot.atrWartosc.ToString("0000;;0").Substring(0, 1)
+                                ' The first of the four digits (aafGetKlawisz) selects the modifier:
+                                ' 0 none, 1 ALT+, 2 CTR+. Any other character leaves no prefix. An
+                                ' unassigned 0 stays "0", too short for a key, so its row stays empty.
+                                Select Case _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.aafGetKlawisz(_i, False).Substring(0, 1)
                                     Case "0" : _skrot = ""
                                     Case "1" : _skrot = "ALT+"
                                     Case "2" : _skrot = "CTR+"
@@ -390,7 +390,7 @@ Partial Public Class frmEdytorTekstowParametry
                                 End Select
                                 ' Characters two to four are a numeric key code turned into a Keys
                                 ' value, so "1065" reads as ALT+A.
-                                _key = _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe(_i).aapSkrot.atrWartosc.ToString("0000;;0").Substring(1, 3)
+                                _key = _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.aafGetKlawisz(_i, False).Substring(1, 3)
                                 _skrot &= _key.ToString
                             Catch
                             End Try

@@ -274,14 +274,15 @@ Partial Public Class frmEdytorTekstowParametry
                         ' largest code built here is 2135.
                         _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.aapItem(cmbKlawiszeFunkcja.SelectedIndex).aapSkrot.atrWartosc = CShort(lsSkrot)
                         Try
-                            ' The stored number is read back as four digits to rebuild the label,
-                            ' so a key without a modifier (112 for F1) keeps its leading 0.
-                            Select Case _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.aapItem(cmbKlawiszeFunkcja.SelectedIndex).aapSkrot.atrWartosc.ToString("0000").Substring(0, 1)
+                            ' The stored number is read back through aafGetKlawisz, as four digits,
+                            ' to rebuild the label: a key without a modifier (112 for F1) keeps its
+                            ' leading 0.
+                            Select Case _aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.aafGetKlawisz(cmbKlawiszeFunkcja.SelectedIndex, False).Substring(0, 1)
                                 Case "0" : lsSkrot = ""
                                 Case "1" : lsSkrot = "ALT+"
                                 Case "2" : lsSkrot = "CTR+"
                             End Select
-                            Dim lbvKlawisz As Keys = CInt(_aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.aapItem(cmbKlawiszeFunkcja.SelectedIndex).aapSkrot.atrWartosc.ToString("0000").Substring(1, 3))
+                            Dim lbvKlawisz As Keys = CInt(_aapEdytorTekstowParametry.aapSkrotyKlawiaturowe.aafGetKlawisz(cmbKlawiszeFunkcja.SelectedIndex, False).Substring(1, 3))
                             lsSkrot &= lbvKlawisz.ToString
                         Catch ex As Exception
                             lsSkrot = ""
